@@ -1,0 +1,45 @@
+using System;
+using System.Configuration;
+using System.IO;
+using System.Web;
+using System.Web.UI.HtmlControls;
+
+namespace Torlatix.WelleLia.WebStations.Verification
+{
+	public class RestartBrowser : System.Web.UI.Page
+	{
+		protected System.Web.UI.HtmlControls.HtmlGenericControl mainBody;
+		protected System.Web.UI.HtmlControls.HtmlTableRow headerImage;
+		protected System.Web.UI.HtmlControls.HtmlTableRow headerSubimage;
+		protected System.Web.UI.HtmlControls.HtmlTableRow headerUnderline;
+
+		protected override void InitializeCulture()
+		{
+			Tools.SetUserLanguage();
+			base.InitializeCulture();
+		}
+
+		protected void Page_Load(object sender, System.EventArgs e)
+		{
+			Response.Cache.SetCacheability(HttpCacheability.NoCache);
+			Page.Error += Tools.Page_Error;
+
+            if (!string.Equals(System.Configuration.ConfigurationManager.AppSettings["EnableCustomization"], Boolean.TrueString, StringComparison.OrdinalIgnoreCase))
+				return;
+
+            DirectoryInfo customizationDirectory = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+
+            if (customizationDirectory.GetFiles("RestartBrowser.js").Length == 0)
+				return;
+
+			headerImage.Visible = false;
+			headerSubimage.Visible = false;
+			headerUnderline.Visible = false;
+
+			HtmlGenericControl scriptInclude = new HtmlGenericControl("script");
+			scriptInclude.Attributes.Add("type", "text/javascript");
+			scriptInclude.Attributes.Add("src", "RestartBrowser.js");
+			mainBody.Controls.Add(scriptInclude);
+		}
+	}
+}

@@ -1,0 +1,279 @@
+Option Strict On
+Option Explicit On
+
+Imports Resources
+Imports System.Globalization
+Imports System.Web.UI
+Imports System.Web.UI.HtmlControls
+Imports System.Web.UI.WebControls
+
+Namespace Global.ASP
+Public Class pagenotfound_aspx
+    Inherits Global.Torlatix.WelleLia.WebStations.Verification.PageNotFound
+    Implements Global.System.Web.SessionState.IRequiresSessionState
+
+    Private Shared initialized As Boolean
+    Private Shared stringResource As Object
+    Private Shared fileDependencies As Object
+
+    <DebuggerNonUserCode()>
+    Public Sub New()
+        MyBase.AppRelativeVirtualPath = "~/PageNotFound.aspx"
+        If Not initialized Then
+            stringResource = MyBase.ReadStringResource()
+            Dim dependencies(0) As String
+            dependencies(0) = "~/PageNotFound.aspx"
+            fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
+            initialized = True
+        End If
+    End Sub
+
+    '''<summary>
+    '''Profile property.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated property.
+    '''</remarks>
+    Protected ReadOnly Property [Profile]() As Global.System.Web.Profile.DefaultProfile
+        Get
+            Return CType(Me.Context.Profile,Global.System.Web.Profile.DefaultProfile)
+        End Get
+    End Property
+
+    '''<summary>
+    '''ApplicationInstance property.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated property.
+    '''</remarks>
+    Protected ReadOnly Property [ApplicationInstance]() As Global.ASP.global_asax
+        Get
+            Return CType(Me.Context.ApplicationInstance,Global.ASP.global_asax)
+        End Get
+    End Property
+
+    <DebuggerNonUserCode()>
+    Private Function BuildCompatibilityMeta() As HtmlMeta
+        Dim meta As New HtmlMeta()
+        DirectCast(meta, IAttributeAccessor).SetAttribute("http-equiv", "X-UA-Compatible")
+        meta.Content = "IE=Edge"
+        Return meta
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildPageTitle() As HtmlTitle
+        Dim pageTitle As New HtmlTitle()
+        Return pageTitle
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildIconLink() As HtmlLink
+        Dim iconLink As New HtmlLink()
+        DirectCast(iconLink, IAttributeAccessor).SetAttribute("rel", "shortcut icon")
+        iconLink.Href = Convert.ToString(GetGlobalResourceObject("NonLocalizedResources", "TabIconPath"), CultureInfo.CurrentCulture)
+        Return iconLink
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildHead() As HtmlHead
+        Dim head As New HtmlHead("head")
+        Dim meta As HtmlMeta = BuildCompatibilityMeta()
+        Dim parser As IParserAccessor = head
+        parser.AddParsedSubObject(meta)
+        Dim pageTitle As HtmlTitle = BuildPageTitle()
+        parser.AddParsedSubObject(pageTitle)
+        Dim iconLink As HtmlLink = BuildIconLink()
+        parser.AddParsedSubObject(iconLink)
+        Return head
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildLogoImage() As Global.System.Web.UI.WebControls.Image
+        Dim logoImage As New Global.System.Web.UI.WebControls.Image()
+        logoImage.ApplyStyleSheetSkin(Me)
+        logoImage.ImageUrl = Convert.ToString(GetGlobalResourceObject("GlobalResources", "StationLogoImagePath"), CultureInfo.CurrentCulture)
+        Return logoImage
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildLogoCell() As HtmlTableCell
+        Dim cell As New HtmlTableCell("td")
+        DirectCast(cell, IAttributeAccessor).SetAttribute("class", "notFound_LogoClass")
+        Dim parser As IParserAccessor = cell
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & vbTab))
+        Dim logoImage As Global.System.Web.UI.WebControls.Image = BuildLogoImage()
+        parser.AddParsedSubObject(logoImage)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab))
+        Return cell
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Sub BuildLogoCells(cells As HtmlTableCellCollection)
+        Dim cell As HtmlTableCell = BuildLogoCell()
+        cells.Add(cell)
+    End Sub
+
+    <DebuggerNonUserCode()>
+    Private Function BuildHeaderImage() As HtmlTableRow
+        Dim row As New HtmlTableRow()
+        headerImage = row
+        row.ID = "headerImage"
+        BuildLogoCells(row.Cells)
+        Return row
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildGradientImage() As Global.System.Web.UI.WebControls.Image
+        Dim gradientImage As New Global.System.Web.UI.WebControls.Image()
+        gradientImage.ApplyStyleSheetSkin(Me)
+        gradientImage.CssClass = "notFound_GradientClass"
+        gradientImage.ImageUrl = Convert.ToString(GetGlobalResourceObject("NonLocalizedResources", "BackgroundGradientGrayImagePath"), CultureInfo.CurrentCulture)
+        Return gradientImage
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildGradientCell() As HtmlTableCell
+        Dim cell As New HtmlTableCell("td")
+        Dim parser As IParserAccessor = cell
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & vbTab))
+        Dim gradientImage As Global.System.Web.UI.WebControls.Image = BuildGradientImage()
+        parser.AddParsedSubObject(gradientImage)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab))
+        Return cell
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Sub BuildGradientCells(cells As HtmlTableCellCollection)
+        Dim cell As HtmlTableCell = BuildGradientCell()
+        cells.Add(cell)
+    End Sub
+
+    <DebuggerNonUserCode()>
+    Private Function BuildHeaderSubimage() As HtmlTableRow
+        Dim row As New HtmlTableRow()
+        headerSubimage = row
+        row.ID = "headerSubimage"
+        BuildGradientCells(row.Cells)
+        Return row
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildEmptyCell() As HtmlTableCell
+        Dim cell As New HtmlTableCell("td")
+        DirectCast(cell, IAttributeAccessor).SetAttribute("class", "notFound_EmptyCellClass")
+        Dim parser As IParserAccessor = cell
+        parser.AddParsedSubObject(New LiteralControl("&nbsp;"))
+        Return cell
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Sub BuildEmptyCells(cells As HtmlTableCellCollection)
+        Dim cell As HtmlTableCell = BuildEmptyCell()
+        cells.Add(cell)
+    End Sub
+
+    <DebuggerNonUserCode()>
+    Private Function BuildHeaderUnderline() As HtmlTableRow
+        Dim row As New HtmlTableRow()
+        headerUnderline = row
+        row.ID = "headerUnderline"
+        BuildEmptyCells(row.Cells)
+        Return row
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildMessageLabel() As Label
+        Dim messageControl As New Label()
+        MessageLabel = messageControl
+        messageControl.ApplyStyleSheetSkin(Me)
+        messageControl.ID = "MessageLabel"
+        messageControl.CssClass = "notFound_MessageClass"
+        Return messageControl
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildReturnLink() As HyperLink
+        Dim linkControl As New HyperLink()
+        ReturnLink = linkControl
+        linkControl.ApplyStyleSheetSkin(Me)
+        linkControl.ID = "ReturnLink"
+        linkControl.CssClass = "notFound_HyperLinkClass"
+        linkControl.Text = Convert.ToString(GetLocalResourceObject("ReturnLinkKey.Text"), CultureInfo.CurrentCulture)
+        linkControl.NavigateUrl = Convert.ToString(GetLocalResourceObject("ReturnLinkKey.NavigateUrl"), CultureInfo.CurrentCulture)
+        Return linkControl
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildForm() As HtmlForm
+        Dim form As New HtmlForm()
+        Dim parser As IParserAccessor = form
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<div class=""notFound_OuterDivClass"">" & vbCrLf & vbTab & vbTab & "<table width=""100%"">" & vbCrLf & vbTab & vbTab & vbTab))
+        Dim imageRow As HtmlTableRow = BuildHeaderImage()
+        parser.AddParsedSubObject(imageRow)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab))
+        Dim subimageRow As HtmlTableRow = BuildHeaderSubimage()
+        parser.AddParsedSubObject(subimageRow)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab))
+        Dim underlineRow As HtmlTableRow = BuildHeaderUnderline()
+        parser.AddParsedSubObject(underlineRow)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "<tr><td align=""center"">" & vbCrLf & vbTab & vbTab & vbTab & vbTab))
+        Dim messageControl As Label = BuildMessageLabel()
+        parser.AddParsedSubObject(messageControl)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "</td></tr>" & vbCrLf & vbTab & vbTab & vbTab & "<tr><td align=""center"">" & vbCrLf & vbTab & vbTab & vbTab & vbTab))
+        Dim linkControl As HyperLink = BuildReturnLink()
+        parser.AddParsedSubObject(linkControl)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "</td></tr>" & vbCrLf & vbTab & vbTab & "</table>" & vbCrLf & vbTab & "</div>" & vbCrLf))
+        Return form
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Function BuildMainBody() As HtmlGenericControl
+        Dim body As New HtmlGenericControl("body")
+        mainBody = body
+        body.ID = "mainBody"
+        Dim parser As IParserAccessor = body
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf))
+        Dim form As HtmlForm = BuildForm()
+        parser.AddParsedSubObject(form)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf))
+        Return body
+    End Function
+
+    <DebuggerNonUserCode()>
+    Private Sub BuildControlTree(currentPage As pagenotfound_aspx)
+        currentPage.Culture = "auto"
+        currentPage.UICulture = "auto"
+        currentPage.Theme = "DefaultTheme"
+        currentPage.MaintainScrollPositionOnPostBack = True
+        Me.InitializeCulture()
+        Dim parser As IParserAccessor = currentPage
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.0 Transitional//EN""" & vbCrLf & vbTab & """http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"">" & vbCrLf & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf))
+        Dim head As HtmlHead = BuildHead()
+        parser.AddParsedSubObject(head)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf))
+        Dim body As HtmlGenericControl = BuildMainBody()
+        parser.AddParsedSubObject(body)
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "</html>"))
+        currentPage.Title = Convert.ToString(GetLocalResourceObject("PageNotFoundKey.Title"), CultureInfo.CurrentCulture)
+    End Sub
+
+    <DebuggerNonUserCode()>
+    Protected Overrides Sub FrameworkInitialize()
+        MyBase.FrameworkInitialize()
+        MyBase.SetStringResourcePointer(stringResource, 0)
+        BuildControlTree(Me)
+        MyBase.AddWrappedFileDependencies(fileDependencies)
+        MyBase.Request.ValidateInput()
+    End Sub
+
+    <DebuggerNonUserCode()>
+    Public Overrides Function GetTypeHashCode() As Integer
+        Return -1321691142
+    End Function
+
+    <DebuggerNonUserCode()>
+    Public Overrides Sub ProcessRequest(context As Global.System.Web.HttpContext)
+        MyBase.ProcessRequest(context)
+    End Sub
+End Class
+End Namespace

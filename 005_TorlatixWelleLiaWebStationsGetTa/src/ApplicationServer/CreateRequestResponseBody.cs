@@ -1,0 +1,21 @@
+namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
+    using System.Runtime.Serialization;
+    
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class CreateRequestResponseBody {
+        
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int @return;
+        
+        public CreateRequestResponseBody() {
+        }
+        
+        public CreateRequestResponseBody(int @return) {
+            this.@return = @return;
+        }
+    }
+}

@@ -1,0 +1,23 @@
+namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
+    using System.Diagnostics;
+    using System.ServiceModel;
+    using System.Xml.Serialization;
+    
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    public partial class FindUserRequest {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="FindUser", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public FindUserRequestBody Body;
+        
+        public FindUserRequest() {
+        }
+        
+        public FindUserRequest(FindUserRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+}

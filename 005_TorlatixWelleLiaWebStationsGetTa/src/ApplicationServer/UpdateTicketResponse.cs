@@ -1,0 +1,23 @@
+namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
+    using System.Diagnostics;
+    using System.ServiceModel;
+    using System.Xml.Serialization;
+    
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    public partial class UpdateTicketResponse {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="UpdateTicketResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public UpdateTicketResponseBody Body;
+        
+        public UpdateTicketResponse() {
+        }
+        
+        public UpdateTicketResponse(UpdateTicketResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+}

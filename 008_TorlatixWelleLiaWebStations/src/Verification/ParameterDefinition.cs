@@ -1,0 +1,18 @@
+namespace Torlatix.WelleLia.WebStations.Verification
+{
+    /// <summary>
+    /// Describes a named parameter and whether it must be supplied.
+    /// </summary>
+    public class ParameterDefinition
+    {
+        public ParameterDefinition(string name, bool isRequired)
+        {
+            Name = name;
+            IsRequired = isRequired;
+        }
+
+        public string Name { get; set; }
+
+        public bool IsRequired { get; set; }
+    }
+}

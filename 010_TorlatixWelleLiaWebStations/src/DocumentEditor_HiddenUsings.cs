@@ -1,0 +1,16 @@
+using System.Windows;
+using System.Windows.Controls;
+using Torlatix.WelleLia.WebStations.Verification;
+using Torlatix.WelleLia.WebStations.Verification.SL;
+using Torlatix.WelleLia.WebStations.Verification.SL.Handlers;
+using Torlatix.WelleLia.WebStations.Verification.SL.Rules;
+using Torlatix.WelleLia.WebStations.Verification.SL.Rules.Commands;
+using Torlatix.WelleLia.WebStations.Verification.SL.Rules.Values;
+using Torlatix.WelleLia.WebStations.Verification.SL.Rules.Visitors;
+using Torlatix.WelleLia.WebStations.Verification.SL.Service;
+using Torlatix.WelleLia.WebStations.Verification.SL.Tools;
+using Torlatix.WelleLia.WebStations.Verification.WebServices;
+using Torlatix.WelleLia.WebStations.Verification.WebServices.FormLayout;
+using ColorTools=Torlatix.WelleLia.WebStations.Verification.SL.Tools.GraphicsTools.ColorTools;
+using MousePointers=Torlatix.WelleLia.WebStations.Verification.SL.MousePointers;
+using ScrollingTools=Torlatix.WelleLia.WebStations.Verification.SL.CustomControls.ScrollingTools;

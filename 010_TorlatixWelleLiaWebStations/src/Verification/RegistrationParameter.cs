@@ -1,0 +1,21 @@
+using System.Windows.Controls;
+
+namespace Torlatix.WelleLia.WebStations.Verification {
+	/// <summary>
+	/// A name and value pair with a flag marking whether it is required.
+	/// </summary>
+	public class RegistrationParameter {
+		public RegistrationParameter (string name, string value, bool isRequired)
+		{
+			Name = name;
+			Value = value;
+			IsRequired = isRequired;
+		}
+
+		public string Name { get; set; }
+
+		public string Value { get; set; }
+
+		public bool IsRequired { get; set; }
+	}
+}

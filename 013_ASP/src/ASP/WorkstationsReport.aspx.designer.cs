@@ -1,0 +1,18 @@
+namespace ASP
+{
+
+
+    public partial class workstationsreport_aspx
+    {
+
+        /// <summary>
+        /// litWorkstationsReport control.
+        /// </summary>
+        /// <remarks>
+        /// Auto-generated field.
+        /// To modify move field declaration from designer file to code-behind file.
+        /// </remarks>
+        protected global::System.Web.UI.WebControls.Literal litWorkstationsReport;
+
+    }
+}

@@ -1,0 +1,35 @@
+public partial class AccessDenied {
+    
+    /// <summary>
+    /// lblText control.
+    /// </summary>
+    /// <remarks>
+    /// Auto-generated field.
+    /// To modify move field declaration from designer file to code-behind file.
+    /// </remarks>
+    protected global::System.Web.UI.WebControls.Label lblText;
+    
+    /// <summary>
+    /// Profile property.
+    /// </summary>
+    /// <remarks>
+    /// Auto-generated property.
+    /// </remarks>
+    protected new global::System.Web.Profile.DefaultProfile Profile {
+        get {
+            return ((global::System.Web.Profile.DefaultProfile)(this.Context.Profile));
+        }
+    }
+    
+    /// <summary>
+    /// ApplicationInstance property.
+    /// </summary>
+    /// <remarks>
+    /// Auto-generated property.
+    /// </remarks>
+    protected new global::ASP.global_asax ApplicationInstance {
+        get {
+            return ((global::ASP.global_asax)(this.Context.ApplicationInstance));
+        }
+    }
+}

@@ -1,0 +1,11 @@
+public partial class PrincipalRoles {
+    
+    /// <summary>
+    /// rolesList control.
+    /// </summary>
+    /// <remarks>
+    /// Auto-generated field.
+    /// To modify move field declaration from designer file to code-behind file.
+    /// </remarks>
+    protected global::System.Web.UI.WebControls.Repeater rolesList;
+}

@@ -1,0 +1,6 @@
+<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ProjectSelector.ascx.cs" Inherits="ProjectSelector" %>
+<asp:DropDownList ID="projectsList" runat="server" CssClass="projectsDDLList" AutoPostBack="true"
+    ClientIDMode="Static" AppendDataBoundItems="true" EnableViewState="true"
+    OnSelectedIndexChanged="projectsList_SelectedIndexChanged">
+    <asp:ListItem Value="-1" Text="<%$ Resources:Resource, ALL_PROJECTS_ITEM %>">All projects</asp:ListItem>
+</asp:DropDownList>
