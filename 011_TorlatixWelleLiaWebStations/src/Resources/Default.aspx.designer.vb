@@ -845,5 +845,50 @@ Public Class GlobalResources
             Return ResourceManager.GetString("WithoutScanning", resourceCulture)
         End Get
     End Property
+    
+    '<summary>
+    '  Looks up a localized string similar to Scanning Station.
+    '</summary>
+    Public Shared ReadOnly Property ScanningStation() As String
+        Get
+            Return ResourceManager.GetString("ScanningStation", resourceCulture)
+        End Get
+    End Property
+    
+    '<summary>
+    '  Looks up a localized string similar to Data Verification Station.
+    '</summary>
+    Public Shared ReadOnly Property DataVerificationStation() As String
+        Get
+            Return ResourceManager.GetString("DataVerificationStation", resourceCulture)
+        End Get
+    End Property
+    
+    '<summary>
+    '  Looks up a localized string similar to Verification Station.
+    '</summary>
+    Public Shared ReadOnly Property VerificationStation() As String
+        Get
+            Return ResourceManager.GetString("VerificationStation", resourceCulture)
+        End Get
+    End Property
+    
+    '<summary>
+    '  Looks up a localized string similar to Processing Server.
+    '</summary>
+    Public Shared ReadOnly Property ProcessingServer() As String
+        Get
+            Return ResourceManager.GetString("ProcessingServer", resourceCulture)
+        End Get
+    End Property
+    
+    '<summary>
+    '  Looks up a localized string similar to Project Setup Station.
+    '</summary>
+    Public Shared ReadOnly Property ProjectSetupStation() As String
+        Get
+            Return ResourceManager.GetString("ProjectSetupStation", resourceCulture)
+        End Get
+    End Property
 End Class
 End Namespace
