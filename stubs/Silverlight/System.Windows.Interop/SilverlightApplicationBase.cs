@@ -1,0 +1,60 @@
+// Compile-level stand-in: the members of the Silverlight plug-in's Application that WPF's Application lacks
+// (RootVisual, Host, UnhandledException). Each Silverlight app project links Shadows/Application.cs, which makes
+// System.Windows.Application derive from this class, so App code that says RootVisual or UnhandledException compiles.
+using System;
+using System.Windows.Threading;
+
+namespace System.Windows.Interop
+{
+    public class SilverlightApplicationBase : global::System.Windows.Application
+    {
+        private UIElement _rootVisual;
+        private readonly SilverlightHost _host = new SilverlightHost();
+
+        public SilverlightApplicationBase()
+        {
+            DispatcherUnhandledException += OnDispatcherUnhandledException;
+        }
+
+        public static new SilverlightApplicationBase Current
+        {
+            get { return global::System.Windows.Application.Current as SilverlightApplicationBase; }
+        }
+
+        /// <summary>The plug-in's root visual; it can be set once, as in the plug-in.</summary>
+        public UIElement RootVisual
+        {
+            get { return _rootVisual; }
+            set
+            {
+                if (_rootVisual != null && !ReferenceEquals(_rootVisual, value))
+                    throw new InvalidOperationException("RootVisual can be set only once.");
+                _rootVisual = value;
+                if (MainWindow != null)
+                    MainWindow.Content = value;
+            }
+        }
+
+        public SilverlightHost Host
+        {
+            get { return _host; }
+        }
+
+        public event EventHandler<ApplicationUnhandledExceptionEventArgs> UnhandledException;
+
+        private void OnDispatcherUnhandledException(object sender, DispatcherUnhandledExceptionEventArgs e)
+        {
+            e.Handled = RaiseUnhandledException(e.Exception);
+        }
+
+        /// <summary>Raises UnhandledException and tells whether a handler marked the error handled.</summary>
+        public bool RaiseUnhandledException(Exception exception)
+        {
+            ApplicationUnhandledExceptionEventArgs args = new ApplicationUnhandledExceptionEventArgs(exception, false);
+            EventHandler<ApplicationUnhandledExceptionEventArgs> handler = UnhandledException;
+            if (handler != null)
+                handler(this, args);
+            return args.Handled;
+        }
+    }
+}
