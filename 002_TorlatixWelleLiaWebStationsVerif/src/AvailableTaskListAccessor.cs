@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Web;
 using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

@@ -9,7 +9,7 @@ using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {
-  public class BatchPropertiesPage : Page
+  public class BatchPropertiesPage : System.Web.UI.Page
   {
     protected DropDownList BatchPriorityList;
     protected Literal BatchTypeLabel;

@@ -4,7 +4,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 	using System.Web.SessionState;
 	using System.Collections.Generic;
 	
-	using ResourceBase = Torlatix.WelleLia.WebStations.Verification.Resources.GlobalResources;
+	using ResourceBase = global::Resources.GlobalResources;
 
 	/// <summary>
 	/// Data source for documents list.

@@ -106,7 +106,7 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 			int id = int.Parse(e.CommandArgument.ToString());
 			UserSettings.CurrentTaskId = id;
 			var taskInfo = ApplicationServerWrapper.GetTaskProperties(id);
-			if ((taskInfo != null) && (taskInfo.StageType == Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi.ProcessingStageType.eFormsVerification)) {
+			if ((taskInfo != null) && (taskInfo.StageType == (int)Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi.ProcessingStageType.eFormsVerification)) {
 				Response.Redirect(Tools.AddTokenToUrl(Resources.NonLocalizedResources.VerifyDataPagePath + "?fromDocView=true&taskId=" + id.ToString()));
 			} else {
 				Response.Redirect(Tools.AddTokenToUrl(Resources.NonLocalizedResources.VerifyPagePath + "?fromDocView=true&taskId=" + id.ToString()));

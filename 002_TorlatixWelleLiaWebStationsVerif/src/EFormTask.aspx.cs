@@ -6,7 +6,7 @@ using System.Web;
 using System.Web.UI;
 using System.Web.UI.HtmlControls;
 using System.Web.UI.WebControls;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

@@ -7,7 +7,7 @@ using System.Web.UI.HtmlControls;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Xml.Linq;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

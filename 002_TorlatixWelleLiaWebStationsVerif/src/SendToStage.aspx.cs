@@ -13,7 +13,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 	/// <summary>
 	/// Page for the 'Send to stage' dialog.
 	/// </summary>
-	public class SendToStage : Page
+	public class SendToStage : System.Web.UI.Page
 	{
 		/// <summary>
 		/// Gets or sets UI element that show the list of available stages for sent a task.

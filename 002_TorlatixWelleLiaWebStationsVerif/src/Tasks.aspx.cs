@@ -8,11 +8,11 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.IO;
 using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {
-	public partial class Tasks : Page
+	public partial class Tasks : System.Web.UI.Page
 	{
 		#region Private fields
 

@@ -7,7 +7,7 @@ using System.Text;
 using System.Web;
 using System.IO;
 using System.Configuration;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 using Microsoft.Win32;
 using System.Web.UI;
 #endregion

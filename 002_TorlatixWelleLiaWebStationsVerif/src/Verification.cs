@@ -16,14 +16,6 @@ using System.Web.Caching;
 using System.Web.Security;
 using System.Web.UI;
 using System.Web.UI.WebControls;
-using Torlatix.CaptureSvrApi;
-using Torlatix.CaptureSvrApi.RuleManager;
-using Torlatix.CaptureSvrApi.StorageSupport.BaseObjects;
-using Torlatix.CaptureSvrApi.StorageSupport.Capture;
-using Torlatix.CaptureSvrApi.StorageSupport.Capture.Processing;
-using Torlatix.CaptureSvrApi.StorageSupport.Users;
-using Torlatix.CaptureSvrApi.TextProcessingUtils;
-using Torlatix.WelleLia.ScriptSupport;
 using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification

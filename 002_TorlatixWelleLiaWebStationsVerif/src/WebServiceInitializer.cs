@@ -6,7 +6,7 @@ using System.Security.Cryptography.X509Certificates;
 using System.Security.Principal;
 using System.Web;
 using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
-using Torlatix.WelleLia.WebStations.Verification.Resources;
+using Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

@@ -9,9 +9,6 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.6.1038.0")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Web.Services.WebServiceBindingAttribute(Name="WelleLiaWebServiceSoap", Namespace="urn:http://www.torlatix.com/WelleLia")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(Project[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(ProcessingStage[]))]
