@@ -10,6 +10,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning {
 		public enum BatchStage {
 			Rescan = -1,
 			Pending = 0,
+			Ready = Pending, // a local batch not sent yet: it can be opened again
 			Opened = 1,
 			Waiting = 2,
 			Uploading = 3,
