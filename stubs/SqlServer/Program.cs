@@ -31,20 +31,39 @@ namespace SqlServerStandIn
                     default: Console.Error.WriteLine("unknown option " + args[i]); return 2;
                 }
             }
-            if (dbPath == null) dbPath = Environment.GetEnvironmentVariable("STORE_DB") ?? Path.Combine(home, "store.db");
-            schemas.Add(Path.Combine(home, "schema.sql"));
-            foreach (string schema in schemas) Store.ApplySchema(dbPath, schema);
+            if (dbPath == null) dbPath = Environment.GetEnvironmentVariable("WELLELIA_STORE") ?? Path.Combine(home, "store.db");
+            var listener = Start(port, dbPath, schemas);
+            Console.WriteLine("SQL Server stand-in on 127.0.0.1:{0}, store {1}", ((IPEndPoint)listener.LocalEndpoint).Port, dbPath);
+            Thread.Sleep(Timeout.Infinite);
+            return 0;
+        }
+
+        /// <summary>
+        /// Applies the schema files (the given ones, then schema.sql), loads procedures.sql and serves
+        /// connections on a background thread. Port 0 takes a free port (see the listener's LocalEndpoint).
+        /// </summary>
+        public static TcpListener Start(int port, string dbPath, IEnumerable<string> schemas)
+        {
+            string home = Path.GetDirectoryName(new Uri(typeof(Program).Assembly.CodeBase).LocalPath);
+            var all = new List<string>(schemas);
+            all.Add(Path.Combine(home, "schema.sql"));
+            foreach (string schema in all) Store.ApplySchema(dbPath, schema);
             var procedures = Procedure.Load(Path.Combine(home, "procedures.sql"));
 
             var listener = new TcpListener(IPAddress.Loopback, port);
             listener.Start();
-            Console.WriteLine("SQL Server stand-in on 127.0.0.1:{0}, store {1}, {2} procedures", port, dbPath, procedures.Count);
-            while (true)
+            var accept = new Thread(() =>
             {
-                TcpClient client = listener.AcceptTcpClient();
-                var thread = new Thread(() => Serve(client, dbPath, procedures)) { IsBackground = true };
-                thread.Start();
-            }
+                while (true)
+                {
+                    TcpClient client;
+                    try { client = listener.AcceptTcpClient(); }
+                    catch (Exception) { return; }
+                    new Thread(() => Serve(client, dbPath, procedures)) { IsBackground = true }.Start();
+                }
+            }) { IsBackground = true };
+            accept.Start();
+            return listener;
         }
 
         static void Serve(TcpClient client, string dbPath, Dictionary<string, Procedure> procedures)

@@ -90,7 +90,6 @@ namespace SqlServerStandIn
             {
                 c.Open();
                 using (var cmd = new SqliteCommand("PRAGMA busy_timeout=10000", c)) cmd.ExecuteNonQuery();
-                using (var cmd = new SqliteCommand("PRAGMA journal_mode=WAL", c)) cmd.ExecuteNonQuery();
                 if (text.Trim().Length > 0)
                     using (var cmd = new SqliteCommand(text, c)) cmd.ExecuteNonQuery();
             }

@@ -1,0 +1,247 @@
+// The console's database jobs run through 013's SqlDBManager and Mono's SqlClient against the TDS stand-in.
+using System;
+using System.Data;
+using System.Data.SqlClient;
+using System.Linq;
+using Mono.Data.Sqlite;
+using Xunit;
+
+namespace SqlServer.Tests
+{
+    public sealed class SqlDBManagerTests : IDisposable
+    {
+        readonly StandInServer server = new StandInServer();
+        string Conn { get { return server.ConnectionString; } }
+
+        public void Dispose() { server.Dispose(); }
+
+        static int[] Ids(DataTable t) { return t.Rows.Cast<DataRow>().Select(r => SqlDBManager.ColumnToInt(r["Id"])).ToArray(); }
+
+        [Fact]
+        public void AddedUserIsFound()
+        {
+            Assert.Equal(-1, SqlDBManager.GetUser("jdoe", Conn));
+            int id = SqlDBManager.AddUser(Conn, "jdoe", "John Doe", "jdoe@example.com");
+
+            Assert.Equal(id, SqlDBManager.GetUser("jdoe", Conn));
+            Assert.Equal("jdoe", SqlDBManager.GetUserName(id, Conn));
+            Assert.Equal("John Doe", SqlDBManager.GetFullUserName(id, Conn));
+            Assert.False(SqlDBManager.IsSystemAdministrator(id, Conn));
+            DataRow row = SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>().Single();
+            Assert.Equal("jdoe@example.com", row["Email"]);
+        }
+
+        [Fact]
+        public void EnsureUserExistsAddsOnlyOnce()
+        {
+            SqlDBManager.EnsureUserExists("operator", Conn);
+            SqlDBManager.EnsureUserExists("operator", Conn);
+            Assert.Single(SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>());
+        }
+
+        [Fact]
+        public void UserJoinsGroup()
+        {
+            int user = SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            int group = SqlDBManager.AddGroup(Conn, "Verifiers", "Verification team");
+            SqlDBManager.AddPrincipalToGroup(Conn, group, user);
+
+            Assert.Equal(group, SqlDBManager.GetGroup(Conn, "Verifiers", -1));
+            Assert.Equal("Verifiers", SqlDBManager.GetGroupName(group, Conn));
+            Assert.Equal(new[] { user }, Ids(SqlDBManager.GetUsersInGroup(Conn, group)));
+            Assert.Equal(new[] { group }, Ids(SqlDBManager.GetGroupsForUser(Conn, -1, user)));
+            Assert.Equal(new[] { group }, Ids(SqlDBManager.GetGroups(Conn)));
+
+            SqlDBManager.DeletePrincipalFromGroup(Conn, group, user);
+            Assert.Empty(Ids(SqlDBManager.GetGroupsForUser(Conn, -1, user)));
+        }
+
+        [Fact]
+        public void NestedGroupsAreChildGroups()
+        {
+            int outer = SqlDBManager.AddGroup(Conn, "All", "");
+            int inner = SqlDBManager.AddGroup(Conn, "Scanning", "");
+            SqlDBManager.AddPrincipalToGroup(Conn, outer, inner);
+            Assert.Equal(new[] { outer, inner }, Ids(SqlDBManager.GetAllChildGroups(Conn, outer)).OrderBy(i => i));
+            Assert.Equal(new[] { inner }, Ids(SqlDBManager.GetChildGroups(Conn, outer)));
+        }
+
+        [Fact]
+        public void GrantedRoleIsChecked()
+        {
+            int user = SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            Assert.False(SqlDBManager.HasMonitoringPermission(Conn, user));
+
+            SqlDBManager.AddUserPermission(Conn, -1, user, (int)SqlDBManager.RoleType.MonitoringOperator, -1);
+            Assert.True(SqlDBManager.HasMonitoringPermission(Conn, user));
+            Assert.False(SqlDBManager.HasAdminPermission(Conn, user));
+
+            SqlDBManager.UpdateUserPermission(false, Conn, -1, user, (int)SqlDBManager.RoleType.MonitoringOperator, -1);
+            Assert.False(SqlDBManager.HasMonitoringPermission(Conn, user));
+        }
+
+        [Fact]
+        public void RoleOfAGroupReachesItsMembersAtAnyLevel()
+        {
+            int user = SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            int outer = SqlDBManager.AddGroup(Conn, "Admins", "");
+            int inner = SqlDBManager.AddGroup(Conn, "Night shift", "");
+            SqlDBManager.AddPrincipalToGroup(Conn, outer, inner);
+            SqlDBManager.AddPrincipalToGroup(Conn, inner, user);
+            SqlDBManager.AddGroupPermission(Conn, -1, outer, (int)SqlDBManager.RoleType.Administrator, -1);
+
+            Assert.True(SqlDBManager.HasAdminPermission(Conn, user));
+            Assert.True(SqlDBManager.HasGroupPermission(Conn, -1, outer, (int)SqlDBManager.RoleType.Administrator, -1));
+            Assert.False(SqlDBManager.HasPrincipalOwnPermission(Conn, -1, user, (int)SqlDBManager.RoleType.Administrator, -1));
+        }
+
+        [Fact]
+        public void SystemAdministratorKeepsAdministratorRole()
+        {
+            SqlDBManager.AddAdminUser("admin", Conn);
+            int admin = SqlDBManager.GetUser("admin", Conn);
+            SqlDBManager.DeleteUserPermission(Conn, -1, admin, (int)SqlDBManager.RoleType.Administrator, -1);
+            Assert.True(SqlDBManager.IsSystemAdministrator(admin, Conn));
+            Assert.True(SqlDBManager.HasAdminPermission(Conn, admin));
+        }
+
+        [Fact]
+        public void WrittenEventIsReadWithItsCount()
+        {
+            SqlDBManager.AddUser(Conn, "jdoe", "John Doe");      // writes event 17 (UserAdded)
+            SqlDBManager.AddGroup(Conn, "Verifiers", "");        // writes event 22 (GroupAdded)
+
+            int count = SqlDBManager.GetEventsCount(Conn, "1", null, null, null, null, null, null, null, "2");
+            DataTable events = SqlDBManager.GetSortedEvents(Conn, "1", null, null, null, null, null, null, null, "2", 0, 10, null);
+
+            Assert.Equal(2, count);
+            Assert.Equal(new[] { 22, 17 }, events.Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["EventType"])));
+            Assert.Equal(new[] { "Verifiers", "jdoe" }, events.Rows.Cast<DataRow>().Select(r => (string)r["Comment"]));
+            Assert.IsType<DateTime>(events.Rows[0]["Date"]);
+        }
+
+        [Fact]
+        public void EventsOfTheConsoleHaveNoProject()
+        {
+            SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            Assert.Equal(0, SqlDBManager.GetEventsCount(Conn, "1", null, null, null, null, null, null, null, "0"));
+            Assert.Equal(1, SqlDBManager.GetEventsCount(Conn, "1", 17, null, null, null, null, null, null, "1"));
+            Assert.Equal(0, SqlDBManager.GetEventsCount(Conn, "1", 18, null, null, null, null, null, null, "1"));
+            Assert.Equal(0, SqlDBManager.GetEventsCount(Conn, "1", null, null, null, DateTime.Now.AddDays(1), null, null, null, "2"));
+        }
+
+        /// <summary>A batch as the application-server stand-in writes it: project, batch type, stage, documents.</summary>
+        void MakeBatch(int id, string name, int stageId, int pages)
+        {
+            using (var c = new SqliteConnection("Data Source=" + server.StorePath + ";Version=3"))
+            {
+                c.Open();
+                var cmd = c.CreateCommand();
+                cmd.CommandText =
+                    "INSERT OR IGNORE INTO Projects (Id, Name) VALUES (1, 'Invoices');" +
+                    "INSERT OR IGNORE INTO BatchTypes (Id, ProjectId, Name) VALUES (5, 1, 'Supplier invoices');" +
+                    "INSERT OR IGNORE INTO ProcessingStages (Id, ProjectId, Name, Type) VALUES (11, 1, 'Scan', 100), (14, 1, 'Verify', 400);" +
+                    "INSERT INTO Batches (Id, ProjectId, BatchTypeId, Name, CreationDate, Priority, StageId) VALUES (@id, 1, 5, @name, '2026-12-14 10:00:00', 2, @stage);" +
+                    "INSERT INTO Documents (BatchId, PageCount) VALUES (@id, @pages), (@id, 1);";
+                cmd.Parameters.AddWithValue("@id", id);
+                cmd.Parameters.AddWithValue("@name", name);
+                cmd.Parameters.AddWithValue("@stage", stageId);
+                cmd.Parameters.AddWithValue("@pages", pages);
+                cmd.ExecuteNonQuery();
+            }
+        }
+
+        [Fact]
+        public void MadeBatchIsListedWithItsStage()
+        {
+            MakeBatch(7, "Batch 7", 14, 3);
+
+            DataTable batches = SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, null, null, null, null, 0, 10, null);
+            Assert.Equal(1, SqlDBManager.GetBatchesCount(Conn, "1", null, null, null, null, null, null, null));
+            DataRow row = batches.Rows.Cast<DataRow>().Single();
+            Assert.Equal(7, row["BatchId"]);
+            Assert.Equal("Verify", row["StageName"]);
+            Assert.Equal(400, row["StageType"]);
+            Assert.Equal("Supplier invoices", row["BatchTypeName"]);
+            Assert.Equal(2, row["DocCount"]);
+            Assert.Equal(4, row["PageCount"]);
+            Assert.Equal(new DateTime(2026, 12, 14, 10, 0, 0), row["CreationDate"]);
+        }
+
+        [Fact]
+        public void BatchesAreFilteredSortedAndPaged()
+        {
+            MakeBatch(1, "A", 11, 1);
+            MakeBatch(2, "B", 14, 1);
+            MakeBatch(3, "C", 14, 1);
+
+            Assert.Equal(2, SqlDBManager.GetBatchesCount(Conn, "1", null, null, 400, null, null, null, null));
+            DataTable page = SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, null, null, null, null, 1, 2, "vBatches.Id desc");
+            Assert.Equal(new[] { 2, 1 }, Ids(page));
+            DataTable since = SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, "2026-12-14 09:00:00", "2026-12-14 11:00:00", "B", null, 0, 10, null);
+            Assert.Equal(new[] { 2 }, Ids(since));
+        }
+
+        [Fact]
+        public void SortExpressionIsOnlyAColumn()
+        {
+            MakeBatch(1, "A", 11, 1);
+            var ex = Assert.Throws<SqlException>(() =>
+                SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, null, null, null, null, 0, 10, "Id; DROP TABLE Batches"));
+            Assert.Equal(1038, ex.Number);
+            Assert.Equal(1, SqlDBManager.GetBatchesCount(Conn, "1", null, null, null, null, null, null, null));
+        }
+
+        [Fact]
+        public void FailingProcedureReportsItsError()
+        {
+            SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            var duplicate = Assert.Throws<SqlException>(() => SqlDBManager.AddUser(Conn, "JDOE", "Again"));
+            Assert.Equal(2627, duplicate.Number);
+            Assert.Contains("UNIQUE", duplicate.Message, StringComparison.OrdinalIgnoreCase);
+
+            var missing = Assert.Throws<SqlException>(() => SqlDBManager.AddPrincipalToGroup(Conn, 999, 1));
+            Assert.Equal("The group 999 does not exist.", missing.Errors[0].Message);
+            Assert.Single(SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>());
+        }
+
+        [Fact]
+        public void UnreachableDatabaseIsReportedByTheConsole()
+        {
+            var ex = Assert.Throws<ApplicationException>(() => SqlDBManager.CheckDBConnection("Data Source=127.0.0.1,1;Connect Timeout=2;User Id=sa;Password=sa;"));
+            Assert.IsType<SqlException>(ex.InnerException);
+            SqlDBManager.CheckDBConnection(Conn);
+        }
+
+        [Fact]
+        public void SettingIsOverwritten()
+        {
+            Assert.Equal("", SqlDBManager.GetUserSetting(Conn, 3, "Culture"));
+            SqlDBManager.SaveUserSetting(Conn, 3, "Culture", "de-DE");
+            SqlDBManager.SaveUserSetting(Conn, 3, "Culture", "en-US");
+            Assert.Equal("en-US", SqlDBManager.GetUserSetting(Conn, 3, "Culture"));
+            Assert.Equal("", SqlDBManager.GetUserSetting(Conn, -1, "Culture"));
+        }
+
+        [Fact]
+        public void PasswordChangesOnlyWithTheOldOne()
+        {
+            SqlDBManager.AddUserWithPassword(Conn, "jdoe", "old", "jdoe@example.com");
+            Assert.Equal(1, SqlDBManager.ChangeUserPassword(Conn, "jdoe", "wrong", "new"));
+            Assert.Equal(0, SqlDBManager.ChangeUserPassword(Conn, "jdoe", "old", "new"));
+            Assert.Equal("new", SqlDBManager.GetUserPasswordHash(Conn, "jdoe").Rows[0]["PasswordHash"]);
+        }
+
+        [Fact]
+        public void FilterNameIsFoundPerUserAndType()
+        {
+            int id = SqlDBManager.AddFilter(Conn, 1, 3, SqlDBManager.FilterType.Batch, "Urgent");
+            SqlDBManager.SetFilterSetting(Conn, id, SqlDBManager.FilterSettingType.Priority, "2");
+            Assert.Equal(id, SqlDBManager.GetFilter(Conn, 1, 3, SqlDBManager.FilterType.Batch, "Urgent"));
+            Assert.Equal(-1, SqlDBManager.GetFilter(Conn, 1, 4, SqlDBManager.FilterType.Batch, "Urgent"));
+            Assert.Equal("2", SqlDBManager.GetFilterSetting(Conn, id, SqlDBManager.FilterSettingType.Priority));
+            SqlDBManager.SetFilterSetting(Conn, id, SqlDBManager.FilterSettingType.Priority, "");
+            Assert.Equal("", SqlDBManager.GetFilterSetting(Conn, id, SqlDBManager.FilterSettingType.Priority));
+        }
+    }
+}
