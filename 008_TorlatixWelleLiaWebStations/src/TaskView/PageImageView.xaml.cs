@@ -9,8 +9,6 @@ using System.Windows.Input;
 using Torlatix.WelleLia.WebStations.Verification;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
-using Torlatix.WelleLia.WebStations.Verification.Utils;
-using Torlatix.WelleLia.WebStations.Verification.ViewModel;
 using Timer = System.Windows.Threading.DispatcherTimer;
 
 namespace Torlatix.WelleLia.WebStations.TaskView {

@@ -4,13 +4,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
     using System.Windows;
     using System.Windows.Browser;
     using Extensions;
-    using Features.FormProcessing.VerificationUserInterface;
     using Microsoft.Win32;
-    using DocPageId = Features.FormProcessing.VerificationUserInterface.DocumentPageId;
-    using FieldId = Features.FormProcessing.VerificationUserInterface.DocumentFieldId;
-    using TableRowId = Features.FormProcessing.VerificationUserInterface.DocumentTableRowFieldId;
-    using TableCellId = Features.FormProcessing.VerificationUserInterface.DocumentTableCellFieldId;
-    using PictureFieldId = Features.FormProcessing.VerificationUserInterface.DocumentPictureFieldId;
     using Resources;
 
     /// <summary>

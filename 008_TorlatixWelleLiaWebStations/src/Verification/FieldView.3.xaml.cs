@@ -16,10 +16,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
     using DbCache;
     using Extensions;
     using GroupDesc = System.Tuple<DocumentField, System.Type[], string[]>;
-    using FieldDesc = System.Tuple<string, Features.DocumentProcessing.ServerFieldDataSource>;
-    using GroupFields = System.Collections.Generic.List<System.Tuple<string, Features.DocumentProcessing.ServerFieldDataSource>>;
     using Resources;
-    using Features.FormProcessing.VerificationUserInterface;
 
     public partial class FieldView : UserControl
     {

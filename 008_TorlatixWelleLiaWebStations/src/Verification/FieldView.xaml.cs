@@ -6,9 +6,7 @@ using System.Windows.Ink;
 using System.Windows.Input;
 using System.Windows.Media;
 using System.Windows.Media.Animation;
-using Torlatix.WelleLia.WebStations.Verification.Services;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
-using Torlatix.WelleLia.WebStations.Verification.Sources;
 using Torlatix.WelleLia.WebStations.Verification.DbCache;
 using System.Collections.Generic;
 using System.ServiceModel;
@@ -24,17 +22,6 @@ namespace Torlatix.WelleLia.WebStations.Verification
 {
     public partial class FieldView : UserControl
     {
-        public class GroupWithRuleName
-        {
-            public GroupWithRuleName(DocumentField group, string ruleName)
-            {
-                this.group = group;
-                this.ruleName = ruleName;
-            }
-
-            public DocumentField group;
-            public string ruleName;
-        }
         /// <summary>
         /// Pixels kept between the focused control and the viewport edge when scrolling.
         /// </summary>

@@ -3,7 +3,6 @@ using System.IO;
 using System.Net;
 using System.Text;
 using System.Xml.Linq;
-using Torlatix.WelleLia.Core;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
 

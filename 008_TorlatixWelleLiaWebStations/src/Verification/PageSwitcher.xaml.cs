@@ -6,8 +6,6 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
-using Torlatix.WelleLia.WebStations.Verification.Resources.Localization;
-using Torlatix.WelleLia.WebStations.Verification.Uc;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

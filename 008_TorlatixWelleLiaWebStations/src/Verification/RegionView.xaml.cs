@@ -4,13 +4,10 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
-using System.Windows.Controls.Ria;
 using System.Windows.Input;
 using System.Windows.Media;
 using System.Windows.Media.Animation;
-using Ria.Common;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
-using System.Windows.Controls.Input;
 using System.Windows.Browser;
 using System.Windows.Threading;
 

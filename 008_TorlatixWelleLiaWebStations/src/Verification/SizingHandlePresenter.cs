@@ -6,7 +6,6 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using System.Windows.Media.Imaging;
 using System.Windows.Threading;
-using Torlatix.WelleLia.WebServices;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
 
 namespace Torlatix.WelleLia.WebStations.Verification {

@@ -6,7 +6,6 @@ using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
 using System.Windows.Media;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
-using Torlatix.WelleLia.WebStations.Verification.ServiceReference;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

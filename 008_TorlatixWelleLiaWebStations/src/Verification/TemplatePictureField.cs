@@ -2,7 +2,6 @@ using System.Windows.Controls;
 using System.Windows.Ink;
 using System.Windows.Media.Animation;
 using Torlatix.WelleLia.WebStations.TaskView;
-using Torlatix.WelleLia.WebStations.GenericControls;
 using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
 using System.Windows;
 using Torlatix.WelleLia.WebStations.Verification.Resources;

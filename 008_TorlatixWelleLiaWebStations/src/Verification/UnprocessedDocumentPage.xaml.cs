@@ -11,7 +11,6 @@ using System.Xml.Linq;
 using System.Linq;
 using Torlatix.WelleLia.WebStations.TaskView;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
-using Torlatix.WelleLia.WebStations.GenericControls;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

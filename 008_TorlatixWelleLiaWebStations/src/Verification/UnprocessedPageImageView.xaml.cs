@@ -7,9 +7,6 @@ using System.Windows.Input;
 using System.Windows.Threading;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
-using Torlatix.WelleLia.WebStations.Verification.Resources.Localization;
-using Torlatix.WelleLia.WebStations.Verification.Services.Licensing;
-using Torlatix.WelleLia.WebStations.Verification.Uc;
 using System.Windows.Browser;
 
 namespace Torlatix.WelleLia.WebStations.Verification

@@ -3,7 +3,7 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Ink;
 using System.Windows.Media.Animation;
-using Torlatix.WelleLia.WebStations.Verification.ApplicationServer;
+using Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi;
 using Torlatix.WelleLia.WebStations.Verification;
 
 namespace Torlatix.WelleLia.WebStations.TaskView

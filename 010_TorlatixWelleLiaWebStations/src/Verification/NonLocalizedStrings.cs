@@ -1,4 +1,4 @@
-namespace Torlatix.WelleLia.WebStations.Verification {
+namespace Torlatix.WelleLia.WebStations.Verification.Resources {
     /// <summary>
     ///   A strongly-typed resource class, for looking up localized strings, etc.
     /// </summary>
