@@ -20,7 +20,7 @@ Public Class batchpropertiespage_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/BatchPropertiesPage.aspx"
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             Dim dependencies(0) As String
             dependencies(0) = "~/BatchPropertiesPage.aspx"
             __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -70,7 +70,7 @@ Public Class batchpropertiespage_aspx
     Private Function __BuildControl__control5() As PlaceHolder
         Dim styleHolder As New PlaceHolder()
         Dim parser As IParserAccessor = styleHolder
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(13005, 1937, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return styleHolder
     End Function
 

@@ -27,7 +27,7 @@ Public Sub New()
 	' These shared fields are filled once and then reused by every later instance. The string
 	' resource and the dependency list are read only on the first construction.
 	If Not changepriority_aspx.__initialized Then
-		changepriority_aspx.__stringResource = Me.ReadStringResource()
+		changepriority_aspx.__stringResource = Nothing
 		Dim dependencies(0) As String
 		dependencies(0) = "~/ChangePriority.aspx"
 		' The page depends only on its own .aspx file, so editing that file causes a rebuild.
@@ -90,7 +90,7 @@ Private Function __BuildControl__control2() As System.Web.UI.HtmlControls.HtmlHe
 	__parser.AddParsedSubObject(__ctrl2)
 	' This writes a slice of the string resource loaded in the constructor. The two numbers locate
 	' that slice, so they must stay in step with that resource.
-	__parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1355, 482, True))
+	__parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
 
 	Return __ctrl
 

@@ -30,7 +30,7 @@ Namespace Global.ASP
             If Not __initialized Then
                 ' This is the block of static markup text that CreateResourceBasedLiteralControl
                 ' later slices by offset and length.
-                __stringResource = MyBase.ReadStringResource()
+                __stringResource = Nothing
                 Dim dependencies(0) As String
                 dependencies(0) = "~/DocumentPropertiesPage.aspx"
                 ' Tying the page type to its own markup file means an edit to
@@ -83,7 +83,7 @@ Namespace Global.ASP
             ' in the constructor. The third argument marks that text as ASCII-only. If the
             ' resource changes and these numbers stay the same, the head literal cuts its text in
             ' the wrong place.
-            parser.AddParsedSubObject(CreateResourceBasedLiteralControl(18924, 1934, True))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
             Return resourceHolder
         End Function
 

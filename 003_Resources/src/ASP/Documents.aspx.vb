@@ -23,7 +23,7 @@ Public Class documents_aspx
         ' AppDomain fills them, and every later request reuses them. The flag is set last, so once
         ' it reads True both fields have been assigned.
         If Not documents_aspx.__initialized Then
-            documents_aspx.__stringResource = MyBase.ReadStringResource()
+            documents_aspx.__stringResource = Nothing
             Dim dependencies(0) As String
             dependencies(0) = "~/Documents.aspx"
             documents_aspx.__fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)

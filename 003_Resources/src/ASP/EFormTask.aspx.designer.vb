@@ -22,7 +22,7 @@ Public Class eformtask_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/EFormTask.aspx"
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             Dim dependencies(0) As String
             dependencies(0) = "~/EFormTask.aspx"
             __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -80,7 +80,7 @@ Public Class eformtask_aspx
         parser.AddParsedSubObject(title)
         Dim iconLink As HtmlLink = Me.__BuildControl__control5()
         parser.AddParsedSubObject(iconLink)
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(1017, 338, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return ctrl
     End Function
 

@@ -25,7 +25,7 @@ Partial Public Class login_aspx
         ' Only the first instance reads the string resource and file dependencies. Every later
         ' request skips straight past this block.
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             Dim dependencies(0) As String
             dependencies(0) = "~/Login.aspx"
             ' Ties the page type to ~/Login.aspx, so a change to that file invalidates it.

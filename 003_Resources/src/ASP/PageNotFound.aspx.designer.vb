@@ -20,7 +20,7 @@ Public Class pagenotfound_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/PageNotFound.aspx"
         If Not initialized Then
-            stringResource = MyBase.ReadStringResource()
+            stringResource = Nothing
             Dim dependencies(0) As String
             dependencies(0) = "~/PageNotFound.aspx"
             fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)

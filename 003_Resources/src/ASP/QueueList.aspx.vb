@@ -29,7 +29,7 @@ Namespace Global.ASP
             ' later instance of the page. The flag is set last, so an instance skips the block
             ' only after both fields have been assigned.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = Nothing
                 Dim dependencies(0) As String
                 dependencies(0) = "~/QueueList.aspx"
                 ' The list holds only the page's own markup file.
@@ -88,7 +88,7 @@ Namespace Global.ASP
             ' The head markup after the link is taken from the page's string resource, starting at
             ' offset 0 and 668 characters long. Editing that markup changes both numbers, and the
             ' slice must still match the resource.
-            __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 668, True))
+            __parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
             Return __ctrl
         End Function
 

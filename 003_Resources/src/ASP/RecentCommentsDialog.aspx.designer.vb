@@ -23,7 +23,7 @@ Public Class recentcommentsdialog_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/RecentCommentsDialog.aspx"
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             Dim dependencies As String() = New String(0) {}
             dependencies(0) = "~/RecentCommentsDialog.aspx"
             __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -83,7 +83,7 @@ Public Class recentcommentsdialog_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & "<base target=""_self"" />" & vbCrLf & vbTab & vbTab))
         Dim iconLink As HtmlLink = Me.__BuildControl__control4()
         parser.AddParsedSubObject(iconLink)
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(7542, 413, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return pageHead
     End Function
 

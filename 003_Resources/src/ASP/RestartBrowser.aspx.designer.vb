@@ -20,7 +20,7 @@ Public Class restartbrowser_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/RestartBrowser.aspx"
         If Not initialized Then
-            stringResource = MyBase.ReadStringResource()
+            stringResource = Nothing
             Dim dependencies(0) As String
             dependencies(0) = "~/RestartBrowser.aspx"
             fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)

@@ -18,7 +18,7 @@ Namespace Global.ASP
         Public Sub New()
             MyBase.AppRelativeVirtualPath = "~/SaveAttachment.aspx"
             If Not __initialized Then
-                __stringResource = MyBase.ReadStringResource()
+                __stringResource = Nothing
                 Dim dependencies As String() = New String(0) {}
                 dependencies(0) = "~/SaveAttachment.aspx"
                 __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)

@@ -24,7 +24,7 @@ Namespace Global.ASP
             ' Only the first construction reads the string resource and builds the dependency
             ' list; later instances skip straight past.
             If Not __initialized Then
-                __stringResource = MyBase.ReadStringResource()
+                __stringResource = Nothing
                 Dim dependencies(0) As String
                 dependencies(0) = "~/SelectProjectAndRole.aspx"
                 __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)

@@ -23,7 +23,7 @@ Public Class sendtoexceptions_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/SendToExceptions.aspx"
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             Dim dependencies As String() = New String(0) {}
             dependencies(0) = "~/SendToExceptions.aspx"
             __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -78,7 +78,7 @@ Public Class sendtoexceptions_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & "<base target=""_self"" />" & vbCrLf & vbTab & vbTab))
         Dim iconLink As HtmlLink = Me.__BuildControl__control4()
         parser.AddParsedSubObject(iconLink)
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(9700, 1378, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return pageHead
     End Function
 

@@ -23,7 +23,7 @@ Partial Public Class sendtostage_aspx
         ' The shared fields are filled on the first construction in the AppDomain and then reused
         ' by every later instance of the page.
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             ' The page's own markup file is its only dependency, so a change to it drops the
             ' cached build.
             Dim dependencies(0) As String
@@ -60,7 +60,7 @@ Partial Public Class sendtostage_aspx
         parser.AddParsedSubObject(link)
         ' This block is copied from the string resource read in the constructor, at the given
         ' offset and length. It only works after the resource pointer has been set.
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(11078, 1294, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return head
     End Function
 

@@ -16,7 +16,7 @@ Public Class servererror_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/ServerError.aspx"
         If Not servererror_aspx.__initialized Then
-            servererror_aspx.__stringResource = MyBase.ReadStringResource()
+            servererror_aspx.__stringResource = Nothing
             Dim dependencies As String() = New String(0) {}
             dependencies(0) = "~/ServerError.aspx"
             servererror_aspx.__fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)

@@ -20,7 +20,7 @@ Public Class tasks_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/Tasks.aspx"
         If Not __initialized Then
-            __stringResource = MyBase.ReadStringResource()
+            __stringResource = Nothing
             Dim dependencies As String() = New String(0) {}
             dependencies(0) = "~/Tasks.aspx"
             __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -84,7 +84,7 @@ Public Class tasks_aspx
         parser.AddParsedSubObject(title)
         Dim link As HtmlLink = __BuildControl__control5()
         parser.AddParsedSubObject(link)
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(12372, 633, False))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return ctrl
     End Function
 

@@ -16,7 +16,7 @@ Public Class upgradesilverlight_aspx
     Public Sub New()
         MyBase.AppRelativeVirtualPath = "~/UpgradeSilverlight.aspx"
         If Not upgradesilverlight_aspx.__initialized Then
-            upgradesilverlight_aspx.__stringResource = MyBase.ReadStringResource()
+            upgradesilverlight_aspx.__stringResource = Nothing
             Dim dependencies As String() = New String(0) {}
             dependencies(0) = "~/UpgradeSilverlight.aspx"
             upgradesilverlight_aspx.__fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -217,7 +217,7 @@ Public Class upgradesilverlight_aspx
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "</td></tr>" & vbCrLf & vbTab & vbTab & vbTab & "<tr><td style=""padding-top: 20px;"">" & vbCrLf & vbTab & vbTab & vbTab & vbTab))
         Dim fullLabel As System.Web.UI.WebControls.Label = Me.__BuildControl__control16()
         parser.AddParsedSubObject(fullLabel)
-        parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(668, 349, True))
+        parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "</td></tr>" & vbCrLf & vbTab & vbTab & "</table>" & vbCrLf))
         Return htmlForm
     End Function
 

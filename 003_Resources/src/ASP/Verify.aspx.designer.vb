@@ -18,7 +18,7 @@ Namespace Global.ASP
         Public Sub New()
             MyBase.AppRelativeVirtualPath = "~/Verify.aspx"
             If Not __initialized Then
-                __stringResource = MyBase.ReadStringResource()
+                __stringResource = Nothing
                 Dim dependencies As String() = New String(0) {}
                 dependencies(0) = "~/Verify.aspx"
                 __fileDependencies = MyBase.GetWrappedFileDependencies(dependencies)
@@ -87,7 +87,7 @@ Namespace Global.ASP
             parser.AddParsedSubObject(iconLink)
             Dim styleLink As HtmlLink = __BuildControl__control6()
             parser.AddParsedSubObject(styleLink)
-            parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(5479, 1132, True))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
             Return head
         End Function
 
@@ -98,7 +98,7 @@ Namespace Global.ASP
             form.ID = "mainForm"
             CType(form, IAttributeAccessor).SetAttribute("style", "height:100%")
             Dim parser As IParserAccessor = form
-            parser.AddParsedSubObject(MyBase.CreateResourceBasedLiteralControl(6611, 931, True))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "<div id=""silverlightControlHost"" style=""height:100%"">" & vbCrLf & "<object id=""silverlightPlugin"" data=""data:application/x-silverlight-2,"" type=""application/x-silverlight-2"" width=""100%"" height=""100%"">" & "<param name=""source"" value=""SilverlightVerification.xap""/>" & "<param name=""onError"" value=""onSilverlightError""/>" & "<param name=""background"" value=""white""/>" & "<param name=""minRuntimeVersion"" value=""5.0.61118.0""/>" & "<param name=""autoUpgrade"" value=""true""/>" & "<a href=""UpgradeSilverlight.aspx"">Microsoft Silverlight</a></object>" & vbCrLf & "</div>" & vbCrLf))
             Return form
         End Function
 

@@ -28,7 +28,7 @@ Namespace Global.ASP
             ' reads.
             MyBase.AppRelativeVirtualPath = "~/SelectProjectAndTemplate.aspx"
             If Not __initialized Then
-                __stringResource = MyBase.ReadStringResource()
+                __stringResource = Nothing
                 Dim dependencies(0) As String
                 dependencies(0) = "~/SelectProjectAndTemplate.aspx"
                 ' Registers the markup file as a dependency, so the runtime discards this page
@@ -63,7 +63,7 @@ Namespace Global.ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control3() As HtmlMeta
             Dim meta As HtmlMeta = New HtmlMeta()
-            meta.SetAttribute("http-equiv", "X-UA-Compatible")
+            CType(meta, IAttributeAccessor).SetAttribute("http-equiv", "X-UA-Compatible")
             meta.Content = "IE=Edge"
             Return meta
         End Function
@@ -77,7 +77,7 @@ Namespace Global.ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControl__control5() As HtmlLink
             Dim link As HtmlLink = New HtmlLink()
-            link.SetAttribute("rel", "shortcut icon")
+            CType(link, IAttributeAccessor).SetAttribute("rel", "shortcut icon")
             link.Href = System.Convert.ToString(MyBase.GetGlobalResourceObject("NonLocalizedResources", "TabIconPath"), System.Globalization.CultureInfo.CurrentCulture)
             Return link
         End Function
@@ -300,7 +300,7 @@ Namespace Global.ASP
         Private Function __BuildControlmainForm() As HtmlForm
             Dim formControl As HtmlForm = New HtmlForm()
             mainForm = formControl
-            formControl.SetAttribute("class", "header_MainFormClass")
+            CType(formControl, IAttributeAccessor).SetAttribute("class", "header_MainFormClass")
             formControl.ID = "mainForm"
             Dim parser As IParserAccessor = formControl
             ' The order of the AddParsedSubObject calls is the order of the rendered markup. The
