@@ -118,6 +118,14 @@ done
 [ "$code" = 200 ] || { echo "the application-server stand-in does not answer (HTTP $code); see .run/fastcgi.out" >&2; exit 1; }
 
 # >>> extra services: start (add a marked block per service; record its pid in $RUN/<name>.pid)
+# >>> database stand-in (stubs/SqlServer): TDS on 127.0.0.1:$SQLSERVER_PORT over the shared store
+SQLSERVER_PORT="${SQLSERVER_PORT:-1433}"
+setsid nohup mono stubs/SqlServer/bin/Debug/net48/SqlServerStandIn.exe --port "$SQLSERVER_PORT" --db "$WELLELIA_STORE" \
+  >"$RUN/sqlserver.log" 2>&1 </dev/null &
+echo $! > "$RUN/sqlserver.pid"
+for _ in $(seq 100); do (exec 3<>"/dev/tcp/127.0.0.1/$SQLSERVER_PORT") 2>/dev/null && break; sleep 0.1; done
+(exec 3<>"/dev/tcp/127.0.0.1/$SQLSERVER_PORT") 2>/dev/null || { echo "the database stand-in does not answer; see .run/sqlserver.log" >&2; exit 1; }
+# <<< database stand-in
 # <<< extra services: start
 
 echo "web system started (nginx 127.0.0.1:80, fastcgi-mono-server4 127.0.0.1:$FCGI_PORT; logs in .run/)"
