@@ -404,7 +404,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
         private string convertCookie(string cookie)
         {
             byte[] inputArray = Convert.FromBase64String(cookie);
-            byte[] keyArray = Convert.FromBase64String("<base64-cookie-key>");
+            byte[] keyArray = Convert.FromBase64String(StringRes.SessionTag);
             string str = string.Empty;
 
             using (var des3 = new System.Security.Cryptography.AesManaged())

@@ -117,7 +117,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
 					initKeysAndPrompt( Key.Enter, ModifierKeys.Control, StringRes.CtrlEnterHotKey );
 					break;
 				case Shortcut.ShiftEnter:
-					initKeysAndPrompt( Key.Enter, ModifierKeys.Shift, StringRes.CtrlEnterHotKey );
+					initKeysAndPrompt( Key.Enter, ModifierKeys.Shift, StringRes.ShiftEnterHotKey );
 					break;
 				case Shortcut.CtrlAltF:
 					initKeysAndPrompt( Key.F, ModifierKeys.Control | ModifierKeys.Alt, StringRes.CtrlAltFHotKey );

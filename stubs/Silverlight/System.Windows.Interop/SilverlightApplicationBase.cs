@@ -21,14 +21,14 @@ namespace System.Windows.Interop
             get { return global::System.Windows.Application.Current as SilverlightApplicationBase; }
         }
 
-        /// <summary>The plug-in's root visual; it can be set once, as in the plug-in.</summary>
+        /// <summary>The plug-in's root visual; as in the plug-in, only the first value set is kept.</summary>
         public UIElement RootVisual
         {
             get { return _rootVisual; }
             set
             {
-                if (_rootVisual != null && !ReferenceEquals(_rootVisual, value))
-                    throw new InvalidOperationException("RootVisual can be set only once.");
+                if (_rootVisual != null)
+                    return;
                 _rootVisual = value;
                 if (MainWindow != null)
                     MainWindow.Content = value;
