@@ -61,8 +61,40 @@ namespace SqlServerStandIn
         public ProcedureException(int number, string message) : base(message) { Number = number; }
     }
 
+    /// <summary>ft2date(filetime): the application server's FILETIME as local 'yyyy-MM-dd HH:mm:ss' text.</summary>
+    [SqliteFunction(Name = "ft2date", Arguments = 1, FuncType = FunctionType.Scalar)]
+    public sealed class FileTimeToDate : SqliteFunction
+    {
+        public override object Invoke(object[] args)
+        {
+            if (args[0] == null || args[0] is DBNull) return DBNull.Value;
+            long ft = Convert.ToInt64(args[0], CultureInfo.InvariantCulture);
+            if (ft <= 0) return DBNull.Value;
+            return Store.FormatDate(DateTime.FromFileTimeUtc(ft).ToLocalTime());
+        }
+    }
+
+    /// <summary>date2ft(text): a local 'yyyy-MM-dd HH:mm:ss' date as the application server's FILETIME.</summary>
+    [SqliteFunction(Name = "date2ft", Arguments = 1, FuncType = FunctionType.Scalar)]
+    public sealed class DateToFileTime : SqliteFunction
+    {
+        public override object Invoke(object[] args)
+        {
+            if (args[0] == null || args[0] is DBNull) return DBNull.Value;
+            DateTime d = args[0] is DateTime ? (DateTime)args[0]
+                : DateTime.Parse(Convert.ToString(args[0], CultureInfo.InvariantCulture), CultureInfo.InvariantCulture);
+            return DateTime.SpecifyKind(d, DateTimeKind.Local).ToFileTimeUtc();
+        }
+    }
+
     public sealed class Store : IDisposable
     {
+        static Store()
+        {
+            SqliteFunction.RegisterFunction(typeof(FileTimeToDate));
+            SqliteFunction.RegisterFunction(typeof(DateToFileTime));
+        }
+
         readonly SqliteConnection db;
         readonly Dictionary<string, Procedure> procedures;
 

@@ -1,33 +1,38 @@
 -- Stand-in for SQL Server (stubs/SqlServer): the stored procedures that 013's SqlDBManager and its data sources
--- call, written as SQLite statements over the shared store (tables in schema.sql and stubs/AppServer).
+-- call, written as SQLite statements over the store shared with the application-server stand-in
+-- (its tables: stubs/AppServer/Store.sql; the console's own: schema.sql).
 -- Format: "-- PROCEDURE Name [OtherName...]" starts a procedure; its statements end with ";" at a line end.
 --   RETURN SELECT ...        ends the procedure with that value as its return status (@result)
 --   ERROR n SELECT ...       fails the call with error n and the selected text, when that text is not NULL
 --   /*SORT @p*/              the sort column passed in @p ("Table.Column asc|desc"), checked and quoted
--- Parameters the caller leaves out are NULL. Dates are compared as 'yyyy-MM-dd HH:mm:ss' text.
+--   AS "Name:type"           gives a computed column its type (int, bigint, bit, float, datetime, nvarchar)
+-- Parameters the caller leaves out are NULL; dates arrive as 'yyyy-MM-dd HH:mm:ss' text. The application
+-- server keeps times as FILETIME (ft2date/date2ft convert) and 0 for "none" in its id columns.
 
 -- ===== users =====
 
 -- PROCEDURE User_Find
-RETURN SELECT COALESCE((SELECT Id FROM Principals WHERE Name = @userName AND IsGroup = 0), -1);
+RETURN SELECT COALESCE((SELECT Id FROM Users WHERE Name = @userName), -1);
 
 -- PROCEDURE User_Add
-INSERT INTO Principals (Name, FullName, Email, IsGroup, IsSystemAdministrator, CreationDate)
-VALUES (@name, @fullName, @email, 0, COALESCE(@isAdmin, 0), datetime('now', 'localtime'));
-RETURN SELECT last_insert_rowid();
+INSERT INTO Users (Name, FullName, Email) VALUES (@name, COALESCE(@fullName, ''), COALESCE(@email, ''));
+INSERT INTO SystemAdministrators (UserId) SELECT Id FROM Users WHERE Name = @name AND @isAdmin = 1;
+RETURN SELECT Id FROM Users WHERE Name = @name;
 
 -- PROCEDURE User_AddWithPassword
-INSERT INTO Principals (Name, Email, PasswordHash, IsGroup, CreationDate)
-VALUES (@name, @email, @passwordHash, 0, datetime('now', 'localtime'));
-RETURN SELECT last_insert_rowid();
+INSERT INTO Users (Name, Email, PasswordHash) VALUES (@name, COALESCE(@email, ''), COALESCE(@passwordHash, ''));
+RETURN SELECT Id FROM Users WHERE Name = @name;
 
 -- PROCEDURE User_Update
-ERROR 50000 SELECT 'The user ' || @userId || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Principals WHERE Id = @userId AND IsGroup = 0);
-UPDATE Principals SET Name = @name, FullName = @fullName, Email = COALESCE(@email, Email) WHERE Id = @userId AND IsGroup = 0;
+ERROR 50000 SELECT 'The user ' || @userId || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Users WHERE Id = @userId);
+UPDATE Users SET Name = @name, FullName = COALESCE(@fullName, ''), Email = COALESCE(@email, Email) WHERE Id = @userId;
 
 -- PROCEDURE User_Delete
-DELETE FROM Principals WHERE Id = @userId AND IsGroup = 0;
+DELETE FROM GroupMembers WHERE PrincipalId = @userId;
+DELETE FROM Permissions WHERE PrincipalId = @userId;
+DELETE FROM Users WHERE Id = @userId;
 
+-- a user (or, with @onlyUsers = 0, any principal) or all users
 -- PROCEDURE User_Get
 SELECT Id, Name, FullName, Email, IsSystemAdministrator AS "IsSystemAdministrator:bit", IsGroup AS "IsGroup:bit"
 FROM Principals
@@ -41,15 +46,16 @@ WHERE IsGroup = 0 AND (@name IS NULL OR Name LIKE '%' || @name || '%' OR FullNam
 ORDER BY Name;
 
 -- PROCEDURE User_GetUserPasswordHash
-SELECT Id, Name, PasswordHash FROM Principals WHERE Name = @userName AND IsGroup = 0;
+SELECT Id, Name, PasswordHash FROM Users WHERE Name = @userName;
 
 -- PROCEDURE User_ResetPassword
-UPDATE Principals SET PasswordHash = @newPasswordHash WHERE Name = @userName AND IsGroup = 0;
+UPDATE Users SET PasswordHash = @newPasswordHash, NeedResetPassword = 1 WHERE Name = @userName;
 
+-- 0: changed, 1: the old password does not match
 -- PROCEDURE User_ChangePassword
-ERROR 50000 SELECT 'The user ' || @userName || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Principals WHERE Name = @userName AND IsGroup = 0);
-UPDATE Principals SET PasswordHash = @newPasswordHash
-WHERE Name = @userName AND IsGroup = 0 AND (PasswordHash IS NULL OR PasswordHash = @oldPasswordHash);
+ERROR 50000 SELECT 'The user ' || @userName || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Users WHERE Name = @userName);
+UPDATE Users SET PasswordHash = @newPasswordHash, NeedResetPassword = 0
+WHERE Name = @userName AND (PasswordHash = '' OR PasswordHash = @oldPasswordHash);
 RETURN SELECT CASE WHEN changes() > 0 THEN 0 ELSE 1 END;
 
 -- users holding a role, directly or through their groups
@@ -58,7 +64,7 @@ WITH RECURSIVE Member(UserId, GroupId) AS (
   SELECT PrincipalId, GroupId FROM GroupMembers
   UNION SELECT m.UserId, gm.GroupId FROM Member m JOIN GroupMembers gm ON gm.PrincipalId = m.GroupId)
 SELECT Id, Name, FullName, Email, IsSystemAdministrator AS "IsSystemAdministrator:bit" FROM Principals u
-WHERE u.IsGroup = 0 AND EXISTS (SELECT 1 FROM Permissions p WHERE p.RoleType = @roleType AND p.IsAllowed = 1
+WHERE u.IsGroup = 0 AND EXISTS (SELECT 1 FROM AllPermissions p WHERE p.RoleType = @roleType AND p.IsAllowed = 1
   AND (p.PrincipalId = u.Id OR p.PrincipalId IN (SELECT GroupId FROM Member WHERE UserId = u.Id)))
 ORDER BY Name;
 
@@ -68,7 +74,7 @@ WITH RECURSIVE Member(UserId, GroupId) AS (
   SELECT PrincipalId, GroupId FROM GroupMembers
   UNION SELECT m.UserId, gm.GroupId FROM Member m JOIN GroupMembers gm ON gm.PrincipalId = m.GroupId)
 SELECT Id, Name, FullName, Email FROM Principals u
-WHERE u.IsGroup = 0 AND EXISTS (SELECT 1 FROM Permissions p WHERE p.IsAllowed = 1
+WHERE u.IsGroup = 0 AND EXISTS (SELECT 1 FROM AllPermissions p WHERE p.IsAllowed = 1
   AND p.RoleType = CASE @stageType WHEN 100 THEN 1 WHEN 300 THEN 4 WHEN 400 THEN 2 WHEN 500 THEN 3
                                    WHEN 600 THEN 5 WHEN 1000 THEN 6 ELSE -1 END
   AND (@projectId IS NULL OR p.ProjectId IS NULL OR p.ProjectId = @projectId)
@@ -76,13 +82,15 @@ WHERE u.IsGroup = 0 AND EXISTS (SELECT 1 FROM Permissions p WHERE p.IsAllowed = 
   AND (p.PrincipalId = u.Id OR p.PrincipalId IN (SELECT GroupId FROM Member WHERE UserId = u.Id)))
 ORDER BY Name;
 
+-- members of a group (users and groups)
 -- PROCEDURE User_GetUsersInGroup
 SELECT p.Id, p.Name, p.FullName, p.Email, p.IsGroup AS "IsGroup:bit"
 FROM GroupMembers gm JOIN Principals p ON p.Id = gm.PrincipalId
 WHERE gm.GroupId = @groupId ORDER BY p.Name;
 
 -- PROCEDURE User_AddToGroup
-ERROR 50000 SELECT 'The group ' || @groupId || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Principals WHERE Id = @groupId AND IsGroup = 1);
+ERROR 50000 SELECT 'The group ' || @groupId || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Groups WHERE Id = @groupId);
+ERROR 50000 SELECT 'The principal ' || @userId || ' does not exist.' WHERE NOT EXISTS (SELECT 1 FROM Principals WHERE Id = @userId);
 INSERT OR IGNORE INTO GroupMembers (GroupId, PrincipalId) VALUES (@groupId, @userId);
 
 -- PROCEDURE User_DeleteFromGroup
@@ -93,7 +101,7 @@ DELETE FROM GroupMembers WHERE GroupId = @groupId AND PrincipalId = @userId;
 RETURN WITH RECURSIVE G(Id) AS (
   SELECT @userId
   UNION SELECT gm.GroupId FROM GroupMembers gm JOIN G ON gm.PrincipalId = G.Id)
-SELECT EXISTS (SELECT 1 FROM Permissions p WHERE p.PrincipalId IN (SELECT Id FROM G)
+SELECT EXISTS (SELECT 1 FROM AllPermissions p WHERE p.PrincipalId IN (SELECT Id FROM G)
   AND p.RoleType = @roleType AND p.IsAllowed = 1
   AND (@projectId IS NULL OR p.ProjectId IS NULL OR p.ProjectId = @projectId)
   AND (@batchTypeId IS NULL OR p.BatchTypeId IS NULL OR p.BatchTypeId = @batchTypeId));
@@ -101,131 +109,141 @@ SELECT EXISTS (SELECT 1 FROM Permissions p WHERE p.PrincipalId IN (SELECT Id FRO
 -- ===== groups =====
 
 -- PROCEDURE Group_Add
-INSERT INTO Principals (Name, FullName, IsGroup, CreationDate) VALUES (@name, @fullName, 1, datetime('now', 'localtime'));
+INSERT INTO Groups (Name, FullName) VALUES (@name, COALESCE(@fullName, ''));
 RETURN SELECT last_insert_rowid();
 
 -- PROCEDURE Group_Update
-UPDATE Principals SET Name = @name, FullName = COALESCE(@fullName, FullName) WHERE Id = @groupId AND IsGroup = 1;
+UPDATE Groups SET Name = @name, FullName = COALESCE(@fullName, FullName) WHERE Id = @groupId;
 
 -- PROCEDURE Group_Delete
-DELETE FROM Principals WHERE Id = @groupId AND IsGroup = 1;
+DELETE FROM GroupMembers WHERE PrincipalId = @groupId;
+DELETE FROM Permissions WHERE PrincipalId = @groupId;
+DELETE FROM Groups WHERE Id = @groupId;
 
 -- PROCEDURE Group_Find
-RETURN SELECT COALESCE((SELECT Id FROM Principals WHERE Name = @groupName AND IsGroup = 1), -1);
+RETURN SELECT COALESCE((SELECT Id FROM Groups WHERE Name = @groupName), -1);
 
 -- PROCEDURE Group_Get
-SELECT Id, Name, FullName FROM Principals WHERE Id = @groupId AND IsGroup = 1;
+SELECT Id, Name, FullName FROM Groups WHERE Id = @groupId;
 
 -- PROCEDURE Group_GetGroups
-SELECT Id, Name, FullName, Email FROM Principals
-WHERE IsGroup = 1 AND (@name IS NULL OR Name LIKE '%' || @name || '%' OR FullName LIKE '%' || @name || '%')
+SELECT Id, Name, FullName, '' AS Email FROM Groups
+WHERE @name IS NULL OR Name LIKE '%' || @name || '%' OR FullName LIKE '%' || @name || '%'
 ORDER BY Name;
 
+-- the groups a principal is a member of
 -- PROCEDURE Group_GetGroupsForUser Principal_GetPrincipalGroups
-SELECT g.Id, g.Name, g.FullName FROM GroupMembers gm JOIN Principals g ON g.Id = gm.GroupId
+SELECT g.Id, g.Name, g.FullName FROM GroupMembers gm JOIN Groups g ON g.Id = gm.GroupId
 WHERE gm.PrincipalId = COALESCE(@userId, @principalId) ORDER BY g.Name;
 
 -- groups inside a group (one level)
 -- PROCEDURE Group_GetChildGroups
-SELECT g.Id, g.Name, g.FullName FROM GroupMembers gm JOIN Principals g ON g.Id = gm.PrincipalId
-WHERE gm.GroupId = @principalId AND g.IsGroup = 1 ORDER BY g.Name;
+SELECT g.Id, g.Name, g.FullName FROM GroupMembers gm JOIN Groups g ON g.Id = gm.PrincipalId
+WHERE gm.GroupId = @principalId ORDER BY g.Name;
 
--- groups inside a group at any level, and the group itself
+-- the group and the groups inside it at any level
 -- PROCEDURE Group_GetAllChildGroups
 WITH RECURSIVE C(Id) AS (
   SELECT @principalId
   UNION SELECT gm.PrincipalId FROM GroupMembers gm JOIN C ON gm.GroupId = C.Id)
-SELECT g.Id, g.Name, g.FullName FROM Principals g WHERE g.IsGroup = 1 AND g.Id IN (SELECT Id FROM C);
+SELECT g.Id, g.Name, g.FullName FROM Groups g WHERE g.Id IN (SELECT Id FROM C);
 
 -- ===== permissions =====
 
+-- a user's role in one project goes to the application server's UserRoles (with the project's role of that
+-- type, made when missing); a role for every project to Permissions
 -- PROCEDURE UserPermission_Add
 INSERT INTO Permissions (PrincipalId, ProjectId, BatchTypeId, RoleType, IsAllowed)
-SELECT @userId, @projectId, @batchTypeId, @roleType, COALESCE(@isAllowed, 1)
-WHERE NOT EXISTS (SELECT 1 FROM Permissions WHERE PrincipalId = @userId AND RoleType = @roleType
-  AND ProjectId IS @projectId AND BatchTypeId IS @batchTypeId);
+SELECT @userId, NULL, @batchTypeId, @roleType, 1
+WHERE @projectId IS NULL AND NOT EXISTS (SELECT 1 FROM Permissions WHERE PrincipalId = @userId AND RoleType = @roleType
+  AND ProjectId IS NULL AND BatchTypeId IS @batchTypeId);
+INSERT INTO Roles (ProjectId, Type, Name)
+SELECT @projectId, @roleType, COALESCE((SELECT Name FROM RoleTypes WHERE Type = @roleType), 'Role ' || @roleType)
+WHERE @projectId IS NOT NULL AND NOT EXISTS (SELECT 1 FROM Roles WHERE ProjectId = @projectId AND Type = @roleType);
+INSERT OR IGNORE INTO UserRoles (UserId, RoleId, BatchTypeId)
+SELECT @userId, Id, COALESCE(@batchTypeId, 0) FROM Roles WHERE ProjectId = @projectId AND Type = @roleType;
 
 -- PROCEDURE GroupPermission_Add
 INSERT INTO Permissions (PrincipalId, ProjectId, BatchTypeId, RoleType, IsAllowed)
-SELECT @groupId, @projectId, @batchTypeId, @roleType, COALESCE(@isAllowed, 1)
+SELECT @groupId, @projectId, @batchTypeId, @roleType, 1
 WHERE NOT EXISTS (SELECT 1 FROM Permissions WHERE PrincipalId = @groupId AND RoleType = @roleType
   AND ProjectId IS @projectId AND BatchTypeId IS @batchTypeId);
 
 -- PROCEDURE UserPermission_Delete GroupPermission_Delete
 DELETE FROM Permissions WHERE PrincipalId = COALESCE(@userId, @groupId) AND RoleType = @roleType
   AND ProjectId IS @projectId AND BatchTypeId IS @batchTypeId;
+DELETE FROM UserRoles WHERE UserId = @userId AND BatchTypeId = COALESCE(@batchTypeId, 0)
+  AND RoleId IN (SELECT Id FROM Roles WHERE ProjectId = @projectId AND Type = @roleType);
 
--- a permission given to the principal itself
+-- a role given to the principal itself (not through a group)
 -- PROCEDURE UserPermission_Has GroupPermission_Has
-RETURN SELECT EXISTS (SELECT 1 FROM Permissions WHERE PrincipalId = COALESCE(@userId, @groupId)
-  AND RoleType = @roleType AND IsAllowed = COALESCE(@isAllowed, 1)
-  AND ProjectId IS @projectId AND BatchTypeId IS @batchTypeId);
+RETURN SELECT EXISTS (SELECT 1 FROM AllPermissions WHERE PrincipalId = COALESCE(@userId, @groupId)
+  AND RoleType = @roleType AND IsAllowed = 1 AND ProjectId IS @projectId AND BatchTypeId IS @batchTypeId);
 
 -- PROCEDURE UserPermission_DeleteRole GroupPermission_DeleteRole
-DELETE FROM Permissions WHERE PrincipalId = COALESCE(@userId, @groupId) AND RoleType = @roleType
-  AND (ProjectId IS @projectId OR ProjectId = @projectId);
+DELETE FROM Permissions WHERE PrincipalId = COALESCE(@userId, @groupId) AND RoleType = @roleType AND ProjectId IS @projectId;
+DELETE FROM UserRoles WHERE UserId = @userId AND RoleId IN (SELECT Id FROM Roles WHERE ProjectId = @projectId AND Type = @roleType);
 
 -- PROCEDURE UserPermission_GetBatchTypes GroupPermission_GetBatchTypes
-SELECT bt.Id, bt.Name, bt.Description FROM Permissions p JOIN BatchTypes bt ON bt.Id = p.BatchTypeId
-WHERE p.PrincipalId = COALESCE(@userId, @groupId) AND p.RoleType = @roleType AND p.ProjectId = @projectId
-  AND p.IsAllowed = COALESCE(@isAllowed, 1)
+SELECT bt.Id, bt.Name, bt.Description FROM AllPermissions p JOIN BatchTypes bt ON bt.Id = p.BatchTypeId
+WHERE p.PrincipalId = COALESCE(@userId, @groupId) AND p.RoleType = @roleType AND p.ProjectId = @projectId AND p.IsAllowed = 1
 ORDER BY bt.Name;
 
 -- ===== roles =====
 
+-- the role types (for every project: no ProjectId)
 -- PROCEDURE Role_Get Role_GetAll
-SELECT Id, Name, Type, NULL AS "ProjectId:int" FROM Roles ORDER BY Type;
+SELECT Type AS Id, Name, Type, NULL AS "ProjectId:int" FROM RoleTypes ORDER BY Type;
 
 -- roles of a principal: its own and those of its groups
 -- PROCEDURE Principal_GetAllRoles
 WITH RECURSIVE G(Id) AS (
   SELECT @principalId
   UNION SELECT gm.GroupId FROM GroupMembers gm JOIN G ON gm.PrincipalId = G.Id)
-SELECT DISTINCT r.Id, r.Name, r.Type, pr.Name AS PrincipalName,
+SELECT DISTINCT rt.Type AS Id, rt.Name, rt.Type, p.ProjectId AS "ProjectId:int", pr.Name AS ProjectName,
   CASE WHEN p.PrincipalId = @principalId THEN 0 ELSE 1 END AS "IsFromGroup:bit"
-FROM Permissions p JOIN Roles r ON r.Type = p.RoleType JOIN Principals pr ON pr.Id = p.PrincipalId
+FROM AllPermissions p JOIN RoleTypes rt ON rt.Type = p.RoleType LEFT JOIN Projects pr ON pr.Id = p.ProjectId
 WHERE p.PrincipalId IN (SELECT Id FROM G) AND p.IsAllowed = 1
-ORDER BY r.Type;
+ORDER BY rt.Type;
 
--- the principal's own row (allowed or not) and the rows it inherits from its groups, for a role:
--- without a project one row for all projects; with a project one row for the project (BatchTypeId 0)
--- and one per batch type of the project
+-- for a role: the principal's own row (allowed or not) and the rows it inherits from its groups (or from the
+-- groups listed in @groupIds); without a project one row for all projects, with a project one row for the
+-- project (BatchTypeId 0) and one per batch type of the project
 -- PROCEDURE Role_GetPrincipalAllPermission Role_GetPrincipalAllPermissionForGroups Role_GetPrincipalAllPermForGrp
 WITH RECURSIVE G(Id) AS (
-  SELECT Id FROM Principals WHERE @groupIds IS NULL AND Id IN (SELECT GroupId FROM GroupMembers WHERE PrincipalId = @principalId)
-  UNION SELECT Id FROM Principals WHERE @groupIds IS NOT NULL AND ',' || @groupIds || ',' LIKE '%,' || Id || ',%'
+  SELECT GroupId FROM GroupMembers WHERE @groupIds IS NULL AND PrincipalId = @principalId
+  UNION SELECT Id FROM Groups WHERE @groupIds IS NOT NULL AND ',' || @groupIds || ',' LIKE '%,' || Id || ',%'
   UNION SELECT gm.GroupId FROM GroupMembers gm JOIN G ON gm.PrincipalId = G.Id),
 Target(BatchTypeId, BatchTypeName, BatchTypeDescription) AS (
   SELECT 0, '', '' UNION ALL
   SELECT Id, Name, Description FROM BatchTypes WHERE @projectId IS NOT NULL AND ProjectId = @projectId)
 SELECT t.BatchTypeId AS "BatchTypeId:int", t.BatchTypeName, t.BatchTypeDescription, @projectId AS "ProjectId:int",
   @roleType AS "RoleType:int",
-  EXISTS (SELECT 1 FROM Permissions p WHERE p.PrincipalId = @principalId AND p.RoleType = @roleType AND p.IsAllowed = 1
+  EXISTS (SELECT 1 FROM AllPermissions p WHERE p.PrincipalId = @principalId AND p.RoleType = @roleType AND p.IsAllowed = 1
     AND p.ProjectId IS @projectId AND COALESCE(p.BatchTypeId, 0) = t.BatchTypeId) AS "IsAllowed:bit",
   0 AS "IsFromGroup:bit", NULL AS "GroupName:nvarchar"
 FROM Target t
 UNION ALL
 SELECT COALESCE(p.BatchTypeId, 0), COALESCE(bt.Name, ''), COALESCE(bt.Description, ''), p.ProjectId, p.RoleType, 1, 1, g.Name
-FROM Permissions p JOIN Principals g ON g.Id = p.PrincipalId LEFT JOIN BatchTypes bt ON bt.Id = p.BatchTypeId
+FROM Permissions p JOIN Groups g ON g.Id = p.PrincipalId LEFT JOIN BatchTypes bt ON bt.Id = p.BatchTypeId
 WHERE p.PrincipalId IN (SELECT Id FROM G) AND p.RoleType = @roleType AND p.IsAllowed = 1 AND p.ProjectId IS @projectId;
 
 -- ===== settings and filters =====
 
+-- the application server's settings, 0 standing for "any" user, project and batch type
 -- PROCEDURE Settings_GetValue
-SELECT Value FROM Settings WHERE Name = @name AND UserId IS @userId AND ProjectId IS @projectId
-  AND BatchTypeId IS @batchTypeId AND Workstation IS @workstation AND RoleId IS @roleId AND ProcessingStage IS @processingStage;
+SELECT Value FROM Settings WHERE Name = @name AND UserId = COALESCE(@userId, 0)
+  AND ProjectId = COALESCE(@projectId, 0) AND BatchTypeId = COALESCE(@batchTypeId, 0);
 
 -- PROCEDURE Settings_SetValue
-DELETE FROM Settings WHERE Name = @name AND UserId IS @userId AND ProjectId IS @projectId
-  AND BatchTypeId IS @batchTypeId AND Workstation IS @workstation AND RoleId IS @roleId AND ProcessingStage IS @processingStage;
-INSERT INTO Settings (UserId, ProjectId, BatchTypeId, Workstation, RoleId, ProcessingStage, Name, Value)
-VALUES (@userId, @projectId, @batchTypeId, @workstation, @roleId, @processingStage, @name, @value);
+INSERT OR REPLACE INTO Settings (UserId, ProjectId, BatchTypeId, Name, Value)
+VALUES (COALESCE(@userId, 0), COALESCE(@projectId, 0), COALESCE(@batchTypeId, 0), @name, @value);
 
 -- PROCEDURE Filter_GetFilters
 SELECT Id, Name FROM Filters WHERE ProjectId IS @projectId AND UserId = @userId AND Type = @type ORDER BY Name;
 
 -- PROCEDURE Filter_Add
-INSERT INTO Filters (ProjectId, UserId, Type, Name) VALUES (CASE WHEN @projectId = -1 THEN NULL ELSE @projectId END, @userId, @type, @name);
+INSERT INTO Filters (ProjectId, UserId, Type, Name) VALUES (NULLIF(@projectId, -1), @userId, @type, @name);
 RETURN SELECT last_insert_rowid();
 
 -- PROCEDURE Filter_Find
@@ -252,24 +270,31 @@ DELETE FROM FilterSettings WHERE FilterId = @filterId AND Type = @type;
 -- ===== catalog =====
 
 -- PROCEDURE Project_Get
-SELECT Id, Name, Description FROM Projects WHERE @projectId IS NULL OR Id = @projectId ORDER BY Name;
+SELECT Id, Name FROM Projects WHERE @projectId IS NULL OR Id = @projectId ORDER BY Name;
 
 -- PROCEDURE BatchType_Get ReportGetAllBatchTypes
 SELECT Id, Name, Description, Description AS BatchTypeDescription, ProjectId FROM BatchTypes
 WHERE (@projectId IS NULL OR @projectId = -1 OR ProjectId = @projectId) AND (@batchTypeId IS NULL OR Id = @batchTypeId)
 ORDER BY Name;
 
+-- batch types whose batches front-office operators (role 13) take in
 -- PROCEDURE BatchType_GetFOfficeBatchTypes
-SELECT Id, Name, Description FROM BatchTypes WHERE ProjectId = @projectId AND IsFrontOffice = 1 ORDER BY Name;
+SELECT Id, Name, Description FROM BatchTypes bt
+WHERE ProjectId = @projectId AND EXISTS (SELECT 1 FROM Stages s WHERE s.ProjectId = bt.ProjectId
+  AND s.BatchTypeId IN (0, bt.Id) AND ';' || s.QueueRoles || ';' LIKE '%;13;%')
+ORDER BY Name;
 
--- the stages of a project, else the default stage names
+-- the stages of a project (by the id that batches, documents and tasks name), else the default names
 -- PROCEDURE ProcessingStage_Get
-SELECT Id, Name, Type FROM ProcessingStages
-WHERE (@projectId IS NULL AND ProjectId IS NULL) OR (ProjectId = @projectId AND (@batchTypeId IS NULL OR BatchTypeId IS NULL OR BatchTypeId = @batchTypeId))
-ORDER BY Type, Id;
+SELECT Type AS Id, Name, Type FROM StageTypes WHERE @projectId IS NULL
+UNION ALL
+SELECT ExternalId, MIN(Name), Type FROM Stages
+WHERE ProjectId = @projectId AND (@batchTypeId IS NULL OR BatchTypeId IN (0, @batchTypeId))
+GROUP BY ExternalId, Type
+ORDER BY 3, 1;
 
 -- PROCEDURE ReportGetOperatorsProcessingStages ReportGetOperatorsStages
-SELECT DISTINCT Type AS Id, Name, Type FROM ProcessingStages WHERE ProjectId IS NULL AND Type IN (100, 300, 400, 500, 600, 1000) ORDER BY Type;
+SELECT Type AS Id, Name, Type FROM StageTypes WHERE Type IN (100, 300, 400, 500, 600, 1000) ORDER BY Type;
 
 -- PROCEDURE WorkstationType_Get
 SELECT Id, Name FROM WorkstationTypes ORDER BY Id;
@@ -277,128 +302,141 @@ SELECT Id, Name FROM WorkstationTypes ORDER BY Id;
 -- ===== event log =====
 
 -- PROCEDURE EventLog_WriteErrorEvent
-INSERT INTO EventLog (Date, EventType, UserId, Description, SessionId, Workstation, RoleId, TaskId, ProjectId, BatchId, DocumentId, Details)
-VALUES (COALESCE(@date, datetime('now', 'localtime')), @eventType, @userId, @description, @sessionId, @workstation, @roleId, @taskId,
-        @projectId, @batchId, @documentId, @details);
+INSERT INTO EventLog (Time, Type, UserId, SessionId, ProjectId, BatchId, TaskId, Message)
+VALUES (date2ft(COALESCE(@date, datetime('now', 'localtime'))), @eventType, COALESCE(@userId, 0), COALESCE(@sessionId, 0),
+        COALESCE(@projectId, 0), COALESCE(@batchId, 0), COALESCE(@taskId, 0), COALESCE(@description, ''));
+INSERT INTO EventLogDetails (EventId, Details, Workstation, RoleId, DocumentId)
+SELECT last_insert_rowid(), @details, @workstation, @roleId, @documentId
+WHERE COALESCE(@details, @workstation, @roleId, @documentId) IS NOT NULL;
 
+-- @projectAssociate: '0' events of the project, '1' events of no project, '2' both
 -- PROCEDURE EventLog_GetEventsSorted
-SELECT * FROM (
-  SELECT e.Id, e.Date AS Date, e.EventType AS EventType, e.EventType AS EventName,
-    e.Description AS Comment, e.Details, e.UserId AS UserId, u.Name AS UserName, e.Workstation,
-    e.RoleId AS RoleType, r.Name AS RoleName, e.BatchId AS BatchId, b.Name AS BatchName,
-    e.DocumentId AS DocumentId, e.TaskId AS TaskId, e.SessionId AS SessionId, e.ProjectId AS ProjectId,
-    sf.Name AS StageFromName, st.Name AS StageToName, sf.Type AS StageFrom, st.Type AS StageTo
-  FROM EventLog e LEFT JOIN Principals u ON u.Id = e.UserId LEFT JOIN Roles r ON r.Id = e.RoleId
-    LEFT JOIN Batches b ON b.Id = e.BatchId
-    LEFT JOIN ProcessingStages sf ON sf.Id = e.StageFrom LEFT JOIN ProcessingStages st ON st.Id = e.StageTo
+SELECT Id, Date AS "Date:datetime", EventType AS "EventType:int", EventType AS "EventName:nvarchar", Comment, Details,
+  UserId AS "UserId:int", UserName, Workstation, RoleType AS "RoleType:int", RoleName, BatchId AS "BatchId:int", BatchName,
+  DocumentId AS "DocumentId:int", TaskId AS "TaskId:int", SessionId AS "SessionId:int", ProjectId AS "ProjectId:int"
+FROM (
+  SELECT e.Id, ft2date(e.Time) AS Date, e.Type AS EventType, e.Message AS Comment, x.Details, e.UserId, u.Name AS UserName,
+    x.Workstation, x.RoleId AS RoleType, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS BatchId, b.Name AS BatchName,
+    x.DocumentId, NULLIF(e.TaskId, 0) AS TaskId, NULLIF(e.SessionId, 0) AS SessionId, NULLIF(e.ProjectId, 0) AS ProjectId
+  FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
+    LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
   WHERE ((COALESCE(@projectAssociate, '0') = '0' AND e.ProjectId = @projectId)
-      OR (@projectAssociate = '1' AND e.ProjectId IS NULL)
-      OR (@projectAssociate = '2' AND (e.ProjectId IS NULL OR e.ProjectId = @projectId)))
-    AND (@eventType IS NULL OR e.EventType = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
-    AND (@roleType IS NULL OR e.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Date >= @dateFrom)
-    AND (@dateTo IS NULL OR e.Date <= @dateTo) AND (@batchId IS NULL OR e.BatchId = @batchId)
-    AND (@documentId IS NULL OR e.DocumentId = @documentId))
+      OR (@projectAssociate = '1' AND e.ProjectId = 0)
+      OR (@projectAssociate = '2' AND (e.ProjectId = 0 OR e.ProjectId = @projectId)))
+    AND (@eventType IS NULL OR e.Type = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
+    AND (@roleType IS NULL OR x.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom))
+    AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo)) AND (@batchId IS NULL OR e.BatchId = @batchId)
+    AND (@documentId IS NULL OR x.DocumentId = @documentId))
 ORDER BY /*SORT @sortExpr*/, Id DESC
 LIMIT COALESCE(@rowCount, -1) OFFSET COALESCE(@startRowIndex, 1) - 1;
 
 -- PROCEDURE EventLog_GetEventsCount
-RETURN SELECT COUNT(*) FROM EventLog e
+RETURN SELECT COUNT(*) FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id
   WHERE ((COALESCE(@projectAssociate, '0') = '0' AND e.ProjectId = @projectId)
-      OR (@projectAssociate = '1' AND e.ProjectId IS NULL)
-      OR (@projectAssociate = '2' AND (e.ProjectId IS NULL OR e.ProjectId = @projectId)))
-    AND (@eventType IS NULL OR e.EventType = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
-    AND (@roleType IS NULL OR e.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Date >= @dateFrom)
-    AND (@dateTo IS NULL OR e.Date <= @dateTo) AND (@batchId IS NULL OR e.BatchId = @batchId)
-    AND (@documentId IS NULL OR e.DocumentId = @documentId);
+      OR (@projectAssociate = '1' AND e.ProjectId = 0)
+      OR (@projectAssociate = '2' AND (e.ProjectId = 0 OR e.ProjectId = @projectId)))
+    AND (@eventType IS NULL OR e.Type = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
+    AND (@roleType IS NULL OR x.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom))
+    AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo)) AND (@batchId IS NULL OR e.BatchId = @batchId)
+    AND (@documentId IS NULL OR x.DocumentId = @documentId);
 
+-- @eventType: one type or a comma-separated list
 -- PROCEDURE EventLog_GetEvents
-SELECT e.Id, e.Date AS "Date:datetime", e.EventType AS "EventType:int", e.Description AS Comment, e.Details,
-  u.Name AS UserName, e.Workstation, r.Name AS RoleName, e.BatchId AS "BatchId:int", b.Name AS BatchName
-FROM EventLog e LEFT JOIN Principals u ON u.Id = e.UserId LEFT JOIN Roles r ON r.Id = e.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
+SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Message AS Comment, x.Details,
+  u.Name AS UserName, x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName
+FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
+  LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
 WHERE ((COALESCE(@projectAssociate, '0') = '0' AND e.ProjectId = @projectId)
-    OR (@projectAssociate = '1' AND e.ProjectId IS NULL)
-    OR (@projectAssociate = '2' AND (e.ProjectId IS NULL OR e.ProjectId = @projectId)))
-  AND (@eventType IS NULL OR ',' || @eventType || ',' LIKE '%,' || e.EventType || ',%')
-  AND (@userId IS NULL OR e.UserId = @userId) AND (@roleType IS NULL OR e.RoleId = @roleType)
-  AND (@dateFrom IS NULL OR e.Date >= @dateFrom) AND (@dateTo IS NULL OR e.Date <= @dateTo)
+    OR (@projectAssociate = '1' AND e.ProjectId = 0)
+    OR (@projectAssociate = '2' AND (e.ProjectId = 0 OR e.ProjectId = @projectId)))
+  AND (@eventType IS NULL OR ',' || REPLACE(@eventType, ' ', '') || ',' LIKE '%,' || e.Type || ',%')
+  AND (@userId IS NULL OR e.UserId = @userId) AND (@roleType IS NULL OR x.RoleId = @roleType)
+  AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo))
   AND (@batchId IS NULL OR e.BatchId = @batchId)
-ORDER BY e.Date DESC, e.Id DESC;
+ORDER BY e.Time DESC, e.Id DESC;
 
--- errors (event type 10) of a project
+-- errors (event type 10)
 -- PROCEDURE EventLog_GetErrors EventLog_GetAllErrors
-SELECT e.Id, e.Date AS "Date:datetime", e.EventType AS "EventType:int", e.Description AS Comment, e.Description, e.Details,
-  u.Name AS UserName, e.Workstation, r.Name AS RoleName, e.BatchId AS "BatchId:int", b.Name AS BatchName,
-  e.DocumentId AS "DocumentId:int"
-FROM EventLog e LEFT JOIN Principals u ON u.Id = e.UserId LEFT JOIN Roles r ON r.Id = e.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
-WHERE e.EventType = 10
-  AND ((COALESCE(@projectAssociate, '2') = '0' AND e.ProjectId = @projectId)
-    OR (@projectAssociate = '1' AND e.ProjectId IS NULL)
-    OR (COALESCE(@projectAssociate, '2') = '2' AND (@projectId IS NULL OR e.ProjectId IS NULL OR e.ProjectId = @projectId)))
-  AND (@roleType IS NULL OR e.RoleId = @roleType)
-  AND (@dateFrom IS NULL OR e.Date >= @dateFrom) AND (@dateTo IS NULL OR e.Date <= @dateTo)
-  AND (@errorDescription IS NULL OR e.Description LIKE '%' || @errorDescription || '%')
-ORDER BY e.Date DESC, e.Id DESC;
+SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Message AS Comment, e.Message AS Description,
+  x.Details, u.Name AS UserName, x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName,
+  x.DocumentId AS "DocumentId:int"
+FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
+  LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
+WHERE e.Type = 10
+  AND ((@projectAssociate = '0' AND e.ProjectId = @projectId)
+    OR (@projectAssociate = '1' AND e.ProjectId = 0)
+    OR (COALESCE(@projectAssociate, '2') = '2' AND (@projectId IS NULL OR e.ProjectId = 0 OR e.ProjectId = @projectId)))
+  AND (@roleType IS NULL OR x.RoleId = @roleType)
+  AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo))
+  AND (@errorDescription IS NULL OR e.Message LIKE '%' || @errorDescription || '%')
+ORDER BY e.Time DESC, e.Id DESC;
 
 -- PROCEDURE EventLog_GetErrorsCount
-RETURN SELECT COUNT(*) FROM EventLog e WHERE e.EventType = 10
-  AND (@projectId IS NULL OR e.ProjectId IS NULL OR e.ProjectId = @projectId)
-  AND (@dateFrom IS NULL OR e.Date >= @dateFrom) AND (@dateTo IS NULL OR e.Date <= @dateTo);
+RETURN SELECT COUNT(*) FROM EventLog e WHERE e.Type = 10
+  AND (@projectId IS NULL OR e.ProjectId = 0 OR e.ProjectId = @projectId)
+  AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo));
 
 -- PROCEDURE EventLog_DeleteAll
 DELETE FROM EventLog;
 
--- PROCEDURE EventLog_Delete
-DELETE FROM EventLog WHERE (@date IS NULL OR Date < @date) AND (@dateTo IS NULL OR Date <= @dateTo);
-
 -- ===== batches, documents, tasks, sessions =====
+-- a batch, document or task names its stage by ExternalId; the stage row is that of its batch type, else
+-- the project's (BatchTypeId 0)
 
 -- PROCEDURE Batch_GetSortedBatches
-SELECT * FROM (
-  SELECT b.Id, b.Id AS BatchId, b.Name, b.Name AS BatchName, b.CreationDate AS CreationDate,
-    b.Priority AS Priority, b.ProjectId AS ProjectId, b.BatchTypeId AS BatchTypeId, bt.Name AS BatchTypeName,
-    s.Name AS StageName, s.Type AS StageType, u.Name AS UserName,
+SELECT Id, BatchId AS "BatchId:int", Name, BatchName, CreationDate AS "CreationDate:datetime", Priority AS "Priority:int",
+  ProjectId AS "ProjectId:int", BatchTypeId AS "BatchTypeId:int", BatchTypeName, StageName, StageType AS "StageType:int",
+  UserName, DocCount AS "DocCount:int", PageCount AS "PageCount:int",
+  0 AS "AssemblingErrorDocs:int", 0 AS "AssemblingErrorPages:int",
+  ProcErrorDocs AS "ProcErrorDocs:int", ProcErrorPages AS "ProcErrorPages:int",
+  0 AS "RuleErrorDocs:int", 0 AS "RuleErrorPages:int", 0 AS "RuleWarningDocs:int", 0 AS "RuleWarningPages:int"
+FROM (
+  SELECT b.Id, b.Id AS BatchId, b.Name, b.Name AS BatchName, ft2date(b.CreationDate) AS CreationDate, b.Priority,
+    b.ProjectId, b.BatchTypeId, bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS StageType, u.Name AS UserName,
     (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS DocCount,
-    (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.BatchId = b.Id) AS PageCount,
-    (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id AND d.HasAssemblingError = 1) AS AssemblingErrorDocs,
-    (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.BatchId = b.Id AND d.HasAssemblingError = 1) AS AssemblingErrorPages,
-    (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id AND d.HasProcessingError = 1) AS ProcErrorDocs,
-    (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.BatchId = b.Id AND d.HasProcessingError = 1) AS ProcErrorPages,
-    (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id AND d.HasRuleError = 1) AS RuleErrorDocs,
-    (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.BatchId = b.Id AND d.HasRuleError = 1) AS RuleErrorPages,
-    (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id AND d.HasRuleWarning = 1) AS RuleWarningDocs,
-    (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.BatchId = b.Id AND d.HasRuleWarning = 1) AS RuleWarningPages
-  FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId LEFT JOIN ProcessingStages s ON s.Id = b.StageId
-    LEFT JOIN Principals u ON u.Id = b.UserId
+    (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS PageCount,
+    (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id AND d.ErrorText <> '') AS ProcErrorDocs,
+    (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id AND d.ErrorText <> '') AS ProcErrorPages
+  FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+    LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
+                                  AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
+    LEFT JOIN Users u ON u.Id = b.OwnerId
   WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
     AND (@priority IS NULL OR b.Priority = @priority) AND (@stageType IS NULL OR s.Type = @stageType)
-    AND (@dateFrom IS NULL OR b.CreationDate >= @dateFrom) AND (@dateTo IS NULL OR b.CreationDate <= @dateTo)
-    AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%') AND (@operatorId IS NULL OR b.UserId = @operatorId))
+    AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+    AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%') AND (@operatorId IS NULL OR b.OwnerId = @operatorId))
 ORDER BY /*SORT @sortExpr*/, Id
 LIMIT COALESCE(@rowCount, -1) OFFSET COALESCE(@startRowIndex, 1) - 1;
 
 -- PROCEDURE Batch_GetBatchesCount
-RETURN SELECT COUNT(*) FROM Batches b LEFT JOIN ProcessingStages s ON s.Id = b.StageId
+RETURN SELECT COUNT(*) FROM Batches b
+    LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
+                                  AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
   WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
     AND (@priority IS NULL OR b.Priority = @priority) AND (@stageType IS NULL OR s.Type = @stageType)
-    AND (@dateFrom IS NULL OR b.CreationDate >= @dateFrom) AND (@dateTo IS NULL OR b.CreationDate <= @dateTo)
-    AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%') AND (@operatorId IS NULL OR b.UserId = @operatorId);
+    AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+    AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%') AND (@operatorId IS NULL OR b.OwnerId = @operatorId);
 
 -- PROCEDURE Batch_GetProjectBatches
-SELECT b.Id, b.Id AS BatchId, b.Name, b.Name AS BatchName, b.CreationDate AS "CreationDate:datetime", b.Priority AS "Priority:int",
-  bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS "StageType:int",
+SELECT b.Id, b.Id AS "BatchId:int", b.Name, b.Name AS BatchName, ft2date(b.CreationDate) AS "CreationDate:datetime",
+  b.Priority AS "Priority:int", bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS "StageType:int",
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS "DocCount:int",
-  (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.BatchId = b.Id) AS "PageCount:int"
-FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId LEFT JOIN ProcessingStages s ON s.Id = b.StageId
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS "PageCount:int"
+FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+  LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
+                                AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
 WHERE b.ProjectId = @projectId AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
   AND (@stageType IS NULL OR s.Type = @stageType) AND (@priority IS NULL OR b.Priority = @priority)
-  AND (@dateFrom IS NULL OR b.CreationDate >= @dateFrom) AND (@dateTo IS NULL OR b.CreationDate <= @dateTo)
+  AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
   AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%')
 ORDER BY b.Id;
 
 -- PROCEDURE Batch_GetWOParameters Batch_Get
-SELECT b.Id, b.Name, b.CreationDate AS "CreationDate:datetime", b.Priority AS "Priority:int", b.ProjectId AS "ProjectId:int",
+SELECT b.Id, b.Name, ft2date(b.CreationDate) AS "CreationDate:datetime", b.Priority AS "Priority:int", b.ProjectId AS "ProjectId:int",
   b.BatchTypeId AS "BatchTypeId:int", bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS "StageType:int"
-FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId LEFT JOIN ProcessingStages s ON s.Id = b.StageId
+FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+  LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
+                                AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
 WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchId IS NULL OR b.Id = @batchId)
 ORDER BY b.Id;
 
@@ -406,68 +444,78 @@ ORDER BY b.Id;
 SELECT b.Id, b.Name FROM Batches b WHERE b.ProjectId = @projectId AND b.Name LIKE '%' || COALESCE(@name, '') || '%'
 ORDER BY b.Name LIMIT 20;
 
--- batches that have documents with no task (not yet handed to a stage)
+-- batches with documents that no task holds
 -- PROCEDURE Batch_GetBatchesWithFreeDocuments Batch_GetBatchesWithFreeDocs
 SELECT b.Id, b.Name, b.ProjectId AS "ProjectId:int", COUNT(d.Id) AS "DocCount:int"
 FROM Batches b JOIN Documents d ON d.BatchId = b.Id
-WHERE d.TaskId IS NULL OR NOT EXISTS (SELECT 1 FROM Tasks t WHERE t.Id = d.TaskId)
+WHERE NOT EXISTS (SELECT 1 FROM TaskDocuments td WHERE td.DocumentId = d.Id)
 GROUP BY b.Id ORDER BY b.Id;
 
--- documents and pages waiting at (no task in process) or being processed at each stage of a project
+-- documents and pages at each stage of a project: waiting (no task in process) or in process
 -- PROCEDURE GetBatchesByQueues
-SELECT s.Id AS "StageId:int", s.Name AS StageName, s.Type AS "StageType:int",
-  (SELECT COUNT(*) FROM Documents d JOIN Batches b ON b.Id = d.BatchId LEFT JOIN Tasks t ON t.Id = d.TaskId
-     WHERE b.ProjectId = @projectId AND COALESCE(d.StageId, b.StageId) = s.Id AND COALESCE(t.State, 1) <> 2) AS "WaitDocs:int",
-  (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d JOIN Batches b ON b.Id = d.BatchId LEFT JOIN Tasks t ON t.Id = d.TaskId
-     WHERE b.ProjectId = @projectId AND COALESCE(d.StageId, b.StageId) = s.Id AND COALESCE(t.State, 1) <> 2) AS "WaitPages:int",
-  (SELECT COUNT(*) FROM Documents d JOIN Batches b ON b.Id = d.BatchId JOIN Tasks t ON t.Id = d.TaskId
-     WHERE b.ProjectId = @projectId AND COALESCE(d.StageId, b.StageId) = s.Id AND t.State = 2) AS "ProcDocs:int",
-  (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d JOIN Batches b ON b.Id = d.BatchId JOIN Tasks t ON t.Id = d.TaskId
-     WHERE b.ProjectId = @projectId AND COALESCE(d.StageId, b.StageId) = s.Id AND t.State = 2) AS "ProcPages:int"
-FROM ProcessingStages s WHERE s.ProjectId = @projectId ORDER BY s.Type, s.Id;
+WITH Doc(StageExternalId, Pages, InProcess) AS (
+  SELECT d.StageExternalId, (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id),
+    EXISTS (SELECT 1 FROM TaskDocuments td JOIN Tasks t ON t.Id = td.TaskId WHERE td.DocumentId = d.Id AND t.Status = 2)
+  FROM Documents d JOIN Batches b ON b.Id = d.BatchId WHERE b.ProjectId = @projectId)
+SELECT s.ExternalId AS "StageId:int", MIN(s.Name) AS StageName, s.Type AS "StageType:int",
+  (SELECT COUNT(*) FROM Doc WHERE Doc.StageExternalId = s.ExternalId AND InProcess = 0) AS "WaitDocs:int",
+  (SELECT COALESCE(SUM(Pages), 0) FROM Doc WHERE Doc.StageExternalId = s.ExternalId AND InProcess = 0) AS "WaitPages:int",
+  (SELECT COUNT(*) FROM Doc WHERE Doc.StageExternalId = s.ExternalId AND InProcess = 1) AS "ProcDocs:int",
+  (SELECT COALESCE(SUM(Pages), 0) FROM Doc WHERE Doc.StageExternalId = s.ExternalId AND InProcess = 1) AS "ProcPages:int"
+FROM Stages s WHERE s.ProjectId = @projectId GROUP BY s.ExternalId, s.Type ORDER BY s.Type, s.ExternalId;
 
 -- PROCEDURE Document_GetBatchDocuments
-SELECT d.Id, d.Id AS DocId, d.PageCount AS "PagesCount:int", d.PageCount AS "PageCount:int", d.Priority AS "Priority:int",
-  s.Name AS StageName, s.Type AS "StageType:int", d.TaskId AS "TaskId:int",
-  d.SymbolCount AS "SymbolCount:int", d.UncertainSymbolCount AS "UncertainSymbolCount:int",
-  d.HasAssemblingError AS "HasAssemblingError:bit", d.HasProcessingError AS "HasProcessingError:bit",
-  d.HasRuleError AS "HasRuleError:bit", d.HasRuleWarning AS "HasRuleWarning:bit", d.ErrorText
-FROM Documents d JOIN Batches b ON b.Id = d.BatchId LEFT JOIN ProcessingStages s ON s.Id = COALESCE(d.StageId, b.StageId)
-WHERE d.BatchId = @batchId ORDER BY d.Id;
+SELECT d.Id, d.Id AS "DocId:int", (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PagesCount:int",
+  (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PageCount:int", d.Priority AS "Priority:int",
+  s.Name AS StageName, s.Type AS "StageType:int",
+  (SELECT MIN(td.TaskId) FROM TaskDocuments td WHERE td.DocumentId = d.Id) AS "TaskId:int",
+  0 AS "SymbolCount:int", 0 AS "UncertainSymbolCount:int",
+  0 AS "HasAssemblingError:bit", d.ErrorText <> '' AS "HasProcessingError:bit", 0 AS "HasRuleError:bit", 0 AS "HasRuleWarning:bit",
+  d.ErrorText
+FROM Documents d JOIN Batches b ON b.Id = d.BatchId
+  LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = d.StageExternalId
+                                AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
+WHERE d.BatchId = @batchId ORDER BY d.DocIndex, d.Id;
 
+-- @stageIds: comma-separated stage ids (ExternalId)
 -- PROCEDURE Task_GetProjectTasks
 SELECT t.Id, t.BatchId AS "BatchId:int", b.Name AS BatchName,
-  (SELECT COUNT(*) FROM Documents d WHERE d.TaskId = t.Id) AS "DocCount:int",
-  (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.TaskId = t.Id) AS "PageCount:int",
+  (SELECT COUNT(*) FROM TaskDocuments td WHERE td.TaskId = t.Id) AS "DocCount:int",
+  (SELECT COUNT(*) FROM TaskDocuments td JOIN Pages p ON p.DocumentId = td.DocumentId WHERE td.TaskId = t.Id) AS "PageCount:int",
   t.Priority AS "Priority:int", su.Name AS SessionUserName, s.Name AS StageName, s.Type AS "StageType:int",
-  t.State AS "State:int", u.Name AS UserName, t.CreationDate AS "CreationDate:datetime"
-FROM Tasks t JOIN Batches b ON b.Id = t.BatchId LEFT JOIN ProcessingStages s ON s.Id = t.StageId
-  LEFT JOIN Principals u ON u.Id = t.UserId LEFT JOIN Sessions se ON se.Id = t.SessionId LEFT JOIN Principals su ON su.Id = se.UserId
-WHERE b.ProjectId = @projectId AND (@userId IS NULL OR t.UserId = @userId)
-  AND (@stageIds IS NULL OR ',' || @stageIds || ',' LIKE '%,' || t.StageId || ',%')
-  AND (@priority IS NULL OR t.Priority = @priority) AND (@state IS NULL OR t.State = @state)
+  t.Status AS "State:int", u.Name AS UserName, ft2date(t.CreationTime) AS "CreationDate:datetime"
+FROM Tasks t JOIN Batches b ON b.Id = t.BatchId
+  LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = t.StageExternalId
+                                AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
+  LEFT JOIN Users u ON u.Id = t.UserId LEFT JOIN Sessions se ON se.Id = t.SessionId LEFT JOIN Users su ON su.Id = se.UserId
+WHERE t.ProjectId = @projectId AND (@userId IS NULL OR t.UserId = @userId)
+  AND (@stageIds IS NULL OR ',' || REPLACE(@stageIds, ' ', '') || ',' LIKE '%,' || t.StageExternalId || ',%')
+  AND (@priority IS NULL OR t.Priority = @priority) AND (@state IS NULL OR t.Status = @state)
   AND (@batchId IS NULL OR t.BatchId = @batchId)
 ORDER BY t.Id;
 
 -- PROCEDURE Session_GetSessions
-SELECT se.Id, u.Name AS UserName, se.Workstation, se.Workstation AS WorkstationName, se.WorkstationType AS "WorkstationType:int",
-  r.Name AS RoleName, se.RoleType AS "RoleType:int", s.Name AS StageName, s.Type AS "StageType:int",
-  b.Name AS BatchName, bt.Name AS BatchTypeName, se.CreationDate AS "CreationDate:datetime", se.LastAccess AS "LastAccess:datetime",
-  se.CurrentTaskId AS "CurrentTaskId:int",
-  (SELECT COUNT(*) FROM Documents d WHERE d.TaskId = se.CurrentTaskId) AS "DocCount:int",
-  (SELECT COALESCE(SUM(d.PageCount), 0) FROM Documents d WHERE d.TaskId = se.CurrentTaskId) AS "PageCount:int"
-FROM Sessions se LEFT JOIN Principals u ON u.Id = se.UserId LEFT JOIN Roles r ON r.Type = se.RoleType
-  LEFT JOIN ProcessingStages s ON s.Id = se.StageId LEFT JOIN Tasks t ON t.Id = se.CurrentTaskId
-  LEFT JOIN Batches b ON b.Id = t.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
-WHERE (@userId IS NULL OR se.UserId = @userId) AND (@stationType IS NULL OR se.WorkstationType = @stationType)
+SELECT se.Id, u.Name AS UserName, se.ClientAddress AS Workstation, se.ClientAddress AS WorkstationName,
+  se.StationType AS "WorkstationType:int", rt.Name AS RoleName, se.RoleType AS "RoleType:int",
+  s.Name AS StageName, s.Type AS "StageType:int", b.Name AS BatchName, bt.Name AS BatchTypeName,
+  ft2date(se.OpenTime) AS "CreationDate:datetime", ft2date(COALESCE(t.ModificationTime, se.OpenTime)) AS "LastAccess:datetime",
+  NULLIF(se.CurrentTaskId, 0) AS "CurrentTaskId:int",
+  (SELECT COUNT(*) FROM TaskDocuments td WHERE td.TaskId = se.CurrentTaskId) AS "DocCount:int",
+  (SELECT COUNT(*) FROM TaskDocuments td JOIN Pages p ON p.DocumentId = td.DocumentId WHERE td.TaskId = se.CurrentTaskId) AS "PageCount:int"
+FROM Sessions se LEFT JOIN Users u ON u.Id = se.UserId LEFT JOIN RoleTypes rt ON rt.Type = se.RoleType
+  LEFT JOIN Tasks t ON t.Id = se.CurrentTaskId LEFT JOIN Batches b ON b.Id = t.BatchId
+  LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+  LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = t.StageExternalId
+                                AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
+WHERE (@userId IS NULL OR se.UserId = @userId) AND (@stationType IS NULL OR se.StationType = @stationType)
   AND (@roleType IS NULL OR se.RoleType = @roleType) AND (@stageType IS NULL OR s.Type = @stageType)
   AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
 ORDER BY se.Id;
 
 -- PROCEDURE Session_GetActiveStations
-SELECT se.WorkstationType AS "WorkstationType:int", w.Name AS WorkstationName, COUNT(*) AS "Count:int"
-FROM Sessions se LEFT JOIN WorkstationTypes w ON w.Id = se.WorkstationType
-GROUP BY se.WorkstationType ORDER BY se.WorkstationType;
+SELECT se.StationType AS "WorkstationType:int", w.Name AS WorkstationName, COUNT(*) AS "Count:int"
+FROM Sessions se LEFT JOIN WorkstationTypes w ON w.Id = se.StationType
+GROUP BY se.StationType ORDER BY se.StationType;
 
 -- PROCEDURE Session_Delete
 DELETE FROM Sessions WHERE Id = @sessionId;
@@ -478,14 +526,14 @@ RETURN SELECT EXISTS (SELECT 1 FROM Sessions WHERE @userId IS NULL OR UserId = @
 -- ===== permission requests, messages =====
 
 -- PROCEDURE PermissionsRequest_Get
-SELECT r.Id, r.PrincipalId AS "PrincipalId:int", p.Name, r.Text, r.CreationDate AS "CreationDate:datetime",
-  r.IsProcessed AS "IsProcessed:bit", r.ProcessedDate AS "ProcessedDate:datetime"
-FROM PermissionsRequests r LEFT JOIN Principals p ON p.Id = r.PrincipalId
-WHERE (@principalId IS NULL OR r.PrincipalId = @principalId) AND (@isProcessed IS NULL OR r.IsProcessed = @isProcessed)
+SELECT r.Id, r.UserId AS "PrincipalId:int", u.Name, r.Text, ft2date(r.CreationDate) AS "CreationDate:datetime",
+  r.IsProcessed AS "IsProcessed:bit", ft2date(r.ProcessedDate) AS "ProcessedDate:datetime"
+FROM PermissionRequests r LEFT JOIN Users u ON u.Id = r.UserId
+WHERE (@principalId IS NULL OR r.UserId = @principalId) AND (@isProcessed IS NULL OR r.IsProcessed = @isProcessed)
 ORDER BY r.CreationDate DESC, r.Id DESC;
 
 -- PROCEDURE PermissionsRequest_Process
-UPDATE PermissionsRequests SET IsProcessed = 1, ProcessedDate = datetime('now', 'localtime') WHERE Id = @permissionsRequestId;
+UPDATE PermissionRequests SET IsProcessed = 1, ProcessedDate = date2ft(datetime('now', 'localtime')) WHERE Id = @permissionsRequestId;
 
 -- PROCEDURE MessageSubscription_GetAll
 SELECT m.Id, m.PrincipalId AS "PrincipalId:int", p.Name, p.FullName, p.Email, p.IsGroup AS "IsGroup:bit",

@@ -1,6 +1,6 @@
 // Test fixture: what SqlDBManager reads from the console's Configuration (the session-backed original needs an
 // HTTP session and the application server), pointed at a database stand-in that the fixture starts itself
-// on a free port over a fresh store.
+// on a free port over a fresh store made like the application-server stand-in makes it.
 using System;
 using System.IO;
 using System.Net;
@@ -35,7 +35,9 @@ namespace SqlServer.Tests
         public StandInServer()
         {
             StorePath = Path.Combine(Path.GetTempPath(), "sqlstandin-" + Guid.NewGuid().ToString("N") + ".db");
-            listener = SqlServerStandIn.Program.Start(0, StorePath, new string[0]);
+            string home = Path.GetDirectoryName(new Uri(typeof(StandInServer).Assembly.CodeBase).LocalPath);
+            listener = SqlServerStandIn.Program.Start(0, StorePath,
+                new[] { Path.Combine(home, "AppServer", "Store.sql"), Path.Combine(home, "AppServer", "Seed.sql") });
             int port = ((IPEndPoint)listener.LocalEndpoint).Port;
             ConnectionString = string.Format("Data Source=127.0.0.1,{0};Initial Catalog=WelleLia;User Id=sa;Password=sa;", port);
             Configuration.CurrentConnectionString = ConnectionString;

@@ -27,16 +27,17 @@ namespace SqlServer.Tests
             Assert.Equal("jdoe", SqlDBManager.GetUserName(id, Conn));
             Assert.Equal("John Doe", SqlDBManager.GetFullUserName(id, Conn));
             Assert.False(SqlDBManager.IsSystemAdministrator(id, Conn));
-            DataRow row = SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>().Single();
+            DataRow row = SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>().Single(r => (int)r["Id"] == id);
             Assert.Equal("jdoe@example.com", row["Email"]);
         }
 
         [Fact]
         public void EnsureUserExistsAddsOnlyOnce()
         {
+            int before = SqlDBManager.GetUsers(Conn).Rows.Count;
             SqlDBManager.EnsureUserExists("operator", Conn);
             SqlDBManager.EnsureUserExists("operator", Conn);
-            Assert.Single(SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>());
+            Assert.Equal(before + 1, SqlDBManager.GetUsers(Conn).Rows.Count);
         }
 
         [Fact]
@@ -78,6 +79,27 @@ namespace SqlServer.Tests
 
             SqlDBManager.UpdateUserPermission(false, Conn, -1, user, (int)SqlDBManager.RoleType.MonitoringOperator, -1);
             Assert.False(SqlDBManager.HasMonitoringPermission(Conn, user));
+        }
+
+        [Fact]
+        public void ProjectRoleIsTheApplicationServersUserRole()
+        {
+            int user = SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            SqlDBManager.AddUserPermission(Conn, 1, user, (int)SqlDBManager.RoleType.ScanningOperator, -1);
+
+            // the application-server stand-in reads a user's roles in a project this way (Workflow.UserRoleTypes)
+            using (var c = new SqliteConnection("Data Source=" + server.StorePath + ";Version=3"))
+            {
+                c.Open();
+                var cmd = new SqliteCommand("SELECT DISTINCT r.Type FROM UserRoles ur JOIN Roles r ON r.Id=ur.RoleId WHERE ur.UserId=@u AND r.ProjectId=1", c);
+                cmd.Parameters.AddWithValue("@u", user);
+                Assert.Equal(1L, Convert.ToInt64(cmd.ExecuteScalar()));
+            }
+            Assert.True(SqlDBManager.HasPrincipalOwnPermission(Conn, 1, user, (int)SqlDBManager.RoleType.ScanningOperator, -1));
+            Assert.False(SqlDBManager.HasPrincipalOwnPermission(Conn, -1, user, (int)SqlDBManager.RoleType.ScanningOperator, -1));
+
+            SqlDBManager.DeleteUserPermission(Conn, 1, user, (int)SqlDBManager.RoleType.ScanningOperator, -1);
+            Assert.False(SqlDBManager.HasPrincipalOwnPermission(Conn, 1, user, (int)SqlDBManager.RoleType.ScanningOperator, -1));
         }
 
         [Fact]
@@ -130,23 +152,26 @@ namespace SqlServer.Tests
             Assert.Equal(0, SqlDBManager.GetEventsCount(Conn, "1", null, null, null, DateTime.Now.AddDays(1), null, null, null, "2"));
         }
 
-        /// <summary>A batch as the application-server stand-in writes it: project, batch type, stage, documents.</summary>
-        void MakeBatch(int id, string name, int stageId, int pages)
+        /// <summary>
+        /// A batch as the application-server stand-in writes it (CreateBatch, AddDocument, routing): seeded project 1,
+        /// batch type 1, FILETIME creation date, documents and pages at a stage named by its ExternalId.
+        /// </summary>
+        void MakeBatch(int id, string name, int stage, int pages)
         {
             using (var c = new SqliteConnection("Data Source=" + server.StorePath + ";Version=3"))
             {
                 c.Open();
                 var cmd = c.CreateCommand();
                 cmd.CommandText =
-                    "INSERT OR IGNORE INTO Projects (Id, Name) VALUES (1, 'Invoices');" +
-                    "INSERT OR IGNORE INTO BatchTypes (Id, ProjectId, Name) VALUES (5, 1, 'Supplier invoices');" +
-                    "INSERT OR IGNORE INTO ProcessingStages (Id, ProjectId, Name, Type) VALUES (11, 1, 'Scan', 100), (14, 1, 'Verify', 400);" +
-                    "INSERT INTO Batches (Id, ProjectId, BatchTypeId, Name, CreationDate, Priority, StageId) VALUES (@id, 1, 5, @name, '2026-12-14 10:00:00', 2, @stage);" +
-                    "INSERT INTO Documents (BatchId, PageCount) VALUES (@id, @pages), (@id, 1);";
+                    "INSERT INTO Batches (Id, ProjectId, BatchTypeId, Name, Priority, CreationDate, OwnerId, StageExternalId) VALUES (@id, 1, 1, @name, 2, @created, 2, @stage);" +
+                    "INSERT INTO Documents (Id, BatchId, DocIndex, StageExternalId) VALUES (@id * 10, @id, 0, @stage), (@id * 10 + 1, @id, 1, @stage);" +
+                    "INSERT INTO Pages (DocumentId, PageIndex) SELECT @id * 10, value FROM (SELECT 0 AS value UNION SELECT 1 UNION SELECT 2 UNION SELECT 3) WHERE value < @pages;" +
+                    "INSERT INTO Pages (DocumentId, PageIndex) VALUES (@id * 10 + 1, 0);";
                 cmd.Parameters.AddWithValue("@id", id);
                 cmd.Parameters.AddWithValue("@name", name);
-                cmd.Parameters.AddWithValue("@stage", stageId);
+                cmd.Parameters.AddWithValue("@stage", stage);
                 cmd.Parameters.AddWithValue("@pages", pages);
+                cmd.Parameters.AddWithValue("@created", new DateTime(2026, 12, 14, 10, 0, 0, DateTimeKind.Local).ToFileTimeUtc());
                 cmd.ExecuteNonQuery();
             }
         }
@@ -154,14 +179,14 @@ namespace SqlServer.Tests
         [Fact]
         public void MadeBatchIsListedWithItsStage()
         {
-            MakeBatch(7, "Batch 7", 14, 3);
+            MakeBatch(7, "Batch 7", 500, 3);
 
             DataTable batches = SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, null, null, null, null, 0, 10, null);
             Assert.Equal(1, SqlDBManager.GetBatchesCount(Conn, "1", null, null, null, null, null, null, null));
             DataRow row = batches.Rows.Cast<DataRow>().Single();
             Assert.Equal(7, row["BatchId"]);
-            Assert.Equal("Verify", row["StageName"]);
-            Assert.Equal(400, row["StageType"]);
+            Assert.Equal("Verification", row["StageName"]);
+            Assert.Equal(500, row["StageType"]);
             Assert.Equal("Supplier invoices", row["BatchTypeName"]);
             Assert.Equal(2, row["DocCount"]);
             Assert.Equal(4, row["PageCount"]);
@@ -171,11 +196,11 @@ namespace SqlServer.Tests
         [Fact]
         public void BatchesAreFilteredSortedAndPaged()
         {
-            MakeBatch(1, "A", 11, 1);
-            MakeBatch(2, "B", 14, 1);
-            MakeBatch(3, "C", 14, 1);
+            MakeBatch(1, "A", 100, 1);
+            MakeBatch(2, "B", 500, 1);
+            MakeBatch(3, "C", 500, 1);
 
-            Assert.Equal(2, SqlDBManager.GetBatchesCount(Conn, "1", null, null, 400, null, null, null, null));
+            Assert.Equal(2, SqlDBManager.GetBatchesCount(Conn, "1", null, null, 500, null, null, null, null));
             DataTable page = SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, null, null, null, null, 1, 2, "vBatches.Id desc");
             Assert.Equal(new[] { 2, 1 }, Ids(page));
             DataTable since = SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, "2026-12-14 09:00:00", "2026-12-14 11:00:00", "B", null, 0, 10, null);
@@ -185,7 +210,7 @@ namespace SqlServer.Tests
         [Fact]
         public void SortExpressionIsOnlyAColumn()
         {
-            MakeBatch(1, "A", 11, 1);
+            MakeBatch(1, "A", 100, 1);
             var ex = Assert.Throws<SqlException>(() =>
                 SqlDBManager.GetSortedBatches(Conn, "1", null, null, null, null, null, null, null, 0, 10, "Id; DROP TABLE Batches"));
             Assert.Equal(1038, ex.Number);
@@ -196,13 +221,14 @@ namespace SqlServer.Tests
         public void FailingProcedureReportsItsError()
         {
             SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            int before = SqlDBManager.GetUsers(Conn).Rows.Count;
             var duplicate = Assert.Throws<SqlException>(() => SqlDBManager.AddUser(Conn, "JDOE", "Again"));
             Assert.Equal(2627, duplicate.Number);
             Assert.Contains("UNIQUE", duplicate.Message, StringComparison.OrdinalIgnoreCase);
 
             var missing = Assert.Throws<SqlException>(() => SqlDBManager.AddPrincipalToGroup(Conn, 999, 1));
             Assert.Equal("The group 999 does not exist.", missing.Errors[0].Message);
-            Assert.Single(SqlDBManager.GetUsers(Conn).Rows.Cast<DataRow>());
+            Assert.Equal(before, SqlDBManager.GetUsers(Conn).Rows.Count);
         }
 
         [Fact]
