@@ -15,7 +15,7 @@ namespace System.Windows.Interop
             InitParams = new Dictionary<string, string>();
         }
 
-        /// <summary>The address of the application package; by default "ClientBin/App.xap" beside the page.</summary>
+        /// <summary>The address of the application package; by default "App.xap" beside the page.</summary>
         public Uri Source
         {
             get { return _source ?? new Uri(HtmlPage.Document.DocumentUri, "App.xap"); }
