@@ -171,8 +171,7 @@ namespace Microsoft.Web.Administration
 
         public object GetAttributeValue(string attributeName)
         {
-            XmlElement e = Resolve(false);
-            string text = e != null && e.HasAttribute(attributeName) ? e.GetAttribute(attributeName) : null;
+            string text = Read(attributeName);
             return Section == null ? text : Section.Typed(attributeName, text);
         }
 
@@ -186,8 +185,12 @@ namespace Microsoft.Web.Administration
             Resolve(true).SetAttribute(attributeName, text);
         }
 
-        // The element that holds this element's own attributes; a section reads through to the
-        // server level when its location has no element of its own.
+        internal virtual string Read(string attributeName)
+        {
+            return Element.HasAttribute(attributeName) ? Element.GetAttribute(attributeName) : null;
+        }
+
+        // The element that holds this element's own attributes.
         internal virtual XmlElement Resolve(bool forWriting)
         {
             return Element;
@@ -228,6 +231,14 @@ namespace Microsoft.Web.Administration
                 location.SetAttribute("path", LocationPath);
             }
             return location;
+        }
+
+        // A value not set at the section's location is inherited from the server level.
+        internal override string Read(string attributeName)
+        {
+            foreach (XmlElement e in new[] { Resolve(false), Walk(configuration.Document.DocumentElement, false) })
+                if (e != null && e.HasAttribute(attributeName)) return e.GetAttribute(attributeName);
+            return null;
         }
 
         internal override XmlElement Resolve(bool forWriting)
