@@ -315,7 +315,7 @@ namespace SqlServerStandIn
                 var columns = new List<Column>();
                 var rows = new List<object[]>();
                 for (int i = 0; i < reader.FieldCount; i++)
-                    columns.Add(new Column { Name = reader.GetName(i) });
+                    columns.Add(new Column { Name = reader.GetName(i), Declared = Declared(reader, i) });
                 while (reader.Read())
                 {
                     var values = new object[reader.FieldCount];
@@ -330,9 +330,28 @@ namespace SqlServerStandIn
             }
         }
 
+        /// <summary>The declared type of a table column, else null.</summary>
+        static string Declared(SqliteDataReader reader, int i)
+        {
+            try { return reader.GetDataTypeName(i); }
+            catch (Exception) { return null; }
+        }
+
+        /// <summary>A column with no values gets the type its table declares.</summary>
+        static ColumnType FromDeclared(string declared)
+        {
+            string d = (declared ?? "").ToUpperInvariant();
+            if (d.Contains("INT")) return ColumnType.Int;
+            if (d.Contains("BIT") || d.Contains("BOOL")) return ColumnType.Bit;
+            if (d.Contains("DATE") || d.Contains("TIME")) return ColumnType.DateTime;
+            if (d.Contains("REAL") || d.Contains("FLOA") || d.Contains("DOUB")) return ColumnType.Float;
+            if (d.Contains("BLOB")) return ColumnType.Binary;
+            return ColumnType.NVarChar;
+        }
+
         /// <summary>
         /// Gives each column its wire type: from a suffix of its name ("IsAdmin:bit", ":int", ":datetime",
-        /// ":float", ":nvarchar"), else from the values the store holds.
+        /// ":float", ":nvarchar"), else from the values the store holds, or with no values from the type the table declares.
         /// </summary>
         static void TypeColumns(List<Column> columns, List<object[]> rows)
         {
@@ -368,6 +387,7 @@ namespace SqlServerStandIn
                         else if (sample is long || sample is int || sample is short || sample is byte) c.Type = fitsInt ? ColumnType.Int : ColumnType.BigInt;
                         else if (sample is double || sample is float || sample is decimal) c.Type = ColumnType.Float;
                         else if (sample is byte[]) c.Type = ColumnType.Binary;
+                        else if (sample == null) c.Type = FromDeclared(c.Declared);
                         else c.Type = ColumnType.NVarChar;
                         break;
                 }

@@ -240,7 +240,7 @@ namespace SqlServerStandIn
 
     public sealed class Column
     {
-        public string Name;
+        public string Name, Declared;
         public ColumnType Type;
         public bool Max;
     }

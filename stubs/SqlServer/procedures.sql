@@ -73,7 +73,7 @@ ORDER BY Name;
 WITH RECURSIVE Member(UserId, GroupId) AS (
   SELECT PrincipalId, GroupId FROM GroupMembers
   UNION SELECT m.UserId, gm.GroupId FROM Member m JOIN GroupMembers gm ON gm.PrincipalId = m.GroupId)
-SELECT Id, Name, FullName, Email FROM Principals u
+SELECT Id, Id AS UserId, Name, FullName, Email FROM Principals u
 WHERE u.IsGroup = 0 AND EXISTS (SELECT 1 FROM AllPermissions p WHERE p.IsAllowed = 1
   AND p.RoleType = CASE @stageType WHEN 100 THEN 1 WHEN 300 THEN 4 WHEN 400 THEN 2 WHEN 500 THEN 3
                                    WHEN 600 THEN 5 WHEN 1000 THEN 6 ELSE -1 END
@@ -297,7 +297,7 @@ ORDER BY 3, 1;
 SELECT Type AS Id, Name, Type FROM StageTypes WHERE Type IN (100, 300, 400, 500, 600, 1000) ORDER BY Type;
 
 -- PROCEDURE WorkstationType_Get
-SELECT Id, Name FROM WorkstationTypes ORDER BY Id;
+SELECT Id, Name, Id AS Type FROM WorkstationTypes ORDER BY Id;
 
 -- ===== event log =====
 
@@ -312,17 +312,19 @@ WHERE COALESCE(@details, @workstation, @roleId, @documentId) IS NOT NULL;
 -- @projectAssociate: '0' events of the project, '1' events of no project, '2' both
 -- PROCEDURE EventLog_GetEventsSorted
 SELECT Id, Date AS "Date:datetime", EventType AS "EventType:int", EventType AS "EventName:nvarchar", Comment, Details,
-  UserId AS "UserId:int", UserName, Workstation, RoleType AS "RoleType:int", RoleName, BatchId AS "BatchId:int", BatchName,
-  DocumentId AS "DocumentId:int", TaskId AS "TaskId:int", SessionId AS "SessionId:int", ProjectId AS "ProjectId:int"
+  UserId AS "UserId:int", UserName, Workstation, COALESCE(RoleType, 0) AS "RoleType:int", RoleName,
+  BatchId AS "BatchId:int", BatchName, DocumentId AS "DocumentId:int", COALESCE(DocumentId, 0) AS "DocId:int",
+  COALESCE(TaskId, 0) AS "TaskId:int", COALESCE(SessionId, 0) AS "SessionId:int", ProjectId AS "ProjectId:int",
+  0 AS "StageFrom:int", 0 AS "StageTo:int", '' AS StageFromName, '' AS StageToName
 FROM (
   SELECT e.Id, ft2date(e.Time) AS Date, e.Type AS EventType, e.Message AS Comment, x.Details, e.UserId, u.Name AS UserName,
     x.Workstation, x.RoleId AS RoleType, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS BatchId, b.Name AS BatchName,
     x.DocumentId, NULLIF(e.TaskId, 0) AS TaskId, NULLIF(e.SessionId, 0) AS SessionId, NULLIF(e.ProjectId, 0) AS ProjectId
   FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
     LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
-  WHERE ((COALESCE(@projectAssociate, '0') = '0' AND e.ProjectId = @projectId)
-      OR (@projectAssociate = '1' AND e.ProjectId = 0)
-      OR (@projectAssociate = '2' AND (e.ProjectId = 0 OR e.ProjectId = @projectId)))
+  WHERE ((COALESCE(@projectAssociate, '0') = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
+      OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+      OR (@projectAssociate = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId)))
     AND (@eventType IS NULL OR e.Type = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
     AND (@roleType IS NULL OR x.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom))
     AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo)) AND (@batchId IS NULL OR e.BatchId = @batchId)
@@ -331,10 +333,10 @@ ORDER BY /*SORT @sortExpr*/, Id DESC
 LIMIT COALESCE(@rowCount, -1) OFFSET COALESCE(@startRowIndex, 1) - 1;
 
 -- PROCEDURE EventLog_GetEventsCount
-RETURN SELECT COUNT(*) FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id
-  WHERE ((COALESCE(@projectAssociate, '0') = '0' AND e.ProjectId = @projectId)
-      OR (@projectAssociate = '1' AND e.ProjectId = 0)
-      OR (@projectAssociate = '2' AND (e.ProjectId = 0 OR e.ProjectId = @projectId)))
+RETURN SELECT COUNT(*) FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Batches b ON b.Id = e.BatchId
+  WHERE ((COALESCE(@projectAssociate, '0') = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
+      OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+      OR (@projectAssociate = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId)))
     AND (@eventType IS NULL OR e.Type = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
     AND (@roleType IS NULL OR x.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom))
     AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo)) AND (@batchId IS NULL OR e.BatchId = @batchId)
@@ -346,9 +348,9 @@ SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Me
   u.Name AS UserName, x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName
 FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
   LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
-WHERE ((COALESCE(@projectAssociate, '0') = '0' AND e.ProjectId = @projectId)
-    OR (@projectAssociate = '1' AND e.ProjectId = 0)
-    OR (@projectAssociate = '2' AND (e.ProjectId = 0 OR e.ProjectId = @projectId)))
+WHERE ((COALESCE(@projectAssociate, '0') = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
+    OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+    OR (@projectAssociate = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId)))
   AND (@eventType IS NULL OR ',' || REPLACE(@eventType, ' ', '') || ',' LIKE '%,' || e.Type || ',%')
   AND (@userId IS NULL OR e.UserId = @userId) AND (@roleType IS NULL OR x.RoleId = @roleType)
   AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo))
@@ -357,23 +359,23 @@ ORDER BY e.Time DESC, e.Id DESC;
 
 -- errors (event type 10)
 -- PROCEDURE EventLog_GetErrors EventLog_GetAllErrors
-SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Message AS Comment, e.Message AS Description,
-  x.Details, u.Name AS UserName, x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName,
+SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Type AS "EventName:nvarchar",
+  e.Message AS Comment, e.Message AS Description, x.Details, u.Name AS UserName, COALESCE(x.RoleId, 0) AS "RoleType:int", x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName,
   x.DocumentId AS "DocumentId:int"
 FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
   LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
 WHERE e.Type = 10
-  AND ((@projectAssociate = '0' AND e.ProjectId = @projectId)
-    OR (@projectAssociate = '1' AND e.ProjectId = 0)
-    OR (COALESCE(@projectAssociate, '2') = '2' AND (@projectId IS NULL OR e.ProjectId = 0 OR e.ProjectId = @projectId)))
+  AND ((@projectAssociate = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
+    OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+    OR (COALESCE(@projectAssociate, '2') = '2' AND (@projectId IS NULL OR COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId))))
   AND (@roleType IS NULL OR x.RoleId = @roleType)
   AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo))
   AND (@errorDescription IS NULL OR e.Message LIKE '%' || @errorDescription || '%')
 ORDER BY e.Time DESC, e.Id DESC;
 
 -- PROCEDURE EventLog_GetErrorsCount
-RETURN SELECT COUNT(*) FROM EventLog e WHERE e.Type = 10
-  AND (@projectId IS NULL OR e.ProjectId = 0 OR e.ProjectId = @projectId)
+RETURN SELECT COUNT(*) FROM EventLog e LEFT JOIN Batches b ON b.Id = e.BatchId WHERE e.Type = 10
+  AND (@projectId IS NULL OR COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId))
   AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo));
 
 -- PROCEDURE EventLog_DeleteAll
@@ -385,8 +387,8 @@ DELETE FROM EventLog;
 
 -- PROCEDURE Batch_GetSortedBatches
 SELECT Id, BatchId AS "BatchId:int", Name, BatchName, CreationDate AS "CreationDate:datetime", Priority AS "Priority:int",
-  ProjectId AS "ProjectId:int", BatchTypeId AS "BatchTypeId:int", BatchTypeName, StageName, StageType AS "StageType:int",
-  UserName, DocCount AS "DocCount:int", PageCount AS "PageCount:int",
+  ProjectId AS "ProjectId:int", BatchTypeId AS "BatchTypeId:int", BatchTypeName, StageName, COALESCE(StageType, 0) AS "StageType:int",
+  UserName, NULL AS "PriorityName:nvarchar", DocCount AS "DocCount:int", PageCount AS "PageCount:int",
   0 AS "AssemblingErrorDocs:int", 0 AS "AssemblingErrorPages:int",
   ProcErrorDocs AS "ProcErrorDocs:int", ProcErrorPages AS "ProcErrorPages:int",
   0 AS "RuleErrorDocs:int", 0 AS "RuleErrorPages:int", 0 AS "RuleWarningDocs:int", 0 AS "RuleWarningPages:int"
@@ -446,7 +448,7 @@ ORDER BY b.Name LIMIT 20;
 
 -- batches with documents that no task holds
 -- PROCEDURE Batch_GetBatchesWithFreeDocuments Batch_GetBatchesWithFreeDocs
-SELECT b.Id, b.Name, b.ProjectId AS "ProjectId:int", COUNT(d.Id) AS "DocCount:int"
+SELECT b.Id, b.Id AS BatchId, b.Name, b.ProjectId AS "ProjectId:int", COUNT(d.Id) AS "DocCount:int"
 FROM Batches b JOIN Documents d ON d.BatchId = b.Id
 WHERE NOT EXISTS (SELECT 1 FROM TaskDocuments td WHERE td.DocumentId = d.Id)
 GROUP BY b.Id ORDER BY b.Id;
@@ -467,7 +469,7 @@ FROM Stages s WHERE s.ProjectId = @projectId GROUP BY s.ExternalId, s.Type ORDER
 -- PROCEDURE Document_GetBatchDocuments
 SELECT d.Id, d.Id AS "DocId:int", (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PagesCount:int",
   (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PageCount:int", d.Priority AS "Priority:int",
-  s.Name AS StageName, s.Type AS "StageType:int",
+  s.Name AS StageName, COALESCE(s.Type, 0) AS "StageType:int",
   (SELECT MIN(td.TaskId) FROM TaskDocuments td WHERE td.DocumentId = d.Id) AS "TaskId:int",
   0 AS "SymbolCount:int", 0 AS "UncertainSymbolCount:int",
   0 AS "HasAssemblingError:bit", d.ErrorText <> '' AS "HasProcessingError:bit", 0 AS "HasRuleError:bit", 0 AS "HasRuleWarning:bit",
@@ -482,8 +484,9 @@ WHERE d.BatchId = @batchId ORDER BY d.DocIndex, d.Id;
 SELECT t.Id, t.BatchId AS "BatchId:int", b.Name AS BatchName,
   (SELECT COUNT(*) FROM TaskDocuments td WHERE td.TaskId = t.Id) AS "DocCount:int",
   (SELECT COUNT(*) FROM TaskDocuments td JOIN Pages p ON p.DocumentId = td.DocumentId WHERE td.TaskId = t.Id) AS "PageCount:int",
-  t.Priority AS "Priority:int", su.Name AS SessionUserName, s.Name AS StageName, s.Type AS "StageType:int",
-  t.Status AS "State:int", u.Name AS UserName, ft2date(t.CreationTime) AS "CreationDate:datetime"
+  t.Priority AS "Priority:int", NULL AS "PriorityName:nvarchar", su.Name AS SessionUserName, s.Name AS StageName,
+  COALESCE(s.Type, 0) AS "StageType:int", t.Status AS "State:int", NULL AS "StateName:nvarchar", u.Name AS UserName,
+  ft2date(t.CreationTime) AS "CreationDate:datetime"
 FROM Tasks t JOIN Batches b ON b.Id = t.BatchId
   LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = t.StageExternalId
                                 AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
@@ -497,7 +500,7 @@ ORDER BY t.Id;
 -- PROCEDURE Session_GetSessions
 SELECT se.Id, u.Name AS UserName, se.ClientAddress AS Workstation, se.ClientAddress AS WorkstationName,
   se.StationType AS "WorkstationType:int", rt.Name AS RoleName, se.RoleType AS "RoleType:int",
-  s.Name AS StageName, s.Type AS "StageType:int", b.Name AS BatchName, bt.Name AS BatchTypeName,
+  s.Name AS StageName, COALESCE(s.Type, 0) AS "StageType:int", b.Name AS BatchName, bt.Name AS BatchTypeName,
   ft2date(se.OpenTime) AS "CreationDate:datetime", ft2date(COALESCE(t.ModificationTime, se.OpenTime)) AS "LastAccess:datetime",
   NULLIF(se.CurrentTaskId, 0) AS "CurrentTaskId:int",
   (SELECT COUNT(*) FROM TaskDocuments td WHERE td.TaskId = se.CurrentTaskId) AS "DocCount:int",
@@ -559,3 +562,205 @@ SELECT Id, Name, SubjectTemplate, BodyTemplate, AdditionalBodyText FROM MessageT
 INSERT OR IGNORE INTO MessageTypes (Id, Name) VALUES (@messageTypeId, '');
 UPDATE MessageTypes SET SubjectTemplate = @subjectTemplate, BodyTemplate = @bodyTemplate, AdditionalBodyText = @additionalBodyText
 WHERE Id = @messageTypeId;
+
+-- ===== clean-up (history types: 1 event log, 2 report data, 3 batches) =====
+
+-- what a clean-up of the records older than @olderDayCount days (or than @date) would remove
+-- PROCEDURE CleanUp_GetPotencialInfo Archive_GetPotentialCleanUpInfo
+WITH Cut(Ft) AS (SELECT date2ft(COALESCE(@date, datetime('now', 'localtime', '-' || COALESCE(@olderDayCount, 0) || ' days'))))
+SELECT (SELECT COUNT(*) FROM EventLog, Cut WHERE Time < Cut.Ft) AS "EventRecordsCount:int",
+  (SELECT ft2date(MIN(Time)) FROM EventLog, Cut WHERE Time < Cut.Ft) AS "EventRecordsStartDate:datetime",
+  0 AS "StatisticRecordsCount:int", NULL AS "StatisticRecordsStartDate:datetime",
+  (SELECT MAX(EndDate) FROM CleanUpHistory WHERE TypeId = 1 AND EndDate IS NOT NULL) AS "EventRecordsCleanUpDate:datetime",
+  (SELECT MAX(EndDate) FROM CleanUpHistory WHERE TypeId = 2 AND EndDate IS NOT NULL) AS "StatisticRecordsCleanUpDate:datetime",
+  (SELECT MAX(EndDate) FROM CleanUpHistory WHERE TypeId = 3 AND EndDate IS NOT NULL) AS "BatchsCleanUpDate:datetime";
+
+-- the events of the day of @date and before
+-- PROCEDURE CleanUp_ELDayCleanUp
+DELETE FROM EventLog WHERE Time < date2ft(date(@date, '+1 day'));
+
+-- the store keeps no report statistics: nothing to remove
+-- PROCEDURE CleanUp_ReportDataDayCleanUp DocumentsStatistic_DeleteStatisticByDate DS_DeleteStatisticByDate
+DELETE FROM CleanUpHistory WHERE 0;
+
+-- PROCEDURE CleanUpHistory_Add
+INSERT INTO CleanUpHistory (TypeId, StartDate) VALUES (@cleanUpTypeId, datetime('now', 'localtime'));
+RETURN SELECT last_insert_rowid();
+
+-- PROCEDURE CleanUpHistory_Complete
+UPDATE CleanUpHistory SET EndDate = datetime('now', 'localtime'), Description = @description WHERE Id = @cleanUpHistoryId;
+
+-- ===== SLA: the store keeps no processing deadlines, so no batch is under an SLA =====
+
+-- PROCEDURE SLA_GetSLABatchsCount
+SELECT 0 AS "SLABatchesCount:int";
+
+-- PROCEDURE SLA_GetExpireBatchsInfo
+SELECT 0 AS "ExpireBatchCount:int", 0 AS "ElapsedExpireBatchCount:int";
+
+-- PROCEDURE SLA_GetExpireBatchsList
+SELECT b.Id, b.Name AS BatchName, bt.Name AS BatchType, NULL AS "SLAEndOfProcessing:datetime",
+  NULL AS "ElapsedEndOfProcessing:datetime", NULL AS "ExpireTime:datetime", s.Name AS StageName
+FROM Batches b JOIN BatchTypes bt ON bt.Id = b.BatchTypeId LEFT JOIN Stages s ON s.Id = -1
+WHERE 0;
+
+-- ===== productivity, from the event log: a task opened (7) and closed (13) by a user; its time is between the two =====
+
+-- per verifier (role 2) and batch
+-- PROCEDURE EventLog_GetVerificatorsFullReport ELog_GetVerificatorsFullReport EventLog_GetCorrectorsFullReport ELog_GetCorrectorsFullReport
+WITH Work AS (
+  SELECT c.UserId, c.BatchId, c.Time,
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+    AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
+SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchTypeName,
+  COUNT(*) AS "TaskCount:int",
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = w.BatchId) AS "PageCount:int",
+  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
+  ft2date(MAX(w.Time)) AS "Date:datetime"
+FROM Work w JOIN Users u ON u.Id = w.UserId LEFT JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+GROUP BY w.UserId, w.BatchId ORDER BY u.Name, w.BatchId;
+
+-- per user
+-- PROCEDURE EventLog_GetVerificatorsGeneralReport ELog_GetVerificatorsGenReport EventLog_GetCorrectorsGeneralReport EL_GetCorrectorsGeneralReport
+WITH Work AS (
+  SELECT c.UserId, c.BatchId,
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0
+    AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
+SELECT w.UserId AS "UserId:int", u.Name AS UserName, COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int",
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId
+     WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "PageCount:int",
+  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar"
+FROM Work w JOIN Users u ON u.Id = w.UserId
+GROUP BY w.UserId ORDER BY u.Name;
+
+-- per user and batch type
+-- PROCEDURE EventLog_GetCorrectorsBatchReport EL_GetCorrectorsBatchReport
+WITH Work AS (
+  SELECT c.UserId, c.BatchId,
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+    AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
+SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.BatchTypeId AS "BatchTypeId:int", bt.Name AS BatchTypeName,
+  COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int",
+  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar"
+FROM Work w JOIN Users u ON u.Id = w.UserId JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+WHERE @batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId
+GROUP BY w.UserId, b.BatchTypeId ORDER BY u.Name, bt.Name;
+
+-- batches made by each scanning operator
+-- PROCEDURE EventLog_GetScanningReport
+SELECT b.OwnerId AS "UserId:int", u.Name AS UserName, b.Id AS "BatchId:int", b.Name AS BatchName, bt.Name AS BatchTypeName,
+  ft2date(b.CreationDate) AS "CreationDate:datetime",
+  (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS "DocumentCount:int",
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS "PageCount:int"
+FROM Batches b JOIN Users u ON u.Id = b.OwnerId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+WHERE (@userId IS NULL OR b.OwnerId = @userId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
+  AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+ORDER BY u.Name, b.Id;
+
+-- batches of a project made in the period, by the stage they stand at
+-- PROCEDURE EventLog_GetBatchesReport
+SELECT s.Name AS StageName, s.Type AS "StageType:int", COUNT(*) AS "BatchsCount:int",
+  SUM((SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id)) AS "DocCount:int",
+  SUM((SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id)) AS "PageCount:int"
+FROM Batches b
+  JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
+                           AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
+WHERE b.ProjectId = @projectId AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom))
+  AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+GROUP BY s.Type, s.Name ORDER BY s.Type;
+
+-- ===== report pages (ReportShow.aspx) =====
+
+-- tasks closed per operator
+-- PROCEDURE ReportOperatorReport
+WITH Work AS (
+  SELECT c.UserId, c.BatchId,
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c LEFT JOIN Batches b ON b.Id = c.BatchId
+  WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+    AND (@projectId IS NULL OR COALESCE(NULLIF(c.ProjectId, 0), b.ProjectId) = @projectId)
+    AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
+SELECT w.UserId AS "UserId:int", u.Name AS UserName, u.FullName, @processingStageType AS "StageType:int",
+  COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int", SUM(w.Seconds) AS "TotalTime:int"
+FROM Work w JOIN Users u ON u.Id = w.UserId
+GROUP BY w.UserId ORDER BY u.Name;
+
+-- the same per operator and day
+-- PROCEDURE ReportOperatorsReportDetails ReportOperatorReportDetails
+WITH Work AS (
+  SELECT c.UserId, c.BatchId, date(ft2date(c.Time)) AS Day,
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c LEFT JOIN Batches b ON b.Id = c.BatchId
+  WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+    AND (@projectId IS NULL OR COALESCE(NULLIF(c.ProjectId, 0), b.ProjectId) = @projectId)
+    AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
+SELECT w.UserId AS "UserId:int", u.Name AS UserName, w.Day || ' 00:00:00' AS "Date:datetime",
+  COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int", SUM(w.Seconds) AS "TotalTime:int"
+FROM Work w JOIN Users u ON u.Id = w.UserId
+GROUP BY w.UserId, w.Day ORDER BY u.Name, w.Day;
+
+-- batches made in the period, per batch type; a batch parameter (registration property) and value narrow it
+-- PROCEDURE ReportDocumentsReport
+SELECT bt.Id AS "BatchTypeId:int", bt.Name AS BatchTypeName, COUNT(*) AS "BatchCount:int",
+  SUM((SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id)) AS "DocumentCount:int",
+  SUM((SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id)) AS "PageCount:int"
+FROM Batches b JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
+  AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+  AND (@batchParameterName IS NULL OR EXISTS (SELECT 1 FROM BatchProperties bp WHERE bp.BatchId = b.Id
+       AND bp.Name = @batchParameterName AND (@batchParameterValue IS NULL OR bp.Value = @batchParameterValue)))
+  AND (@sourceImagePath IS NULL OR EXISTS (SELECT 1 FROM Pages p JOIN Documents d ON d.Id = p.DocumentId
+       WHERE d.BatchId = b.Id AND p.SourceFileName LIKE @sourceImagePath || '%'))
+GROUP BY bt.Id ORDER BY bt.Name;
+
+-- the batches of the documents report, with the value of the batch parameter
+-- PROCEDURE ReportDocumentsDetailsReport ReportClientDocumentsDetailsReport ReportClientDocumentsDetails
+SELECT b.Id AS "BatchId:int", b.Name AS BatchName, bt.Name AS BatchTypeName, ft2date(b.CreationDate) AS "CreationDate:datetime",
+  (SELECT bp.Value FROM BatchProperties bp WHERE bp.BatchId = b.Id AND bp.Name = @batchParameterName) AS ClientIdentifier,
+  (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS "DocumentCount:int",
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS "PageCount:int"
+FROM Batches b JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
+  AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+  AND (@batchParameterName IS NULL OR EXISTS (SELECT 1 FROM BatchProperties bp WHERE bp.BatchId = b.Id
+       AND bp.Name = @batchParameterName AND (@batchParameterValue IS NULL OR bp.Value = @batchParameterValue)))
+  AND (@sourceImagePath IS NULL OR EXISTS (SELECT 1 FROM Pages p JOIN Documents d ON d.Id = p.DocumentId
+       WHERE d.BatchId = b.Id AND p.SourceFileName LIKE @sourceImagePath || '%'))
+ORDER BY b.Id;
+
+-- sessions opened in the period, per station type
+-- PROCEDURE ReportWorkstationReport
+SELECT se.StationType AS "WorkstationType:int", w.Name AS WorkstationName, COUNT(*) AS "SessionCount:int",
+  COUNT(DISTINCT se.UserId) AS "UserCount:int"
+FROM Sessions se LEFT JOIN WorkstationTypes w ON w.Id = se.StationType
+WHERE (@projectId IS NULL OR se.ProjectId IN (0, @projectId))
+  AND (@dateFrom IS NULL OR se.OpenTime >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR se.OpenTime <= date2ft(@dateTo))
+GROUP BY se.StationType ORDER BY se.StationType;
+
+-- documents at the exceptions stage (1000)
+-- PROCEDURE ReportExceptionsReport
+SELECT b.Id AS "BatchId:int", b.Name AS BatchName, bt.Name AS BatchTypeName, d.Id AS "DocumentId:int", d.ErrorText,
+  u.Name AS UserName, ft2date(b.CreationDate) AS "CreationDate:datetime"
+FROM Documents d JOIN Batches b ON b.Id = d.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+  LEFT JOIN Users u ON u.Id = d.OwnerId
+WHERE d.StageExternalId = 1000 AND (@projectId IS NULL OR b.ProjectId = @projectId)
+  AND (@userId IS NULL OR d.OwnerId = @userId)
+  AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
+ORDER BY b.Id, d.DocIndex;
+
+-- PROCEDURE ReportGetAllSourceImagePaths
+SELECT DISTINCT SourceFileName AS Name, SourceFileName AS SourceImagePath FROM Pages WHERE SourceFileName <> '' ORDER BY 1;
+
+-- registration properties used by the batches of a project
+-- PROCEDURE ReportGetAllBatchParameters
+SELECT DISTINCT bp.Name FROM BatchProperties bp JOIN Batches b ON b.Id = bp.BatchId
+WHERE b.ProjectId = @projectId AND (@prefix IS NULL OR bp.Name LIKE @prefix || '%')
+ORDER BY bp.Name;
+
+-- PROCEDURE ReportGetAllBatchParameterValues ReportGetAllBatchParamValues
+SELECT DISTINCT bp.Value AS Name FROM BatchProperties bp JOIN Batches b ON b.Id = bp.BatchId
+WHERE b.ProjectId = @projectId AND bp.Name = @batchParameterName AND (@prefix IS NULL OR bp.Value LIKE @prefix || '%')
+ORDER BY bp.Value;

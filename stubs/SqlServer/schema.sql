@@ -92,3 +92,6 @@ CREATE TABLE IF NOT EXISTS MessageSubscriptions (
 CREATE TABLE IF NOT EXISTS CleanUpHistory (
   Id INTEGER PRIMARY KEY AUTOINCREMENT, TypeId INTEGER NOT NULL, StartDate TEXT, EndDate TEXT, Description TEXT
 );
+
+-- the schema version the console checks (Configuration.DatabaseVersion): the procedures here serve version 76
+INSERT OR IGNORE INTO Settings (UserId, ProjectId, BatchTypeId, Name, Value) VALUES (0, 0, 0, 'DatabaseVersion', '76');
