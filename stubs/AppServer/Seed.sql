@@ -40,3 +40,4 @@ INSERT INTO Stages (Id, ExternalId, ProjectId, BatchTypeId, Type, Name, IsQueue,
   (21, 900, 1, 2, 900, 'Processed', 0, '', 0),
   (22, 1000, 1, 2, 1000, 'Exceptions', 1, '6;10', 0);
 INSERT INTO Settings (UserId, ProjectId, BatchTypeId, Name, Value) VALUES (0, 0, 0, 'DatabaseGUID', '{0C5E8D3B-7A2F-4F61-8E0A-5B9D1C2E4F70}');
+INSERT INTO ServerSettings (Name, Value) VALUES ('DatabaseConnectionString', 'Data Source=127.0.0.1,1433;Initial Catalog=WelleLia;User ID=WelleLia;Password=WelleLia');

@@ -1,0 +1,69 @@
+// Part of the application-server stand-in: the HTTP file service (not SOAP) that the verification and
+// data-verification apps use for document XML, page images and other streams. URL:
+// /WelleLia11/Server/FileService.dll (nginx rewrites it to FileService.ashx); authenticated as the SOAP services.
+// Requests are POSTed forms with the fields
+//   sessionId, projectId, batchId, objectType, streamName, objectId, objectVersion
+// a load sends them url-encoded (application/x-www-form-urlencoded) and gets the stream's bytes (404 when absent);
+// a save sends multipart/form-data with action=save, streamName Base64-encoded (UTF-8) and the content as the
+// file part "blob", and gets 200. Object types: 0 document, 1 page image, 2 template, 3 invoice settings,
+// 4 batch type, 5 page thumbnail, 8 task. Page images (1, 5) come from the pages added through API v2; a
+// page's text and every other stream is what was saved before.
+using System;
+using System.IO;
+using System.Text;
+using System.Web;
+
+namespace AppServer
+{
+    public class FileService : IHttpHandler
+    {
+        const int PageImage = 1, PageThumbnail = 5;
+
+        public bool IsReusable { get { return true; } }
+
+        public void ProcessRequest(HttpContext context)
+        {
+            HttpRequest req = context.Request;
+            HttpResponse resp = context.Response;
+            if (req.HttpMethod != "POST") { Fail(resp, 405, "POST only."); return; }
+            int sessionId, objectType, objectId, version;
+            if (!int.TryParse(req.Form["sessionId"], out sessionId) || !int.TryParse(req.Form["objectType"], out objectType) || !int.TryParse(req.Form["objectId"], out objectId))
+            { Fail(resp, 400, "sessionId, objectType and objectId are required."); return; }
+            int.TryParse(req.Form["objectVersion"], out version);
+            if (Workflow.FindSession(sessionId) == null) { Fail(resp, 403, "Session " + sessionId + " does not exist."); return; }
+            string stream = req.Form["streamName"] ?? "";
+            bool save = "save".Equals(req.Form["action"], StringComparison.OrdinalIgnoreCase);
+
+            if (save)
+            {
+                try { stream = Encoding.UTF8.GetString(Convert.FromBase64String(stream)); }
+                catch (FormatException) { Fail(resp, 400, "streamName is not Base64."); return; }
+                HttpPostedFile blob = req.Files["blob"];
+                if (blob == null) { Fail(resp, 400, "No blob part."); return; }
+                var bytes = new byte[blob.ContentLength];
+                using (var s = blob.InputStream) { int n = 0; while (n < bytes.Length) { int k = s.Read(bytes, n, bytes.Length - n); if (k <= 0) break; n += k; } }
+                Store.Exec("INSERT OR REPLACE INTO FileObjects (ObjectType, ObjectId, StreamName, Version, Bytes) VALUES (@p0,@p1,@p2,@p3,@p4)",
+                    objectType, objectId, stream, Math.Max(version, 1), bytes);
+                if (objectType == 0)
+                    Store.Exec("UPDATE Documents SET FileVersion=FileVersion+1 WHERE Id=@p0", objectId);
+                resp.ContentType = "text/plain";
+                resp.Write("OK");
+                return;
+            }
+
+            byte[] data = Store.Scalar<byte[]>("SELECT Bytes FROM FileObjects WHERE ObjectType=@p0 AND ObjectId=@p1 AND StreamName=@p2", objectType, objectId, stream);
+            if (data == null && (objectType == PageImage || objectType == PageThumbnail))
+                data = Store.Scalar<byte[]>("SELECT Image FROM Pages WHERE Id=@p0", objectId);
+            if (data == null) { Fail(resp, 404, "No stream '" + stream + "' of object " + objectType + "/" + objectId + "."); return; }
+            resp.ContentType = objectType == PageImage || objectType == PageThumbnail ? "application/octet-stream" : "text/xml";
+            resp.BinaryWrite(data);
+        }
+
+        static void Fail(HttpResponse resp, int status, string message)
+        {
+            resp.StatusCode = status;
+            resp.ContentType = "text/plain";
+            resp.Write(message);
+        }
+    }
+}
