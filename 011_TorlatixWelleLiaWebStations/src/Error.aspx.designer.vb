@@ -96,7 +96,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/Error.aspx"
             If Not initialized Then
-                stringResource = Me.ReadStringResource()
                 Dim dependencies(1) As String
                 dependencies(0) = "~/Error.aspx"
                 dependencies(1) = "~/Error.aspx.cs"
@@ -257,7 +256,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(stringResource, 0)
             BuildControlTree(Me)
             Me.AddWrappedFileDependencies(fileDependencies)
             Me.Request.ValidateInput()

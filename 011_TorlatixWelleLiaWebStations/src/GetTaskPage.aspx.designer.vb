@@ -60,7 +60,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/GetTaskPage.aspx"
             If Not initialized Then
-                stringResource = Me.ReadStringResource()
                 Dim dependencies(1) As String
                 dependencies(0) = "~/GetTaskPage.aspx"
                 dependencies(1) = "~/GetTaskPage.aspx.cs"
@@ -112,7 +111,7 @@ Namespace Global.ASP
             parser.AddParsedSubObject(iconLink)
             Dim styleLink As HtmlLink = BuildStyleLinkControl()
             parser.AddParsedSubObject(styleLink)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(13336, 447, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
             Return head
         End Function
 
@@ -123,7 +122,7 @@ Namespace Global.ASP
             form.ID = "mainForm"
             CType(form, IAttributeAccessor).SetAttribute("style", "height:100%")
             Dim parser As IParserAccessor = form
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(13783, 1537, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.SilverlightObject("GetTask.xap")))
             Return form
         End Function
 
@@ -161,7 +160,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(stringResource, 0)
             BuildControlTree(Me)
             Me.AddWrappedFileDependencies(fileDependencies)
             Me.Request.ValidateInput()

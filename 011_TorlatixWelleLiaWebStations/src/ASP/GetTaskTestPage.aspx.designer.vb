@@ -22,7 +22,6 @@ Public Class gettasktestpage_aspx
         MyBase.New
         Me.AppRelativeVirtualPath = "~/GetTaskTestPage.aspx"
         If (Not ASP.gettasktestpage_aspx.__initialized) Then
-            ASP.gettasktestpage_aspx.__stringResource = Me.ReadStringResource
             Dim dependencies(0) As String
             dependencies(0) = "~/GetTaskTestPage.aspx"
             ASP.gettasktestpage_aspx.__fileDependencies = Me.GetWrappedFileDependencies(dependencies)
@@ -67,7 +66,7 @@ Public Class gettasktestpage_aspx
         Dim parser As System.Web.UI.IParserAccessor
         parser = CType(ctrl, System.Web.UI.IParserAccessor)
         parser.AddParsedSubObject(__ctrl)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(25021, 1761, true))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
         Return ctrl
     End Function
 
@@ -80,7 +79,7 @@ Public Class gettasktestpage_aspx
         CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "height:100%")
         Dim parser As System.Web.UI.IParserAccessor
         parser = CType(ctrl, System.Web.UI.IParserAccessor)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(26782, 783, true))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.SilverlightObject("GetTask.xap")))
         Return ctrl
     End Function
 
@@ -105,7 +104,6 @@ Public Class gettasktestpage_aspx
     <System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize
-        Me.SetStringResourcePointer(ASP.gettasktestpage_aspx.__stringResource, 0)
         Me.__BuildControlTree(Me)
         Me.AddWrappedFileDependencies(ASP.gettasktestpage_aspx.__fileDependencies)
         Me.Request.ValidateInput

@@ -23,7 +23,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/HomePage.aspx"
             If Not initialized Then
-                stringResource = Me.ReadStringResource()
                 ' An upper bound of 1 gives two elements, one per file below.
                 Dim dependencies As String() = New String(1) {}
                 dependencies(0) = "~/HomePage.aspx"
@@ -322,9 +321,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            ' The string resource pointer has to be set before BuildControlTree, because
-            ' resource-based literals read from it.
-            Me.SetStringResourcePointer(stringResource, 0)
             BuildControlTree(Me)
             AddWrappedFileDependencies(fileDependencies)
             ' Form, query string and cookie values are validated when they are first read, so

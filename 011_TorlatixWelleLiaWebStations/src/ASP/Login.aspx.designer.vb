@@ -22,7 +22,6 @@ Public Class login_aspx
         MyBase.New()
         Me.AppRelativeVirtualPath = "~/Login.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
             Dim dependencies(1) As String
             dependencies(0) = "~/Login.aspx"
             dependencies(1) = "~/Login.aspx.vb"
@@ -63,7 +62,7 @@ Public Class login_aspx
         parser.AddParsedSubObject(title)
         Dim link As HtmlLink = __BuildControlIconLink()
         parser.AddParsedSubObject(link)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(19230, 298, True))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
         Return head
     End Function
 
@@ -459,7 +458,6 @@ Public Class login_aspx
     <DebuggerNonUserCode>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(__stringResource, 0)
         __BuildControlTree(Me)
         AddWrappedFileDependencies(__fileDependencies)
         Request.ValidateInput()

@@ -20,7 +20,6 @@ Public Class pagenotfound_aspx
         MyBase.New
         Me.AppRelativeVirtualPath = "~/PageNotFound.aspx"
         If (Not ASP.pagenotfound_aspx.__initialized) Then
-            ASP.pagenotfound_aspx.__stringResource = Me.ReadStringResource
             Dim dependencies(1) As String
             dependencies(0) = "~/PageNotFound.aspx"
             dependencies(1) = "~/PageNotFound.aspx.vb"
@@ -284,7 +283,6 @@ Public Class pagenotfound_aspx
     <System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize
-        Me.SetStringResourcePointer(ASP.pagenotfound_aspx.__stringResource, 0)
         Me.__BuildControlTree(Me)
         Me.AddWrappedFileDependencies(ASP.pagenotfound_aspx.__fileDependencies)
         Me.Request.ValidateInput

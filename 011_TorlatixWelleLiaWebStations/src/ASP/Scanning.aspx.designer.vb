@@ -21,7 +21,6 @@ Public Class scanning_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/Scanning.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
             Dim dependencies As String() = New String(1) {}
             dependencies(0) = "~/Scanning.aspx"
             dependencies(1) = "~/Scanning.aspx.vb"
@@ -73,7 +72,7 @@ Public Class scanning_aspx
         parser.AddParsedSubObject(iconLink)
         Dim styleLink As HtmlLink = __BuildControl__control6()
         parser.AddParsedSubObject(styleLink)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(19528, 1520, True))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
         Return head
     End Function
 
@@ -95,7 +94,7 @@ Public Class scanning_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & "<div id=""loader"" style=""padding:50px; text-align:center;"">" & vbCrLf & vbTab & vbTab & vbTab & "<img src=""Images/loader.gif""/>" & vbCrLf & vbTab & vbTab & vbTab & "<br />" & vbCrLf & vbTab & vbTab & vbTab & "<br />" & vbCrLf & vbTab & vbTab & vbTab))
         Dim label As Label = __BuildControl__control7()
         parser.AddParsedSubObject(label)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(21048, 1794, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "</div>" & PageLiterals.SilverlightObject("Scanning.xap")))
         Return form
     End Function
 
@@ -134,7 +133,6 @@ Public Class scanning_aspx
     <DebuggerNonUserCode()> _
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(__stringResource, 0)
         __BuildControlTree(Me)
         AddWrappedFileDependencies(__fileDependencies)
         Request.ValidateInput()

@@ -22,7 +22,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/ScanningTestPage.aspx"
             If Not initialized Then
-                stringResource = Me.ReadStringResource()
                 ' An upper bound of 0 gives a single element, for the markup file.
                 Dim dependencies As String() = New String(0) {}
                 dependencies(0) = "~/ScanningTestPage.aspx"
@@ -67,9 +66,7 @@ Namespace Global.ASP
             Dim title As HtmlTitle = BuildTitleControl()
             Dim parser As IParserAccessor = head
             parser.AddParsedSubObject(title)
-            ' The literal text comes from the string resource set in FrameworkInitialize, so that
-            ' pointer must be set before this runs.
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(17069, 1392, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
             Return head
         End Function
 
@@ -81,7 +78,7 @@ Namespace Global.ASP
             ' The form fills the full height of the body.
             DirectCast(form, IAttributeAccessor).SetAttribute("style", "height:100%")
             Dim parser As IParserAccessor = form
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(18461, 769, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.SilverlightObject("Scanning.xap")))
             Return form
         End Function
 
@@ -107,7 +104,6 @@ Namespace Global.ASP
             MyBase.FrameworkInitialize()
             ' This must precede BuildControlTree, since the head and form both read resource-based
             ' literals.
-            Me.SetStringResourcePointer(stringResource, 0)
             BuildControlTree(Me)
             AddWrappedFileDependencies(fileDependencies)
             ' Request values are validated when they are first read.

@@ -21,7 +21,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/ScanningWithoutPlugin.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 Dim dependencies(1) As String
                 dependencies(0) = "~/ScanningWithoutPlugin.aspx"
                 dependencies(1) = "~/ScanningWithoutPlugin.aspx.vb"
@@ -62,7 +61,7 @@ Namespace Global.ASP
             parser.AddParsedSubObject(title)
             Dim link As HtmlLink = __BuildControl__control5()
             parser.AddParsedSubObject(link)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 13336, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScanningWithoutPluginHead))
             Return ctrl
         End Function
 
@@ -1259,7 +1258,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(__stringResource, 0)
             __BuildControlTree(Me)
             AddWrappedFileDependencies(__fileDependencies)
             Request.ValidateInput()

@@ -16,7 +16,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/SelectProjectPage.aspx"
             If Not initialized Then
-                stringResource = Me.ReadStringResource()
                 Dim dependencies(1) As String
                 dependencies(0) = "~/SelectProjectPage.aspx"
                 dependencies(1) = "~/SelectProjectPage.aspx.cs"
@@ -123,7 +122,7 @@ Namespace Global.ASP
         Private Function BuildHeaderCell() As HtmlTableCell
             Dim cell As HtmlTableCell = New HtmlTableCell("td")
             Dim parser As IParserAccessor = cell
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(27873, 280, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.HeaderTableStart))
             Dim roleLabel As Label = BuildRoleTitle()
             parser.AddParsedSubObject(roleLabel)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "</td>" & vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "<td align=""right"" width=""1px"">" & vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab))
@@ -544,7 +543,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(stringResource, 0)
             BuildControlTree(Me)
             AddWrappedFileDependencies(fileDependencies)
             Request.ValidateInput()

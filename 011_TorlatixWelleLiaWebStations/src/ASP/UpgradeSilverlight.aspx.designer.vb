@@ -18,7 +18,6 @@ Public Class upgradesilverlight_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/UpgradeSilverlight.aspx"
         If Not pageInitialized Then
-            pageStringResource = Me.ReadStringResource()
             Dim dependencies(1) As String
             dependencies(0) = "~/UpgradeSilverlight.aspx"
             dependencies(1) = "~/UpgradeSilverlight.aspx.cs"
@@ -204,7 +203,7 @@ Public Class upgradesilverlight_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "</td></tr>" & vbCrLf & vbTab & vbTab & vbTab & "<tr><td style=""padding-top: 20px;"">" & vbCrLf & vbTab & vbTab & vbTab & vbTab))
         Dim fullLabel As Label = BuildFullLabel()
         parser.AddParsedSubObject(fullLabel)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(24672, 349, True))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.UpgradeSilverlightEnd))
         Return pageForm
     End Function
 
@@ -242,7 +241,6 @@ Public Class upgradesilverlight_aspx
     <DebuggerNonUserCode()>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(pageStringResource, 0)
         BuildControlTree(Me)
         AddWrappedFileDependencies(pageFileDependencies)
         Request.ValidateInput()

@@ -17,7 +17,6 @@ Public Class verifydata_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/VerifyData.aspx"
         If Not pageInitialized Then
-            pageStringResource = Me.ReadStringResource()
             Dim dependencies(1) As String
             dependencies(0) = "~/VerifyData.aspx"
             dependencies(1) = "~/VerifyData.aspx.cs"
@@ -69,7 +68,7 @@ Public Class verifydata_aspx
         parser.AddParsedSubObject(iconLink)
         Dim styleLink As HtmlLink = BuildStyleSheetLink()
         parser.AddParsedSubObject(styleLink)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(22842, 895, True))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
         Return head
     End Function
 
@@ -80,7 +79,7 @@ Public Class verifydata_aspx
         pageForm.ID = "mainForm"
         CType(pageForm, IAttributeAccessor).SetAttribute("style", "height:100%")
         Dim parser As IParserAccessor = pageForm
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(23737, 935, True))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.SilverlightObject("DataVerification.xap")))
         Return pageForm
     End Function
 
@@ -119,7 +118,6 @@ Public Class verifydata_aspx
     <DebuggerNonUserCode()>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(pageStringResource, 0)
         BuildControlTree(Me)
         AddWrappedFileDependencies(pageFileDependencies)
         Request.ValidateInput()

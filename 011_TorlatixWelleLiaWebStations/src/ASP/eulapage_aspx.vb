@@ -14,8 +14,7 @@ Namespace Global.ASP
         Implements System.Web.IHttpHandler
 
         ''' <summary>
-        ''' Shared by every instance. Only the first page object reads the string resource and file
-        ''' dependencies, and later requests reuse them.
+        ''' Shared by every instance. Only the first page object reads the file dependencies, and later requests reuse them.
         ''' </summary>
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -25,7 +24,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/EULAPage.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 ' Upper bound 1 gives two entries: the markup file and its code file.
                 Dim dependencies As String() = New String(1) {}
                 dependencies(0) = "~/EULAPage.aspx"
@@ -399,9 +397,7 @@ Namespace Global.ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<div class=""selectProject_OuterDivClass"">" & vbCrLf & StrDup(2, vbTab) & "<table width=""100%"">" & vbCrLf & StrDup(3, vbTab) & "<tr><td class=""selectProject_LogoClass"">" & vbCrLf & StrDup(4, vbTab)))
             Dim logoImage As System.Web.UI.WebControls.Image = __BuildControlImage1()
             parser.AddParsedSubObject(logoImage)
-            ' This markup is read from the page's string resource rather than held inline. It is
-            ' only available after SetStringResourcePointer in FrameworkInitialize.
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(27565, 308, True))
+            parser.AddParsedSubObject(New LiteralControl(PageLiterals.EulaHeaderStart))
             Dim roleTitleControl As Label = __BuildControlRoleTitle()
             parser.AddParsedSubObject(roleTitleControl)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & StrDup(6, vbTab) & "</td>" & vbCrLf & StrDup(6, vbTab) & "<td align=""right"" width=""1px"">" & vbCrLf & StrDup(7, vbTab)))
@@ -476,10 +472,7 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
-            ' Order matters. The string resource pointer must be set before the tree is built,
-            ' because the literal after the logo image is read from it.
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(__stringResource, 0)
             __BuildControlTree(Me)
             AddWrappedFileDependencies(__fileDependencies)
             ' Turns on request validation. Form, query string and cookie values are checked when

@@ -9,7 +9,7 @@ Namespace Global.ASP
 
         ''' <summary>
         ''' Shared by every instance. The first page object in the application domain reads the
-        ''' string resource and file dependencies, and later ones reuse them.
+        ''' file dependencies, and later ones reuse them.
         ''' </summary>
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -19,7 +19,6 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/ServerAction.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 ' Upper bound 1 gives two entries: the markup file and its code file.
                 Dim dependencies As String() = New String(1) {}
                 dependencies(0) = "~/ServerAction.aspx"
@@ -76,7 +75,6 @@ Namespace Global.ASP
             MyBase.FrameworkInitialize()
             ' This must come before the tree is built, so any literal text taken from the string
             ' resource is available while controls are added.
-            Me.SetStringResourcePointer(__stringResource, 0)
             __BuildControlTree(Me)
             AddWrappedFileDependencies(__fileDependencies)
             ' Turns on request validation. Form, query string and cookie values are checked when

@@ -17,10 +17,9 @@ Namespace Global.ASP
         Public Sub New()
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/Verification.aspx"
-            ' One-time setup is shared by all instances. The string resource and file dependencies
-            ' are read on the first construction only.
+            ' One-time setup is shared by all instances. The file dependencies are read on the
+            ' first construction only.
             If Not verification_aspx.__initialized Then
-                verification_aspx.__stringResource = Me.ReadStringResource()
                 ' New String(1) holds two elements, indices 0 and 1.
                 Dim dependencies() As String = New String(1) {}
                 dependencies(0) = "~/Verification.aspx"
@@ -71,9 +70,7 @@ Namespace Global.ASP
             __parser.AddParsedSubObject(iconLink)
             Dim styleLink As System.Web.UI.HtmlControls.HtmlLink = Me.__BuildControl__control6()
             __parser.AddParsedSubObject(styleLink)
-            ' The literal text comes from the shared string resource by offset and size. The
-            ' pointer is set in FrameworkInitialize, before this runs.
-            __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(15320, 892, True))
+            __parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
             Return __ctrl
         End Function
 
@@ -83,7 +80,7 @@ Namespace Global.ASP
             __ctrl.ID = "mainForm"
             CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "height:100%")
             Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
-            __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(16212, 857, True))
+            __parser.AddParsedSubObject(New LiteralControl(PageLiterals.SilverlightObject("DocumentEditor.xap")))
             Return __ctrl
         End Function
 
@@ -127,7 +124,6 @@ Namespace Global.ASP
             MyBase.FrameworkInitialize()
             ' Must come before the tree is built, since the resource-based literals read from this
             ' pointer.
-            Me.SetStringResourcePointer(verification_aspx.__stringResource, 0)
             Me.__BuildControlTree(Me)
             Me.AddWrappedFileDependencies(verification_aspx.__fileDependencies)
             ' Query-string and form values are validated when first read. Markup-like input throws
