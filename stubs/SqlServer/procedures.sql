@@ -516,9 +516,10 @@ WHERE (@userId IS NULL OR se.UserId = @userId) AND (@stationType IS NULL OR se.S
 ORDER BY se.Id;
 
 -- PROCEDURE Session_GetActiveStations
-SELECT se.StationType AS "WorkstationType:int", w.Name AS WorkstationName, COUNT(*) AS "Count:int"
-FROM Sessions se LEFT JOIN WorkstationTypes w ON w.Id = se.StationType
-GROUP BY se.StationType ORDER BY se.StationType;
+SELECT se.Id, u.Name AS UserName, se.ClientAddress AS Workstation, se.StationType AS "WorkstationType:int",
+  w.Name AS WorkstationName, ft2date(se.OpenTime) AS "CreationDate:datetime"
+FROM Sessions se LEFT JOIN Users u ON u.Id = se.UserId LEFT JOIN WorkstationTypes w ON w.Id = se.StationType
+ORDER BY se.StationType, u.Name;
 
 -- PROCEDURE Session_Delete
 DELETE FROM Sessions WHERE Id = @sessionId;
@@ -599,27 +600,25 @@ SELECT 0 AS "SLABatchesCount:int";
 SELECT 0 AS "ExpireBatchCount:int", 0 AS "ElapsedExpireBatchCount:int";
 
 -- PROCEDURE SLA_GetExpireBatchsList
-SELECT b.Id, b.Name AS BatchName, bt.Name AS BatchType, NULL AS "SLAEndOfProcessing:datetime",
-  NULL AS "ElapsedEndOfProcessing:datetime", NULL AS "ExpireTime:datetime", s.Name AS StageName
-FROM Batches b JOIN BatchTypes bt ON bt.Id = b.BatchTypeId LEFT JOIN Stages s ON s.Id = -1
-WHERE 0;
+SELECT b.Id, b.Name AS BatchName, b.Priority AS "Priority:int", NULL AS StageName, 0 AS "StageType:int",
+  NULL AS "StageTime:datetime", NULL AS "SLAEndOfProcessing:datetime", NULL AS "ElapsedEndOfProcessing:datetime",
+  NULL AS "ExpireTime:datetime"
+FROM Batches b WHERE 0;
 
--- ===== productivity, from the event log: a task opened (7) and closed (13) by a user; its time is between the two =====
-
--- per verifier (role 2) and batch
+-- per closed task
 -- PROCEDURE EventLog_GetVerificatorsFullReport ELog_GetVerificatorsFullReport EventLog_GetCorrectorsFullReport ELog_GetCorrectorsFullReport
 WITH Work AS (
-  SELECT c.UserId, c.BatchId, c.Time,
+  SELECT c.TaskId, c.UserId, c.BatchId, c.Time,
     (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
   FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
-SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchTypeName,
-  COUNT(*) AS "TaskCount:int",
+SELECT w.TaskId AS "TaskId:int", w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchTypeName,
+  (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = w.BatchId) AS "PageCount:int",
-  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
-  ft2date(MAX(w.Time)) AS "Date:datetime"
+  0 AS "UncertainSymbolCount:int", w.Seconds AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
+  ft2date(w.Time) AS "Date:datetime"
 FROM Work w JOIN Users u ON u.Id = w.UserId LEFT JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
-GROUP BY w.UserId, w.BatchId ORDER BY u.Name, w.BatchId;
+ORDER BY u.Name, w.Time;
 
 -- per user
 -- PROCEDURE EventLog_GetVerificatorsGeneralReport ELog_GetVerificatorsGenReport EventLog_GetCorrectorsGeneralReport EL_GetCorrectorsGeneralReport
@@ -635,23 +634,25 @@ SELECT w.UserId AS "UserId:int", u.Name AS UserName, COUNT(*) AS "TaskCount:int"
 FROM Work w JOIN Users u ON u.Id = w.UserId
 GROUP BY w.UserId ORDER BY u.Name;
 
--- per user and batch type
+-- per user and batch
 -- PROCEDURE EventLog_GetCorrectorsBatchReport EL_GetCorrectorsBatchReport
 WITH Work AS (
   SELECT c.UserId, c.BatchId,
     (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
   FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
-SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.BatchTypeId AS "BatchTypeId:int", bt.Name AS BatchTypeName,
-  COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int",
-  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar"
+SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchType, bt.Name AS BatchTypeName,
+  (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = w.BatchId) AS "PageCount:int",
+  COUNT(*) AS "TaskCount:int", SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar"
 FROM Work w JOIN Users u ON u.Id = w.UserId JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
 WHERE @batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId
-GROUP BY w.UserId, b.BatchTypeId ORDER BY u.Name, bt.Name;
+GROUP BY w.UserId, w.BatchId ORDER BY u.Name, b.Name;
 
 -- batches made by each scanning operator
 -- PROCEDURE EventLog_GetScanningReport
-SELECT b.OwnerId AS "UserId:int", u.Name AS UserName, b.Id AS "BatchId:int", b.Name AS BatchName, bt.Name AS BatchTypeName,
+SELECT b.OwnerId AS "UserId:int", u.Name AS UserName, u.Name, b.Id AS "BatchId:int", b.Name AS BatchName, b.Name AS Batch,
+  bt.Name AS BatchTypeName, bt.Name AS BatchType,
   ft2date(b.CreationDate) AS "CreationDate:datetime",
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS "DocumentCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS "PageCount:int"

@@ -152,6 +152,41 @@ namespace SqlServer.Tests
             Assert.Equal(0, SqlDBManager.GetEventsCount(Conn, "1", null, null, null, DateTime.Now.AddDays(1), null, null, null, "2"));
         }
 
+        [Fact]
+        public void LongEventTextKeepsItsLength()
+        {
+            string name = new string('x', 5000);                 // over 255: written to Details; over 4000: nvarchar(max)
+            SqlDBManager.AddGroup(Conn, name, "");
+            DataRow row = SqlDBManager.GetSortedEvents(Conn, "1", 22, null, null, null, null, null, null, "2", 0, 10, null).Rows[0];
+            Assert.Equal("", row["Comment"]);
+            Assert.Equal(name, row["Details"]);
+        }
+
+        [Fact]
+        public void CleanUpRemovesOnlyOldEvents()
+        {
+            SqlDBManager.AddUser(Conn, "jdoe", "John Doe");
+            using (var c = new SqliteConnection("Data Source=" + server.StorePath + ";Version=3"))
+            {
+                c.Open();
+                var cmd = new SqliteCommand("INSERT INTO EventLog (Time, Type, Message) VALUES (@t, 12, 'old')", c);
+                cmd.Parameters.AddWithValue("@t", DateTime.Now.AddDays(-40).ToFileTimeUtc());
+                cmd.ExecuteNonQuery();
+            }
+            DataRow info = SqlDBManager.GetPotentialCleanUpInfo(Conn, 30).Rows[0];
+            Assert.Equal(1, info["EventRecordsCount"]);
+            DateTime oldest = (DateTime)info["EventRecordsStartDate"];
+
+            int run = SqlDBManager.AddCleanUpHistory(Conn, 1);
+            SqlDBManager.EventLogCleanUp(Conn, oldest);
+            SqlDBManager.CompleteCleanUpHistory(Conn, run, "");
+
+            info = SqlDBManager.GetPotentialCleanUpInfo(Conn, 30).Rows[0];
+            Assert.Equal(0, info["EventRecordsCount"]);
+            Assert.IsType<DateTime>(info["EventRecordsCleanUpDate"]);
+            Assert.Equal(1, SqlDBManager.GetEventsCount(Conn, "1", null, null, null, null, null, null, null, "2"));
+        }
+
         /// <summary>
         /// A batch as the application-server stand-in writes it (CreateBatch, AddDocument, routing): seeded project 1,
         /// batch type 1, FILETIME creation date, documents and pages at a stage named by its ExternalId.
