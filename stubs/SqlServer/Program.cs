@@ -32,7 +32,21 @@ namespace SqlServerStandIn
                 }
             }
             if (dbPath == null) dbPath = Environment.GetEnvironmentVariable("WELLELIA_STORE") ?? Path.Combine(home, "store.db");
-            var listener = Start(port, dbPath, schemas);
+            // the application server makes the store (its tables and seed) on its first request; opening the file
+            // before would make an empty one that it then takes for made
+            for (int i = 0; schemas.Count == 0 && !File.Exists(dbPath) && i < 1200; i++) Thread.Sleep(100);
+            if (schemas.Count == 0 && !File.Exists(dbPath))
+            {
+                Console.Error.WriteLine("the store {0} does not exist; start the application-server stand-in first", dbPath);
+                return 1;
+            }
+            TcpListener listener;
+            try { listener = Start(port, dbPath, schemas); }
+            catch (Mono.Data.Sqlite.SqliteException ex)
+            {
+                Console.Error.WriteLine("the store {0} can't take schema.sql (are the application server's tables there?): {1}", dbPath, ex.Message);
+                return 1;
+            }
             Console.WriteLine("SQL Server stand-in on 127.0.0.1:{0}, store {1}", ((IPEndPoint)listener.LocalEndpoint).Port, dbPath);
             Thread.Sleep(Timeout.Infinite);
             return 0;

@@ -122,8 +122,12 @@ namespace SqlServerStandIn
             {
                 c.Open();
                 using (var cmd = new SqliteCommand("PRAGMA busy_timeout=10000", c)) cmd.ExecuteNonQuery();
-                if (text.Trim().Length > 0)
-                    using (var cmd = new SqliteCommand(text, c)) cmd.ExecuteNonQuery();
+                if (text.Trim().Length == 0) return;
+                using (var tx = c.BeginTransaction())
+                {
+                    using (var cmd = new SqliteCommand(text, c, tx)) cmd.ExecuteNonQuery();
+                    tx.Commit();
+                }
             }
         }
 
