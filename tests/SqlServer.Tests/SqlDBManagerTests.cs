@@ -130,16 +130,17 @@ namespace SqlServer.Tests
         [Fact]
         public void WrittenEventIsReadWithItsCount()
         {
-            SqlDBManager.AddUser(Conn, "jdoe", "John Doe");      // writes event 17 (UserAdded)
-            SqlDBManager.AddGroup(Conn, "Verifiers", "");        // writes event 22 (GroupAdded)
+            SqlDBManager.WriteEntryEventToLog("jdoe");           // event 12 (Information), as at the start of a session
+            SqlDBManager.AddGroup(Conn, "Verifiers", "");        // event 22 (GroupAdded)
 
             int count = SqlDBManager.GetEventsCount(Conn, "1", null, null, null, null, null, null, null, "2");
             DataTable events = SqlDBManager.GetSortedEvents(Conn, "1", null, null, null, null, null, null, null, "2", 0, 10, null);
 
             Assert.Equal(2, count);
-            Assert.Equal(new[] { 22, 17 }, events.Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["EventType"])));
-            Assert.Equal(new[] { "Verifiers", "jdoe" }, events.Rows.Cast<DataRow>().Select(r => (string)r["Comment"]));
+            Assert.Equal(new[] { 22, 12 }, events.Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["EventType"])));
+            Assert.Equal("Verifiers", events.Rows[0]["Comment"]);
             Assert.IsType<DateTime>(events.Rows[0]["Date"]);
+            Assert.True(Math.Abs(((DateTime)events.Rows[0]["Date"] - DateTime.Now).TotalMinutes) < 1);
         }
 
         [Fact]
