@@ -317,14 +317,53 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			return tasks;
 		}
 
+		/// <summary>
+		/// The available tasks of the project at a stage type (0: all), with their batch types.
+		/// </summary>
 		public static TaskListExt2 GetAvailableTasksEx2(int processingStage)
 		{
-			return call(service => service.GetAvailableTasksExt2(UserSettings.CurrentSessionId, UserSettings.CurrentProjectId, processingStage, false)) ?? new TaskListExt2();
+			return call(service =>
+			{
+				TaskListExt tasks = service.GetAvailableTasksExt(UserSettings.CurrentSessionId, UserSettings.CurrentProjectId, processingStage, false);
+				return toTaskList2(service, (tasks == null || tasks.Tasks == null) ? new TaskExt[0] : tasks.Tasks);
+			});
 		}
 
+		/// <summary>
+		/// The user's postponed tasks of the project at a stage type (0: all), with their batch types.
+		/// </summary>
 		public static TaskListExt2 GetPostponedTasksExt2(int processingStage)
 		{
-			return call(service => service.GetPostponedTasksExt2(UserSettings.CurrentSessionId, UserSettings.CurrentProjectId, processingStage)) ?? new TaskListExt2();
+			return call(service =>
+			{
+				TaskList tasks = service.GetPostponedTasks(UserSettings.CurrentSessionId, UserSettings.CurrentProjectId, processingStage);
+				TaskExt[] details = (tasks == null || tasks.Tasks == null) ? new TaskExt[0] : tasks.Tasks.Select(task => service.GetTaskInfoExt(task.Id)).Where(task => task != null).ToArray();
+				return toTaskList2(service, details);
+			});
+		}
+
+		private static TaskListExt2 toTaskList2(WelleLiaWebServiceApiVersion2 service, TaskExt[] tasks)
+		{
+			var batchTypeIds = new Dictionary<int, int>();
+			var result = new List<TaskExt2>();
+			foreach (TaskExt task in tasks)
+			{
+				int batchTypeId;
+				if (!batchTypeIds.TryGetValue(task.BatchId, out batchTypeId))
+				{
+					Batch batch = service.GetBatch(task.BatchId);
+					batchTypeId = batch == null ? 0 : batch.BatchTypeId;
+					batchTypeIds[task.BatchId] = batchTypeId;
+				}
+				result.Add(new TaskExt2
+				{
+					Id = task.Id, ProjectId = task.ProjectId, BatchTypeId = batchTypeId, BatchId = task.BatchId, Priority = task.Priority,
+					Status = task.Status, CreationTime = task.CreationTime, ModificationTime = task.ModificationTime, Comment = task.Comment,
+					StageType = task.StageType, UserId = task.UserId, Flags = task.Flags, CreatorId = task.CreatorId, BatchName = task.BatchName,
+					StageExternalId = task.StageExternalId
+				});
+			}
+			return new TaskListExt2 { Tasks = result.ToArray(), TasksCount = result.Count };
 		}
 
 		public static TaskExt GetTaskProperties(int taskId)
@@ -605,7 +644,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		}
 
 		/// <summary>
-		/// Makes a new e-form: a batch of the chosen batch type with one empty document, sent to processing.
+		/// Makes a new e-form: a batch of the chosen batch type for the user, sent to processing.
 		/// </summary>
 		public static void CreateEForm()
 		{
@@ -613,8 +652,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			int batchId = call(service =>
 			{
 				var batch = new Batch { Name = name, BatchTypeId = UserSettings.CurrentEFormBatchTypeId, Priority = (int)TaskPriority.Normal, Description = string.Empty };
-				int id = service.AddNewBatch(UserSettings.CurrentSessionId, UserSettings.CurrentEFormProjectId, batch);
-				service.AddNewEmptyDocument(UserSettings.CurrentSessionId, id);
+				int id = service.AddNewBatchExt(UserSettings.CurrentSessionId, UserSettings.CurrentEFormProjectId, batch, UserSettings.UserId);
 				service.ProcessBatch(UserSettings.CurrentSessionId, id);
 				return id;
 			});

@@ -9,7 +9,6 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
     
     
     /// <remarks/>
-    [System.Web.Services.WebServiceBindingAttribute(Name="WelleLiaWebServiceSoap", Namespace="urn:http://www.torlatix.com/WelleLia")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(Project[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(ProcessingStage[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(ProcessingStageExt[]))]

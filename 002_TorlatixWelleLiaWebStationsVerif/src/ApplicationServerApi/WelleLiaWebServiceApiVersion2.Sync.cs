@@ -208,39 +208,25 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
             return ((TaskDocumentList)(results[0]));
         }
 
-        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#AddNewBatch", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        [return: System.Xml.Serialization.XmlElementAttribute("return")]
-        public int AddNewBatch(int sessionId, int projectId, Batch batch) {
-            object[] results = this.Invoke("AddNewBatch", new object[] {sessionId, projectId, batch});
-            return ((int)(results[0]));
-        }
 
-        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#AddNewEmptyDocument", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        [return: System.Xml.Serialization.XmlElementAttribute("return")]
-        public int AddNewEmptyDocument(int sessionId, int batchId) {
-            object[] results = this.Invoke("AddNewEmptyDocument", new object[] {sessionId, batchId});
-            return ((int)(results[0]));
-        }
 
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#ProcessBatch", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         public void ProcessBatch(int sessionId, int batchId) {
             object[] results = this.Invoke("ProcessBatch", new object[] {sessionId, batchId});
         }
 
-        // The operations of this proxy's own version that the other proxies of the service lack:
-        // the task lists with the batch type (TaskListExt2).
-        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#GetAvailableTasksExt2", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#GetPostponedTasks", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         [return: System.Xml.Serialization.XmlElementAttribute("return")]
-        public TaskListExt2 GetAvailableTasksExt2(int sessionId, int projectId, int processingStage, bool onlyPrivateBatches) {
-            object[] results = this.Invoke("GetAvailableTasksExt2", new object[] {sessionId, projectId, processingStage, onlyPrivateBatches});
-            return ((TaskListExt2)(results[0]));
+        public TaskList GetPostponedTasks(int sessionId, int projectId, int processingStage) {
+            object[] results = this.Invoke("GetPostponedTasks", new object[] {sessionId, projectId, processingStage});
+            return ((TaskList)(results[0]));
         }
 
-        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#GetPostponedTasksExt2", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
+        [System.Web.Services.Protocols.SoapDocumentMethodAttribute("#AddNewBatchExt", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         [return: System.Xml.Serialization.XmlElementAttribute("return")]
-        public TaskListExt2 GetPostponedTasksExt2(int sessionId, int projectId, int processingStage) {
-            object[] results = this.Invoke("GetPostponedTasksExt2", new object[] {sessionId, projectId, processingStage});
-            return ((TaskListExt2)(results[0]));
+        public int AddNewBatchExt(int sessionId, int projectId, Batch batch, int ownerId) {
+            object[] results = this.Invoke("AddNewBatchExt", new object[] {sessionId, projectId, batch, ownerId});
+            return ((int)(results[0]));
         }
 
         // The definition XML of a batch type, which BatchTypeXmlParser reads.

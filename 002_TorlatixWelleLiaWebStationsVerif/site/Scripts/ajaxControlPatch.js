@@ -1,0 +1,1 @@
+// The toolkit tab controls of this site need no client patch (see stubs/AjaxControlToolkit).
