@@ -211,6 +211,11 @@ Partial Public Class Login
 
         UserProfile.CreateBatchParams = If(String.IsNullOrEmpty(createBatchParams), "", Web.HttpUtility.HtmlEncode(Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(createBatchParams))))
 
+        If getNeedEULAVersion() > UserProfile.ConfirmedEULAVersion Then
+            Response.Redirect(Tools.AddTokenToUrl(NonLocalizedResources.EULAPagePath))
+            Return True
+        End If
+
         Dim selectProjectId As String = Request.QueryString("selectProject")
         If Not String.IsNullOrEmpty(selectProjectId) Then
             Response.Redirect(Tools.AddTokenToUrl(NonLocalizedResources.SelectProjectPagePath & "?selectProject=" & selectProjectId))
