@@ -210,7 +210,7 @@ namespace SqlServerStandIn
             using (var tx = db.BeginTransaction())
             {
                 foreach (string statement in SplitStatements(text))
-                    total += Run(statement, args, tx, w, doneToken == 0xFD ? (byte)0xFD : (byte)0xFF);
+                    total += Run(statement, args, tx, w, doneToken);
                 tx.Commit();
             }
             return total;
