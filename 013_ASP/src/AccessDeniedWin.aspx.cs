@@ -1,4 +1,3 @@
-using SharedTypes;
 using System;
 using System.Configuration;
 using System.Web;

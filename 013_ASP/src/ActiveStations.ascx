@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ActiveStations.ascx.cs" Inherits="ActiveStations" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ActiveStations.ascx.cs" Inherits="ASP.activestations_ascx" ClassName="activestations_ascx_view" %>
 <%@ Register Src="~/RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc" %>
 <uc:RoundedHeader ID="roundedHeader" runat="server" />
 <asp:Panel ID="Panel1" runat="server" SkinID="TableFramePanel" ScrollBars="None">

@@ -1,13 +1,11 @@
 using System;
 using System.Configuration;
-using BusinessObjects;
 using System.Web;
 using System.Web.Security;
 using System.Web.UI;
 using System.Web.UI.HtmlControls;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
-using Constants;
 using Resources;
 
 public partial class FilterSettingsPage : BasePage, IFilterSettingsPage

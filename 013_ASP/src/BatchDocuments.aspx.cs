@@ -4,13 +4,7 @@ using System.Web;
 using System.Web.Security;
 using System.Web.UI;
 using System.Web.UI.WebControls;
-using TORLATIX.FCAdministration;
-using TORLATIX.WelleLia.BackupRestoreLib;
-using TORLATIX.FCAdministration.Internal;
 using System.Web.UI.HtmlControls;
-using FCCommonResources;
-using FCCommonHelpers;
-using TORLATIX.FCAdministration.Filtering;
 using AjaxControlToolkit;
 
 	public partial class BatchDocuments: ReportBasePage, IMonitoringPage

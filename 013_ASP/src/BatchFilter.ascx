@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="BatchFilter.ascx.cs" Inherits="BatchFilter" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="BatchFilter.ascx.cs" Inherits="BatchFilter" %>
 <%@ Register Src="DateSelector.ascx" TagName="DateSelector" TagPrefix="uc" %>
 <%@ Register Src="BatchTypeSelector.ascx" TagName="BatchTypeSelector" TagPrefix="uc" %>
 <%@ Register Src="PrioritySelector.ascx" TagName="PrioritySelector" TagPrefix="uc" %>

@@ -9,7 +9,6 @@ using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 
 using System.Data.SqlClient;
-using FCUtils;
 
 public partial class BatchStagesReportUI : System.Web.UI.UserControl
 {
@@ -57,7 +56,7 @@ public partial class BatchStagesReportUI : System.Web.UI.UserControl
     private void loadData()
     {
         string connStr = Configuration.CurrentConnectionString;
-        DataSet ds = SqlDBManager.GetAllBatchTypes(connStr, -1);
+        DataTable ds = SqlDBManager.GetAllBatchTypes(connStr, -1);
         ddlBatchType.DataSource = ds;
         ddlBatchType.DataTextField = "Name";
         ddlBatchType.DataValueField = "Id";

@@ -1,5 +1,5 @@
 <%@ Page Language="C#" MasterPageFile="Filtered.master" AutoEventWireup="true"
-    CodeFile="BatchesReport.aspx.cs" Inherits="BatchesReport"
+    CodeBehind="BatchesReport.aspx.cs" Inherits="BatchesReport"
     meta:resourcekey="PAGE_NAME" UICulture="auto"
     Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" %>
 

@@ -5,7 +5,6 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
-using Administration.Domain;
 
 /// <summary>
 /// Markup-only footer bar: the same four corner divs as the header in reverse order, so the curve

@@ -5,7 +5,6 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
-using Administration.Domain;
 
 /// <summary>
 /// Markup-only header bar: the rounded corners are drawn as four stacked divs from corner 1 to

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeFile="Cleanup.aspx.cs" Inherits="Cleanup" Title="" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeBehind="Cleanup.aspx.cs" Inherits="Cleanup" Title="" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 <%@ Register Src="DayCountSelector.ascx" TagName="DayCountSelector" TagPrefix="uc1" %>
 <%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
 

@@ -41,7 +41,7 @@ public class ClientDocumentsReport : NewReport
         // viewer in a new window. The enum is passed as its integer value.
         ClientScript.RegisterStartupScript(this.GetType(), "OpenCRReport",
                                             "<script>window.open(\"" + String.Format("ReportShow.Aspx?reportType={0}",
-                                                                            (int)ReportType.ClientDocumentsReport) + "\")</script>");
+                                                                            (int)ReportManager.ReportType.ClientDocuments) + "\")</script>");
     }
     #endregion
 

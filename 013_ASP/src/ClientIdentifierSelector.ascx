@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ClientIdentifierSelector.ascx.cs" Inherits="ClientIdentifierSelector" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ClientIdentifierSelector.ascx.cs" Inherits="ClientIdentifierSelector" %>
 <table cellpadding="0" cellspacing="0">
     <tr>
         <td colspan="2"><asp:Literal ID="litCriterion" runat="server" Text="<%$ Resources:Resource, MSG_LBL_SELECT_CLIENTIDENTIFICATIONCRITERION %>" /></td></tr>

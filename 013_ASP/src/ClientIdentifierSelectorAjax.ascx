@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ClientIdentifierSelectorAjax.ascx.cs" Inherits="ClientIdentifierSelectorAjax" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ClientIdentifierSelectorAjax.ascx.cs" Inherits="ASP.clientidentifierselectorajax_ascx" ClassName="clientidentifierselectorajax_ascx_view" %>
 <asp:Literal ID="litCriterion" runat="server" Text="Criterion: " meta:resourcekey="litCriterion"></asp:Literal>
 <p>
     <asp:RadioButton ID="rbtnSourseImage" GroupName="ClientIdentifier" runat="server" AutoPostBack="True" OnCheckedChanged="GroupRBtns_CheckedChanged" />

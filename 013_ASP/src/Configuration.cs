@@ -1,7 +1,7 @@
 using System;
+using static SqlDBManager;
 using System.Data;
 using System.Web;
-using SqlDBManager;
 using System.Configuration;
 
 using Microsoft.Win32;
@@ -78,7 +78,7 @@ public static class Configuration
             if (currentUserId == -1)
             {
                 // The user is resolved by the authenticated identity name of the current request.
-                currentUserId = SqlDBManager.SqlDBManager.GetUser(getCurrentUserName(), CurrentConnectionString);
+                currentUserId = SqlDBManager.GetUser(getCurrentUserName(), CurrentConnectionString);
                 HttpContext.Current.Session["CurrentUserId"] = currentUserId;
             }
 
@@ -105,7 +105,7 @@ public static class Configuration
             {
                 if (!string.IsNullOrEmpty(CurrentConnectionString))
                 {
-                    string value = SqlDBManager.SqlDBManager.GetUserSetting(CurrentConnectionString, -1, "DatabaseVersion");
+                    string value = SqlDBManager.GetUserSetting(CurrentConnectionString, -1, "DatabaseVersion");
                     // Convert.ToInt32 returns 0 for a null string, so a missing setting reads as
                     // version 0, not -1.
                     return Convert.ToInt32(value);
@@ -127,7 +127,7 @@ public static class Configuration
     public static int GetIntSettingOrDefault(string settingMame, int defaultValue)
     {
         int result = defaultValue;
-        string settingValue = SqlDBManager.SqlDBManager.GetUserSetting(CurrentConnectionString, -1, settingMame);
+        string settingValue = SqlDBManager.GetUserSetting(CurrentConnectionString, -1, settingMame);
         if (string.IsNullOrEmpty(settingValue))
             return defaultValue;
         // If the assertion does not throw, result holds 0 from the failed TryParse, not
@@ -295,7 +295,7 @@ public static class Configuration
     /// </summary>
     public static uint GetCurrentEventLogWriteMethod()
     {
-        string value = SqlDBManager.SqlDBManager.GetUserSetting(CurrentConnectionString, -1, getSettingName(FCConstants.SettingType.EventLogWriteEvеntMode));
+        string value = SqlDBManager.GetUserSetting(CurrentConnectionString, -1, getSettingName(FCConstants.SettingType.EventLogWriteEvеntMode));
         if (string.IsNullOrEmpty(value))
         {
             return uint.MaxValue;
@@ -308,7 +308,7 @@ public static class Configuration
     public static void SetCurrentEventLogWriteMethod(uint newMode)
     {
         // Stored as lowercase hex with a 0x prefix, e.g. 31 becomes "0x1f".
-        SqlDBManager.SqlDBManager.SaveUserSetting(CurrentConnectionString, -1, getSettingName(FCConstants.SettingType.EventLogWriteEvеntMode),  String.Format("0x{0:x}", newMode));
+        SqlDBManager.SaveUserSetting(CurrentConnectionString, -1, getSettingName(FCConstants.SettingType.EventLogWriteEvеntMode),  String.Format("0x{0:x}", newMode));
     }
 
 
@@ -472,7 +472,7 @@ public static class Configuration
        
         if (settingValue == -1)
         {
-            string value = SqlDBManager.SqlDBManager.GetUserSetting(CurrentConnectionString, CurrentUserId, settingName);
+            string value = SqlDBManager.GetUserSetting(CurrentConnectionString, CurrentUserId, settingName);
             // Empty database value uses defaultValue; a non-numeric value throws from
             // Convert.ToInt32.
             settingValue = (!string.IsNullOrEmpty(value) ? (Convert.ToInt32(value)) : defaultValue);
@@ -491,7 +491,7 @@ public static class Configuration
         string settingName = getSettingName(settingType);
 
         HttpContext.Current.Session[settingName] = settingValue;
-        SqlDBManager.SqlDBManager.SaveUserSetting(CurrentConnectionString, CurrentUserId, settingName, settingValue.ToString());
+        SqlDBManager.SaveUserSetting(CurrentConnectionString, CurrentUserId, settingName, settingValue.ToString());
     }
 
     private static string getStringUserSetting(string settingName)
@@ -504,7 +504,7 @@ public static class Configuration
             // Without a connection string nothing can be loaded and the empty value is returned.
             if (!string.IsNullOrEmpty(CurrentConnectionString))
             {
-                settingValue = SqlDBManager.SqlDBManager.GetUserSetting(CurrentConnectionString, CurrentUserId, settingName);
+                settingValue = SqlDBManager.GetUserSetting(CurrentConnectionString, CurrentUserId, settingName);
                 HttpContext.Current.Session[settingName] = settingValue;
             }
         }
@@ -518,7 +518,7 @@ public static class Configuration
         // the session.
         if (!string.IsNullOrEmpty(CurrentConnectionString))
         {
-            SqlDBManager.SqlDBManager.SaveUserSetting(CurrentConnectionString, CurrentUserId, settingName, settingValue);
+            SqlDBManager.SaveUserSetting(CurrentConnectionString, CurrentUserId, settingName, settingValue);
         }
     }
 

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="Filtered.master" CodeFile="CorrectorPerBatchReport.aspx.cs" Inherits="CorrectorPerBatchReport" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="Filtered.master" CodeBehind="CorrectorPerBatchReport.aspx.cs" Inherits="CorrectorPerBatchReport" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 <%@ Register Src="~/RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc" %>
 <%@ Register Src="~/TableHeader.ascx" TagName="TableHeader" TagPrefix="uc" %>
 

@@ -1,6 +1,6 @@
 <%@ Register Src="CustomParameter.ascx" TagName="CustomParameter" TagPrefix="uc1" %>
 
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="CustomParameters.ascx.cs" Inherits="CustomParameters" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="CustomParameters.ascx.cs" Inherits="ASP.customparameters_ascx" ClassName="customparameters_ascx_view" %>
 <table width="100%" cellspacing="0" cellpadding="2" class="crParametersTable">
 <tr>
     <td colspan="2" class="crTitle" style="background-image:url('Images/grey_gradient.gif');background-repeat:repeat-x;"> 

@@ -13,7 +13,7 @@ public class CustomReportParameter<T> : CustomReportParameterBase
 
     private string prompt = "";
 
-    public string Prompt
+    public override string Prompt
     {
         get { return prompt; }
         set { prompt = value; }
@@ -43,7 +43,7 @@ public class CustomReportParameter<T> : CustomReportParameterBase
 
     private object defaultValue;
 
-    public object DefaultValue
+    public override object DefaultValue
     {
         get { return defaultValue; }
         set { defaultValue = value; }
@@ -51,7 +51,7 @@ public class CustomReportParameter<T> : CustomReportParameterBase
 
     private PossibleValueItem[] possibleValueList = new PossibleValueItem[0];
 
-    public PossibleValueItem[] PossibleValueList
+    public override PossibleValueItem[] PossibleValueList
     {
         get { return possibleValueList; }
         set { possibleValueList = value; }

@@ -48,7 +48,7 @@ public class CustomReportShow : BasePage, System.Web.SessionState.IRequiresSessi
         {
             // Only the Crystal viewer is refreshed here; the Microsoft viewer is added as
             // returned.
-            Control crystalReportViewer = reportManager.GetCrystalReportViewer();
+            Control crystalReportViewer = (Control)reportManager.GetCrystalReportViewer();
             mainForm.Controls.Add(crystalReportViewer);
             if (isRefreshReport)
             {

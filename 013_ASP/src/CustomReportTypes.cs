@@ -15,5 +15,6 @@ public enum CustomReportParameterType
 public enum CustomReportType
 {
     DataSetReport = 0,
-    CrystalReportQuery = 1
+    CrystalReportQuery = 1,
+    ADOQuery = DataSetReport
 }

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeFile="CustomReports.aspx.cs" Inherits="CustomReports" Title="" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeBehind="CustomReports.aspx.cs" Inherits="CustomReports" Title="" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 
 <asp:Content ID="dataContent" ContentPlaceHolderID="MonitoringContent" runat="server">
     <table width="100%" cellspacing="0" cellpadding="0" style="border: 1px solid #CECFCE"> 

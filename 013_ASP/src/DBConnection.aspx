@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="Monitoring.master" AutoEventWireup="true" CodeFile="DBConnection.aspx.cs" Inherits="DBConnection" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="Monitoring.master" AutoEventWireup="true" CodeBehind="DBConnection.aspx.cs" Inherits="DBConnection" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="MonitoringContent" runat="server">   
 

@@ -5,10 +5,9 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Security.Principal;
-using FrameComponents;
 using System.IO;
 
-public class DBConnection : BasePage, System.Web.SessionState.IRequiresSessionState, IMonitoringPage
+public partial class DBConnection : BasePage, System.Web.SessionState.IRequiresSessionState, IMonitoringPage
 {
     #region Inner classes
 

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="DateSelector.ascx.cs" Inherits="DateSelector" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="DateSelector.ascx.cs" Inherits="ASP.dateselector_ascx" ClassName="dateselector_ascx_view" %>
 
 <table border="0" cellpadding="0" cellspacing="0"><tr>
     <td align="left">

@@ -44,7 +44,7 @@ public partial class DocumentsReport : NewReport
             Configuration.SetSessionValue("SessionSelectedReportParameters", serializedParametersString);
 
             // The enum is cast to int so the query string holds its number, not its name.
-            string reportUrlString = string.Format("ReportShow.Aspx?reportType={0}", (int) ReportTypes.DocumentsReport);
+            string reportUrlString = string.Format("ReportShow.Aspx?reportType={0}", (int) ReportManager.ReportType.Documents);
 
             // The script runs after the postback response loads, opening the report in a new
             // browser window.

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeFile="Downloads.aspx.cs" Inherits="Downloads" Title="" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeBehind="Downloads.aspx.cs" Inherits="Downloads" Title="" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 <%@ Register Src="RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc1" %>
 <asp:Content ID="dataContent" ContentPlaceHolderID="MonitoringContent" runat="server">
     <div class="DownloadsPage">

@@ -8,7 +8,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 
-using SharedTypes;
+
 
 public partial class Downloads : BasePage, System.Web.SessionState.IRequiresSessionState, IMonitoringPage
 {
@@ -20,7 +20,7 @@ public partial class Downloads : BasePage, System.Web.SessionState.IRequiresSess
     {
 
     }
-    public SharedTypes.FCConstants.PageType PageType
+    public FCConstants.PageType PageType
     {
         get
         {

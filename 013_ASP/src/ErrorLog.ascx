@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ErrorLog.ascx.cs" Inherits="ErrorLog" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ErrorLog.ascx.cs" Inherits="ASP.errorlog_ascx" ClassName="errorlog_ascx_view" %>
 <%@ Register Src="~/RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc" %>
 <uc:RoundedHeader ID="roundedHeader" runat="server" />
 <asp:Panel ID="Panel1" runat="server" SkinID="TableFramePanel" ScrollBars="None">

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ErrorsFilter.ascx.cs" Inherits="ErrorsFilter" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ErrorsFilter.ascx.cs" Inherits="ErrorsFilter" %>
 <%@ Register Src="DateSelector.ascx" TagName="DateSelector" TagPrefix="uc1" %>
 <%@ Register Src="RoleSelector.ascx" TagName="RoleSelector" TagPrefix="uc2" %>
 <%@ Register Src="ProjectAssociateSelector.ascx" TagName="ProjectAssociateSelector" TagPrefix="uc3" %>

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="EventFilter.ascx.cs" Inherits="EventFilter" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="EventFilter.ascx.cs" Inherits="EventFilter" %>
 <%@ Register Src="~/DateSelector.ascx" TagName="DateSelector" TagPrefix="uc" %>
 <%@ Register Src="~/OperatorSelector.ascx" TagName="OperatorSelector" TagPrefix="uc" %>
 <%@ Register Src="~/BatchSelector.ascx" TagName="BatchSelector" TagPrefix="uc" %>

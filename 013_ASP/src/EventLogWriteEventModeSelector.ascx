@@ -7,7 +7,7 @@
 <%@ Assembly name="System.Data.DataSetExtensions, Version=3.5.0.0, Culture=neutral, PublicKeyToken=B77A5C561934E089"%>
 <%@ Assembly Name="Domain_Administration" %>
 
-<%@ Control Language="C#" AutoEventWireup="false" CodeFile="EventLogWriteEventModeSelector.ascx.cs" Inherits="EventLogWriteEventModeSelector" %>
+<%@ Control Language="C#" AutoEventWireup="false" CodeBehind="EventLogWriteEventModeSelector.ascx.cs" Inherits="ASP.eventlogwriteeventmodeselector_ascx" ClassName="eventlogwriteeventmodeselector_ascx_view" %>
 
 <asp:UpdatePanel ID="UP" runat="server">
 <ContentTemplate>

@@ -5,7 +5,6 @@ using System.Data.SqlTypes;
 using System.Web.UI;
 using System.Web.UI.WebControls;
 using AjaxControlToolkit;
-using Administration.Web;
 
 /// <summary>
 ///Данный контрол предназначен для выбора режима обработки событий SQLEventMonitor-а

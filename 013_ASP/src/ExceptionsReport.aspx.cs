@@ -14,7 +14,7 @@ public partial class ExceptionsReport : NewReport
             Configuration.SetSessionValue("SessionSelectedReportParameters", parametersString);
             // The startup script opens ReportShow in a new window with the report type as its
             // integer value, so that value must match what ReportShow expects.
-            ClientScript.RegisterStartupScript(GetType(), "OpenCRReport", "<script>window.open(\"" + String.Format("ReportShow.Aspx?reportType={0}", (int)ReportManager.ReportType.ExceptionsReport) + "\")</script>");
+            ClientScript.RegisterStartupScript(GetType(), "OpenCRReport", "<script>window.open(\"" + String.Format("ReportShow.Aspx?reportType={0}", (int)ReportManager.ReportType.Exceptions) + "\")</script>");
         }
     }
 }

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ExceptionsReportParametersUI.ascx.cs"
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ExceptionsReportParametersUI.ascx.cs"
     Inherits="ExceptionsReportParametersUI" %>
 <%@ Register Src="DateIntervalSelector.ascx" TagName="DateIntervalSelector" TagPrefix="uc1" %>
 <%@ Register Src="ProjectSelector.ascx" TagName="ProjectSelector" TagPrefix="uc2" %>

@@ -42,9 +42,9 @@ public partial class ExceptionsReportParametersUI : System.Web.UI.UserControl
         get { return (System.Web.Profile.DefaultProfile)Context.Profile; }
     }
 
-    protected global_asax ApplicationInstance
+    protected ASP.global_asax ApplicationInstance
     {
-        get { return (global_asax)Context.ApplicationInstance; }
+        get { return (ASP.global_asax)Context.ApplicationInstance; }
     }
 
 }

@@ -2,7 +2,7 @@
 /// Registry locations and value names. The subkey is relative and is combined with one of the two
 /// root names below. Each doubled backslash in the literal is a single path separator.
 /// </summary>
-public static class FCConstants
+public static partial class FCConstants
 {
     public const string WelleLiaRegKey = "Software\\TORLATIX\\WelleLia\\11.0";
     public const string RootCurrentUser = "HKEY_CURRENT_USER";
@@ -370,7 +370,19 @@ public static class FCConstants
         OtherReports = 31,
         MaillingSettings = 32,
         Notifications = 33,
-        SLABatchs = 34
+        SLABatchs = 34,
+
+        // Names that callers spell otherwise, pointed at the pages above; the last four name pages
+        // of other code bases that this console does not have.
+        None = -1,
+        BATCHES = Batches, TASKS = Tasks, SESSIONS = Sessions, EVENT_LOG = Events, ERROR_LOG = Errors,
+        FULL_CORRECTOR = CorrectorFullReport, GENERAL_CORRECTOR = CorrectorGeneralReport,
+        FULL_VERIFICATOR = VerificatorFullReport, GENERAL_VERIFICATOR = VerificatorGeneralReport,
+        FULL_SCANNERS = ScannersFullReport, VERIFICATOR_BATCH = VerificatorBatchReport,
+        Batch = Batches, Task = Tasks, Session = Sessions, EventLog = Events, ErrorLog = Errors, BatchGeneral = BatchReport,
+        Corrector = CorrectorFullReport, CorrectorGeneral = CorrectorGeneralReport, Verificator = VerificatorFullReport,
+        VerificatorGeneral = VerificatorGeneralReport, FullScanner = ScannersFullReport, VerificatorBatch = VerificatorBatchReport,
+        SessionStatistics = 100, BatchCorrected = 101, BatchClosed = 102, ReworkPagesStatistic = 103
     }
 
     public enum PrincipalType

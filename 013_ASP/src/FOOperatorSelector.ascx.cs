@@ -1,7 +1,6 @@
 using System;
 using System.Web.UI;
 using System.Web.UI.WebControls;
-using Administration.Web;
 
 /// <summary>
 /// Drop-down of founding operators; "-1" marks the "none selected" item, which UserId maps to an

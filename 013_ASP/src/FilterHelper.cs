@@ -3,10 +3,6 @@ using System.Collections;
 using System.Text;
 using System.Data.Common;
 
-using Com.Cylarel.Sendero.BatchState;
-using Sendero.Shared;
-using Sendero.Shared.DALight;
-using Sendero.DocSecure.Shared.BL;
 
 #region FilterHelper class
 

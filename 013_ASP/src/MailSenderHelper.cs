@@ -7,6 +7,7 @@ public class MailSenderHelper
     /// </summary>
     public enum MessageType
     {
+        UndefinedMessageType = 0,
         GeneralNotification = 1,
         LicensePagesCountNotification = 2,
         LicenseExpirationDateNotification = 3,

@@ -3,9 +3,6 @@ using System.Web;
 using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Data.SqlClient;
-using ZENLANIX.i10.Misc;
-using ZENLANIX.i10.Data;
-using ZENLANIX.i10.Admin;
 
 
 public partial class MonitoringEventLog : ReportBasePage, IMonitoringPage
@@ -88,9 +85,9 @@ public partial class MonitoringEventLog : ReportBasePage, IMonitoringPage
 		}
 	}
 
-	protected override Reports.ReportManager.ReportType ReportType
+	protected override ReportManager.ReportType ReportType
 	{
-		get { return Reports.ReportManager.ReportType.EventLog; }
+		get { return ReportManager.ReportType.EventLog; }
 	}
 
 	protected override GridView CurrentView

@@ -1,6 +1,5 @@
 using System;
 using System.Web.UI.WebControls;
-using FCSystem.Administration;
 
 public partial class MonitoringTasks : ReportBasePage, IMonitoringPage
 {
@@ -29,7 +28,7 @@ public partial class MonitoringTasks : ReportBasePage, IMonitoringPage
     {
         // The project id is refreshed on each call so the grid follows a project switch without
         // reloading the page.
-        tasksSource.SelectParameters["projectId"].DefaultValue = FCSystem.Administration.Configuration.CurrentProjectId.ToString();
+        tasksSource.SelectParameters["projectId"].DefaultValue = Configuration.CurrentProjectId.ToString();
         tasksView.DataBind();
     }
 
@@ -65,11 +64,11 @@ public partial class MonitoringTasks : ReportBasePage, IMonitoringPage
 
     protected void Page_Load(Object sender, EventArgs e)
     {
-        string connectionString = FCSystem.Administration.Configuration.CurrentConnectionString;
+        string connectionString = Configuration.CurrentConnectionString;
         if (!IsPostBack)
         {
-            FCSystem.Administration.Configuration.CurrentMenuItem = "MonitoringItem";
-            tasksSource.SelectParameters["projectId"].DefaultValue = FCSystem.Administration.Configuration.CurrentProjectId.ToString();
+            Configuration.CurrentMenuItem = "MonitoringItem";
+            tasksSource.SelectParameters["projectId"].DefaultValue = Configuration.CurrentProjectId.ToString();
             // The filter is applied only on the first load; postbacks keep the parameters already
             // set.
             ApplyCurrentFilter();

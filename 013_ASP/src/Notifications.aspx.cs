@@ -6,7 +6,6 @@ using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 using System.Data;
 
-using Administration.UserControl;
 
 public partial class Notifications : BasePage, IMonitoringPage
 {

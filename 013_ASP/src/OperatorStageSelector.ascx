@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="OperatorStageSelector.ascx.cs" Inherits="OperatorStageSelector" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="OperatorStageSelector.ascx.cs" Inherits="ASP.operatorstageselector_ascx" ClassName="operatorstageselector_ascx_view" %>
 <div>
     <asp:Literal ID="litOperator" runat="server" Text="<%$ Resources:Resource, MSG_LBL_OPERATOR %>"></asp:Literal>
 </div>

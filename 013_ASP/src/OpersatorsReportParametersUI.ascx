@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="OpersatorsReportParametersUI.ascx.cs" Inherits="OpersatorsReportParametersUI" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="OpersatorsReportParametersUI.ascx.cs" Inherits="ASP.opersatorsreportparametersui_ascx" ClassName="opersatorsreportparametersui_ascx_view" %>
 <%@ Register Src="~/ProjectSelector.ascx" TagName="ProjectSelector" TagPrefix="uc1" %>
 <%@ Register Src="~/DateIntervalSelector.ascx" TagName="DateIntervalSelector" TagPrefix="uc2" %>
 <%@ Register Src="~/OperatorStageSelector.ascx" TagName="OperatorStageSelector" TagPrefix="uc3" %>

@@ -1,6 +1,6 @@
 <%@ Page Title="" Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" 
     ViewStateEncryptionMode="Never" Theme="DefaultTheme" MaintainScrollPositionOnPostBack="true" 
-    CodeFile="OutOfProcDocuments.aspx.cs" Inherits="OutOfProcDocuments" meta:resourcekey="PAGE_NAME" %>
+    CodeBehind="OutOfProcDocuments.aspx.cs" Inherits="OutOfProcDocuments" meta:resourcekey="PAGE_NAME" %>
 
 <asp:Content ContentPlaceHolderID="MonitoringContent" runat="server">
     <!-- AsyncPostBackTimeout="900" Должно быть больше таймаута выполнения SQL комманды -->

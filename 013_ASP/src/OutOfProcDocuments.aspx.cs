@@ -6,8 +6,6 @@ using System.Text;
 using System.Web;
 using System.Web.SessionState;
 
-using QuataVik.RentaRia.Utils;
-using QuataVik.RentaRia.Utils.ApplicationServer;
 
 public partial class OutOfProcDocuments : BasePage, IRequiresSessionState, IMonitoringPage
 {
@@ -54,7 +52,7 @@ public partial class OutOfProcDocuments : BasePage, IRequiresSessionState, IMoni
         mainScriptManager.AsyncPostBackTimeout = 1200;
         var connectionString =  Configuration.CurrentConnectionString;
 
-        var accsess = QuataVik.RentaRia.Utils.SqlDBManager.HasAdminPermission(connectionString, userId);
+        var accsess = SqlDBManager.HasAdminPermission(connectionString, userId);
 
         if (!accsess)
         {

@@ -10,7 +10,6 @@ using System.Web.UI.HtmlControls;
 
 using System.Data.SqlClient;
 
-using FCUtils;
 
 public partial class PermissionsRequests : BasePage, IMonitoringPage
 {

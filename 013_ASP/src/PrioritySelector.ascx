@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" Inherits="PrioritySelector" CodeBehind="PrioritySelector.ascx.cs" EnableViewState="true"%>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="ASP.priorityselector_ascx" ClassName="priorityselector_ascx_view" CodeBehind="PrioritySelector.ascx.cs" EnableViewState="true"%>
 <asp:DropDownList ID="priorityList" runat="server" Width="200px" AppendDataBoundItems="true" >
     <asp:ListItem Value="-1" Text="<%$ Resources:Resource, ALL_PRIORITY_ITEM %>"></asp:ListItem>
     <asp:ListItem Value="0" Text="<%$ Resources:Resource, PRIORITY_VALUE_0 %>"></asp:ListItem>

@@ -5,7 +5,6 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
-using Administration.Domain;
 
 /// <summary>
 /// Drop-down of priorities where the "-1" item means any priority; it is reported as an empty

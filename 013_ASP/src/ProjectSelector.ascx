@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ProjectSelector.ascx.cs" Inherits="ProjectSelector" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="ProjectSelector.ascx.cs" Inherits="ASP.projectselector_ascx" ClassName="projectselector_ascx_view" %>
 <asp:DropDownList ID="projectsList" runat="server" CssClass="projectsDDLList" AutoPostBack="true"
     ClientIDMode="Static" AppendDataBoundItems="true" EnableViewState="true"
     OnSelectedIndexChanged="projectsList_SelectedIndexChanged">

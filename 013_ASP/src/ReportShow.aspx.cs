@@ -7,7 +7,7 @@ using System.Web.Security;
 using System.Web.UI.HtmlControls;
 using Microsoft.Reporting.WebForms;
 
-public class ReportShow : BasePage
+public partial class ReportShow : BasePage
 {
     protected ScriptManager scriptManager;
     protected HtmlForm mainForm;
@@ -76,7 +76,7 @@ public class ReportShow : BasePage
         }
         else
         {
-            Control viewer = reportManager.GetCrystalReportViewer();
+            Control viewer = (Control)reportManager.GetCrystalReportViewer();
             mainForm.Controls.Add(viewer);
 
             // Only the Crystal path refreshes, and only on first load, so postbacks do not run the

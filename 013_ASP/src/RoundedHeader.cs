@@ -10,7 +10,7 @@ using System.Web.UI.HtmlControls;
 /// <summary>
 /// Code-behind for the decorative header; it has no behaviour of its own.
 /// </summary>
-public class RoundedHeader : System.Web.UI.UserControl
+public partial class RoundedHeader : System.Web.UI.UserControl
 {
     protected DefaultProfile Profile
     {

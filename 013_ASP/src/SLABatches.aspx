@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="Filtered.master" AutoEventWireup="true" CodeFile="SLABatches.aspx.cs" Inherits="SLABatches" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="Filtered.master" AutoEventWireup="true" CodeBehind="SLABatches.aspx.cs" Inherits="SLABatches" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 <%@ Register Src="~/RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc" %>
 <%@ Register Src="~/TableHeader.ascx" TagName="TableHeader" TagPrefix="uc" %>
 <asp:Content ID="dataContent" ContentPlaceHolderID="MainContent" runat="server">

@@ -1441,7 +1441,7 @@ public static class SqlDBManager
     /// <summary>
     /// A null projectId, batchTypeId or batchId is sent as NULL.
     /// </summary>
-    public static void AddMessageSubscription(string connString, int principalId, MailSenderHelper.MessageType messageType, int? projectId, int? batchTypeId, int? batchId)
+    public static void AddMessageSubscription(string connString, int principalId, MailSenderHelper.MessageType messageType, int? projectId = null, int? batchTypeId = null, int? batchId = null)
     {
         DbCommand cmd = createCommand(connString, StoredProcAddMessageSubscription);
 
@@ -1805,7 +1805,21 @@ public static class SqlDBManager
         ErrorLog = 10,
         FullScanner = 11,
         VerificatorBatch = 12,
-        SLABatchs = 13
+        SLABatchs = 13,
+
+        // Names that callers spell otherwise, pointed at the filter types above (by the filter
+        // editor and the filter description that each one uses).
+        NONE = None, BATCH = Batch, TASK = Task, SESSION = Session, VERIFICATOR = Verificator, CORRECTOR = Corrector,
+        EVENT_LOG = EventLog, BATCH_MANAGEMENT = BatchGeneral, VERIFICATOR_GENERAL = VerificatorGeneral,
+        CORRECTOR_GENERAL = CorrectorGeneral, ERROR_LOG = ErrorLog, FULL_SCANNERS = FullScanner,
+        VERIFICATOR_BATCH = VerificatorBatch, SLA_BATCH = SLABatchs,
+        BatchFilter = Batch, TaskFilter = Task, SessionFilter = Session, EventLogFilter = EventLog, ErrorLogFilter = ErrorLog,
+        BatchesPerUserFilter = Verificator, TaskPerUserFilter = Corrector,
+        DeletedDocsPerStageFilter = BatchGeneral, DeletedXMLPerStageFilter = VerificatorGeneral, DeletedTiffPerStageFilter = CorrectorGeneral,
+        FullScanningFilter = FullScanner, FullQCingFilter = VerificatorBatch, FrontOfficeOperatorsPerfomanceReportFilter = SLABatchs,
+        VerificationBatch = Verificator, CorrectionBatch = Corrector,
+        TodayWorking = BatchGeneral, AnyDateWorking = VerificatorGeneral, UserExplorer = CorrectorGeneral,
+        FullVerificationBatch = VerificatorBatch, FullCorrectionBatch = FullScanner, SLABatches = SLABatchs
     }
 
     public enum FilterSettingType
@@ -3262,6 +3276,7 @@ public static class SqlDBManager
     {
         MSSQL = 1,
         Oracle = 2,
+        MsSQL = MSSQL,
     }
     #region Connection Notes
 

@@ -1,5 +1,5 @@
 <%@ Page Title="Полный отчет по операторам сканирования" Language="C#" MasterPageFile="Filtered.master"  AutoEventWireup="true"
-    CodeFile="ScannersFullReport.aspx.cs" Inherits="ScannersFullReport"
+    CodeBehind="ScannersFullReport.aspx.cs" Inherits="ScannersFullReport"
     MaintainScrollPositionOnPostBack="true"
     UICulture="auto" meta:resourcekey="PAGE_NAME" %>
 

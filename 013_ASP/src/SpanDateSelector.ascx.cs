@@ -7,7 +7,6 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
-using Administration.Domain;
 
 /// <summary>
 /// Date text box with a calendar popup button and a server check that the typed date lies within

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="StageSelector.ascx.cs" Inherits="StageSelector" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="StageSelector.ascx.cs" Inherits="ASP.stageselector_ascx" ClassName="stageselector_ascx_view" %>
 <asp:DropDownList ID="stagesList" runat="server" Width="200px">
     <asp:ListItem Value="-1" Text="<%$ Resources:Resource, ALL_STAGES_ITEM %>">AllStagesItem</asp:ListItem>
     <asp:ListItem Value="-2" Text="<%$ Resources:Resource, ALL_STAGES_WO_PROCESSED_ITEM %>">wo processed</asp:ListItem>

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="Project.master" AutoEventWireup="true" CodeFile="Stages.aspx.cs" Inherits="Stages" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="Project.master" AutoEventWireup="true" CodeBehind="Stages.aspx.cs" Inherits="Stages" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 <%@ Register Src="RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="ProjectContent" runat="server">

@@ -7,7 +7,6 @@ using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
-using Administration.Domain;
 
 /// <summary>
 /// Drop-down of workstation types where the "-1" item means all types.

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="TableHeader.ascx.cs" Inherits="TableHeader" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="TableHeader.ascx.cs" Inherits="ASP.tableheader_ascx" ClassName="tableheader_ascx_view" %>
 
 <table cellpadding="0" cellspacing="0" width="100%"><tr valign="middle">
     <td align="left">

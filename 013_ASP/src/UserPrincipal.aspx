@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeFile="UserPrincipal.aspx.cs"
+<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeBehind="UserPrincipal.aspx.cs"
     Inherits="UserPrincipal" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never"
     MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 

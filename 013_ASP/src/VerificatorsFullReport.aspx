@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="Filtered.master" AutoEventWireup="true" CodeFile="VerificatorsFullReport.aspx.cs" Inherits="VerificatorsFullReport" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
+<%@ Page Language="C#" MasterPageFile="Filtered.master" AutoEventWireup="true" CodeBehind="VerificatorsFullReport.aspx.cs" Inherits="VerificatorsFullReport" UICulture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" meta:resourcekey="PAGE_NAME" %>
 <%@ MasterType TypeName="FilteredPage" %>
 <%@ Register Src="RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc1" %>
 <%@ Register Src="TableHeader.ascx" TagName="TableHeader" TagPrefix="uc2" %>

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="WorkstationsReportParametersUI.ascx.cs"
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="WorkstationsReportParametersUI.ascx.cs"
     Inherits="WorkstationsReportParametersUI" %>
 <%@ Register Src="SimpleProjectSelector.ascx" TagName="SimpleProjectSelector" TagPrefix="uc4" %>
 

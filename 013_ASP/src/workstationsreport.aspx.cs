@@ -17,7 +17,7 @@ public partial class WorkstationsReport : NewReport
 
             // ReportShow.Aspx opens in a new window with the report type as an integer, so the
             // enum's numeric value must stay stable.
-            ClientScript.RegisterStartupScript(this.GetType(), "OpenCRReport", "<script>window.open(\"" + string.Format("ReportShow.Aspx?reportType={0}", (int)ReportManager.ReportType.WorkstationsReport) + "\")</script>");
+            ClientScript.RegisterStartupScript(this.GetType(), "OpenCRReport", "<script>window.open(\"" + string.Format("ReportShow.Aspx?reportType={0}", (int)ReportManager.ReportType.Workstations) + "\")</script>");
         }
     }
     #endregion

@@ -177,7 +177,7 @@ namespace ASP {
         private global::ASP.tableheader_ascx @__BuildControltableHeader() {
             global::ASP.tableheader_ascx @__ctrl;
             #line 124 "Sessions.aspx"
-            @__ctrl = new global::ASP.tableheader_ascx();
+            @__ctrl = ((global::ASP.tableheader_ascx)(this.LoadControl("~/TableHeader.ascx")));
             #line default
             #line hidden
             #line 124 "Sessions.aspx"

@@ -97,7 +97,7 @@ namespace ASP {
         }
 
         private customparameters_ascx __BuildControlCustomParameters() {
-            customparameters_ascx parameters = new customparameters_ascx();
+            customparameters_ascx parameters = ((customparameters_ascx)(this.LoadControl("~/CustomParameters.ascx")));
             this.CustomParameters = parameters;
             parameters.InitializeAsUserControl(this.Page);
             parameters.ID = "CustomParameters";

@@ -32,7 +32,7 @@ namespace ASP {
         }
 
         private projectselector_ascx BuildProjectSelector() {
-            projectselector_ascx selector = new projectselector_ascx();
+            projectselector_ascx selector = ((projectselector_ascx)(this.LoadControl("~/ProjectSelector.ascx")));
             this.projectSelector = selector;
             selector.InitializeAsUserControl(this.Page);
             selector.ID = "projectSelector";
@@ -50,7 +50,7 @@ namespace ASP {
         }
 
         private clientidentifierselectorajax_ascx BuildClientIdentifierSelector() {
-            clientidentifierselectorajax_ascx selector = new clientidentifierselectorajax_ascx();
+            clientidentifierselectorajax_ascx selector = ((clientidentifierselectorajax_ascx)(this.LoadControl("~/ClientIdentifierSelectorAjax.ascx")));
             this.ClientIdentifierSelector = selector;
             selector.InitializeAsUserControl(this.Page);
             selector.ID = "ClientIdentifierSelector";

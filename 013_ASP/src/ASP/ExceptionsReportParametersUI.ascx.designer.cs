@@ -34,7 +34,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private projectselector_ascx __BuildControlprojectSelector() {
             ASP.projectselector_ascx @__ctrl;
-            @__ctrl = new ASP.projectselector_ascx();
+            @__ctrl = ((ASP.projectselector_ascx)(this.LoadControl("~/ProjectSelector.ascx")));
             this.projectSelector = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "projectSelector";
@@ -80,7 +80,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private seniorverificatorselector_ascx __BuildControlSeniorVerificatorSelector() {
             ASP.seniorverificatorselector_ascx @__ctrl;
-            @__ctrl = new ASP.seniorverificatorselector_ascx();
+            @__ctrl = ((ASP.seniorverificatorselector_ascx)(this.LoadControl("~/SeniorVerificatorSelector.ascx")));
             this.SeniorVerificatorSelector = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "SeniorVerificatorSelector";

@@ -61,7 +61,7 @@ namespace ASP
         private stagesbrief_ascx __BuildControlstages()
         {
             stagesbrief_ascx @__ctrl;
-            @__ctrl = new stagesbrief_ascx();
+            @__ctrl = ((stagesbrief_ascx)(this.LoadControl("~/StagesBrief.ascx")));
             
 stages = @__ctrl;
 @__ctrl.InitializeAsUserControl(this.Page);
@@ -73,7 +73,7 @@ stages = @__ctrl;
         private errorlog_ascx __BuildControlerrorLog()
         {
             errorlog_ascx @__ctrl;
-            @__ctrl = new errorlog_ascx();
+            @__ctrl = ((errorlog_ascx)(this.LoadControl("~/ErrorLog.ascx")));
             
 errorLog = @__ctrl;
 @__ctrl.InitializeAsUserControl(this.Page);
@@ -85,7 +85,7 @@ errorLog = @__ctrl;
         private productivity_ascx __BuildControlproductivity()
         {
             productivity_ascx @__ctrl;
-            @__ctrl = new productivity_ascx();
+            @__ctrl = ((productivity_ascx)(this.LoadControl("~/Productivity.ascx")));
             
 productivity = @__ctrl;
 @__ctrl.InitializeAsUserControl(this.Page);
@@ -97,7 +97,7 @@ productivity = @__ctrl;
         private activestations_ascx __BuildControlactiveStations()
         {
             activestations_ascx @__ctrl;
-            @__ctrl = new activestations_ascx();
+            @__ctrl = ((activestations_ascx)(this.LoadControl("~/ActiveStations.ascx")));
             
 activeStations = @__ctrl;
 @__ctrl.InitializeAsUserControl(this.Page);

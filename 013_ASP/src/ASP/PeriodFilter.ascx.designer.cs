@@ -99,7 +99,7 @@ namespace ASP {
         [global::System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.dateselector_ascx __BuildControldateFrom() {
             global::ASP.dateselector_ascx @__ctrl;
-            @__ctrl = new global::ASP.dateselector_ascx();
+            @__ctrl = ((global::ASP.dateselector_ascx)(this.LoadControl("~/DateSelector.ascx")));
             this.dateFrom = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "dateFrom";
@@ -116,7 +116,7 @@ namespace ASP {
         [global::System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.dateselector_ascx __BuildControldateTo() {
             global::ASP.dateselector_ascx @__ctrl;
-            @__ctrl = new global::ASP.dateselector_ascx();
+            @__ctrl = ((global::ASP.dateselector_ascx)(this.LoadControl("~/DateSelector.ascx")));
             this.dateTo = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "dateTo";

@@ -43,7 +43,7 @@ namespace ASP
 
         private simpleprojectselector_ascx BuildProjectSelector()
         {
-            simpleprojectselector_ascx selector = new simpleprojectselector_ascx();
+            simpleprojectselector_ascx selector = ((simpleprojectselector_ascx)(this.LoadControl("~/SimpleProjectSelector.ascx")));
             ProjectSelector = selector;
             selector.InitializeAsUserControl(Page);
             selector.ID = "ProjectSelector";

@@ -7,7 +7,7 @@ namespace ASP {
     using System.Web.UI.WebControls.WebParts;
 
     [System.Runtime.CompilerServices.CompilerGlobalScopeAttribute()]
-    public class principalusersselector_ascx : Administration.PrincipalUsersSelector {
+    public class principalusersselector_ascx : PrincipalUsersSelector {
         
         private static bool __initialized;
         

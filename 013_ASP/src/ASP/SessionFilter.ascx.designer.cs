@@ -216,7 +216,7 @@ namespace ASP {
         [global::System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.batchtypeselector_ascx __BuildControlbatchTypeSelector() {
             global::ASP.batchtypeselector_ascx @__ctrl;
-            @__ctrl = new global::ASP.batchtypeselector_ascx();
+            @__ctrl = ((global::ASP.batchtypeselector_ascx)(this.LoadControl("~/BatchTypeSelector.ascx")));
             this.batchTypeSelector = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "batchTypeSelector";
@@ -232,7 +232,7 @@ namespace ASP {
         [global::System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.stageselector_ascx __BuildControlstageSelector() {
             global::ASP.stageselector_ascx @__ctrl;
-            @__ctrl = new global::ASP.stageselector_ascx();
+            @__ctrl = ((global::ASP.stageselector_ascx)(this.LoadControl("~/StageSelector.ascx")));
             this.stageSelector = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "stageSelector";
@@ -264,7 +264,7 @@ namespace ASP {
         [global::System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.roleselector_ascx __BuildControlroleSelector() {
             global::ASP.roleselector_ascx @__ctrl;
-            @__ctrl = new global::ASP.roleselector_ascx();
+            @__ctrl = ((global::ASP.roleselector_ascx)(this.LoadControl("~/RoleSelector.ascx")));
             this.roleSelector = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "roleSelector";
@@ -298,7 +298,7 @@ namespace ASP {
         [global::System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.operatorselector_ascx __BuildControloperatorSelector() {
             global::ASP.operatorselector_ascx @__ctrl;
-            @__ctrl = new global::ASP.operatorselector_ascx();
+            @__ctrl = ((global::ASP.operatorselector_ascx)(this.LoadControl("~/OperatorSelector.ascx")));
             this.operatorSelector = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "operatorSelector";

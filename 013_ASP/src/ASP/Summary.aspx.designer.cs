@@ -49,7 +49,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private stagesbrief_ascx __BuildControlstages() {
             ASP.stagesbrief_ascx @__ctrl;
-            @__ctrl = new ASP.stagesbrief_ascx();
+            @__ctrl = ((ASP.stagesbrief_ascx)(this.LoadControl("~/StagesBrief.ascx")));
             this.stages = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "stages";
@@ -59,7 +59,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private errorlog_ascx __BuildControlerrorLog() {
             ASP.errorlog_ascx @__ctrl;
-            @__ctrl = new ASP.errorlog_ascx();
+            @__ctrl = ((ASP.errorlog_ascx)(this.LoadControl("~/ErrorLog.ascx")));
             this.errorLog = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "errorLog";
@@ -89,7 +89,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private productivity_ascx __BuildControlproductivity() {
             ASP.productivity_ascx @__ctrl;
-            @__ctrl = new ASP.productivity_ascx();
+            @__ctrl = ((ASP.productivity_ascx)(this.LoadControl("~/Productivity.ascx")));
             this.productivity = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "productivity";
@@ -99,7 +99,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private activestations_ascx __BuildControlactiveStations() {
             ASP.activestations_ascx @__ctrl;
-            @__ctrl = new ASP.activestations_ascx();
+            @__ctrl = ((ASP.activestations_ascx)(this.LoadControl("~/ActiveStations.ascx")));
             this.activeStations = @__ctrl;
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "activeStations";

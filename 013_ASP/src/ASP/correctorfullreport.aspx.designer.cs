@@ -156,7 +156,7 @@ namespace ASP {
         private global::ASP.tableheader_ascx @__BuildControltableHeader() {
             global::ASP.tableheader_ascx @__ctrl;
             #line 40 "CorrectorFullReport.aspx"
-            @__ctrl = new global::ASP.tableheader_ascx();
+            @__ctrl = ((global::ASP.tableheader_ascx)(this.LoadControl("~/TableHeader.ascx")));
             
             #line default
             #line hidden

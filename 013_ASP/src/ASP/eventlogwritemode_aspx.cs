@@ -52,7 +52,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCode()]
         private global::ASP.eventlogwriteeventmodeselector_ascx __BuildControlWriteEventModeSelector() {
             global::ASP.eventlogwriteeventmodeselector_ascx __ctrl;
-            __ctrl = new global::ASP.eventlogwriteeventmodeselector_ascx();
+            __ctrl = ((global::ASP.eventlogwriteeventmodeselector_ascx)(this.LoadControl("~/EventLogWriteEventModeSelector.ascx")));
             this.WriteEventModeSelector = __ctrl;
             __ctrl.InitializeAsUserControl(this.Page);
             __ctrl.ID = "WriteEventModeSelector";

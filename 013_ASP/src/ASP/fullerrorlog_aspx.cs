@@ -91,7 +91,7 @@ namespace ASP
     [DebuggerNonUserCode]
     private tableheader_ascx __BuildControltableHeader()
     {
-      tableheader_ascx @this = new tableheader_ascx();
+      tableheader_ascx @this = ((tableheader_ascx)(this.LoadControl("~/TableHeader.ascx")));
       this.tableHeader = @this;
       ((UserControl) @this).InitializeAsUserControl((Page) this.Page);
       @this.ID = "tableHeader";

@@ -110,7 +110,7 @@ namespace ASP
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private tableheader_ascx @__BuildControltableHeader() {
             tableheader_ascx @__ctrl;
-            @__ctrl = new tableheader_ascx();
+            @__ctrl = ((tableheader_ascx)(this.LoadControl("~/TableHeader.ascx")));
             this.tableHeader = @__ctrl;
             global::System.Web.UI.TemplateControl @__parser = this;
             ((global::System.Web.UI.UserControl)(@__ctrl)).InitializeAsUserControl(@__parser.Page);

@@ -428,7 +428,7 @@ namespace ASP
         [DebuggerNonUserCode()]
         private principalgroups_ascx __BuildControl__control19() {
             principalgroups_ascx @__ctrl;
-            @__ctrl = new principalgroups_ascx();
+            @__ctrl = ((principalgroups_ascx)(this.LoadControl("~/PrincipalGroups.ascx")));
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "Groups";
             @__ctrl.DataBinding += new System.EventHandler(this.__DataBinding__control19);
@@ -479,7 +479,7 @@ namespace ASP
         [DebuggerNonUserCode()]
         private principalroles_ascx __BuildControl__control22() {
             principalroles_ascx @__ctrl;
-            @__ctrl = new principalroles_ascx();
+            @__ctrl = ((principalroles_ascx)(this.LoadControl("~/PrincipalRoles.ascx")));
             @__ctrl.InitializeAsUserControl(this.Page);
             @__ctrl.ID = "Roles";
             @__ctrl.DataBinding += new System.EventHandler(this.__DataBinding__control22);

@@ -52,7 +52,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCode()]
         private dateselector_ascx __BuildControldateFrom() {
             global::ASP.dateselector_ascx __ctrl;
-            __ctrl = new global::ASP.dateselector_ascx();
+            __ctrl = ((global::ASP.dateselector_ascx)(this.LoadControl("~/DateSelector.ascx")));
             this.dateFrom = __ctrl;
             __ctrl.InitializeAsUserControl(this.Page);
             __ctrl.ID = "dateFrom";
@@ -63,7 +63,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCode()]
         private dateselector_ascx __BuildControldateTo() {
             global::ASP.dateselector_ascx __ctrl;
-            __ctrl = new global::ASP.dateselector_ascx();
+            __ctrl = ((global::ASP.dateselector_ascx)(this.LoadControl("~/DateSelector.ascx")));
             this.dateTo = __ctrl;
             __ctrl.InitializeAsUserControl(this.Page);
             __ctrl.ID = "dateTo";
@@ -77,7 +77,7 @@ namespace ASP {
         [System.Diagnostics.DebuggerNonUserCode()]
         private operatorselector_ascx __BuildControloperatorSelector() {
             global::ASP.operatorselector_ascx __ctrl;
-            __ctrl = new global::ASP.operatorselector_ascx();
+            __ctrl = ((global::ASP.operatorselector_ascx)(this.LoadControl("~/OperatorSelector.ascx")));
             this.operatorSelector = __ctrl;
             __ctrl.InitializeAsUserControl(this.Page);
             // This ID and the dateFrom and dateTo IDs must match the field names the code-behind

@@ -105,7 +105,7 @@ namespace ASP
         /// </summary>
         private tableheader_ascx __BuildControltableHeader()
         {
-            tableheader_ascx header = new tableheader_ascx();
+            tableheader_ascx header = ((tableheader_ascx)(this.LoadControl("~/TableHeader.ascx")));
             tableHeader = header;
             header.InitializeAsUserControl(Page);
             header.ID = "tableHeader";

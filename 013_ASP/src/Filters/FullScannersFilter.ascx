@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="FullScannersFilter.aspx.cs" Inherits="FullScannersFilter" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="FullScannersFilter.aspx.cs" Inherits="FullScannersFilter" %>
 <%@ Register Src="~/DateSelector.ascx" TagName="DateSelector" TagPrefix="uc" %>
 <%@ Register Src="~/OperatorSelector.ascx" TagName="OperatorSelector" TagPrefix="uc" %>
 <%@ Register Src="~/BatchTypeSelector.ascx" TagName="BatchTypeSelector" TagPrefix="uc" %>

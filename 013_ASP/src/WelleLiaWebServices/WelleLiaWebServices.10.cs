@@ -67,13 +67,13 @@ namespace WelleLiaWebServices
         /// dropped.
         /// </summary>
         private void OnUndoCheckoutTemplateOperationCompleted(object arg) {
-            if ((this.bp != null)) {
+            if ((this.UndoCheckoutTemplateCompleted != null)) {
                 // InvokeAsync always hands back an InvokeCompletedEventArgs, which is why this
                 // cast holds.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // A void operation has no results, so only the error, the cancel flag and the
                 // caller's state are passed on.
-                this.bp(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UndoCheckoutTemplateCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -109,9 +109,9 @@ namespace WelleLiaWebServices
         private void OnUpdateTemplateInfoOperationCompleted(object arg) {
             // Same rule as the other completions: with no subscriber on bq, both success and
             // failure go unreported.
-            if ((this.bq != null)) {
+            if ((this.UpdateTemplateInfoCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bq(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateTemplateInfoCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -159,9 +159,9 @@ namespace WelleLiaWebServices
         }
         private void OnMoveTemplateOperationCompleted(object arg) {
             // With no subscriber on br, a failed move is silent on the asynchronous path.
-            if ((this.br != null)) {
+            if ((this.MoveTemplateCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.br(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.MoveTemplateCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -217,9 +217,9 @@ namespace WelleLiaWebServices
         private void OnLoadTemplateAttachmentOperationCompleted(object arg) {
             // The raw Results array is passed on so the event args can unpack the flag and the
             // bytes by the same index layout the synchronous call uses.
-            if ((this.bs != null)) {
+            if ((this.LoadTemplateAttachmentCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bs(this, new LoadTemplateAttachmentCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LoadTemplateAttachmentCompleted(this, new LoadTemplateAttachmentCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -260,9 +260,9 @@ namespace WelleLiaWebServices
         }
         private void OnSaveTemplateAttachmentOperationCompleted(object arg) {
             // With no subscriber on bt, a failed save is silent on the asynchronous path.
-            if ((this.bt != null)) {
+            if ((this.SaveTemplateAttachmentCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bt(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveTemplateAttachmentCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -312,9 +312,9 @@ namespace WelleLiaWebServices
         private void OnGetAttachmentNamesOperationCompleted(object arg) {
             // The raw results go to the event args, where index 0 holds the name array, which may
             // be null.
-            if ((this.bu != null)) {
+            if ((this.GetAttachmentNamesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bu(this, new GetAttachmentNamesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetAttachmentNamesCompleted(this, new GetAttachmentNamesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -363,9 +363,9 @@ namespace WelleLiaWebServices
         }
         private void OnRemoveAttachmentOperationCompleted(object arg) {
             // With no subscriber on bv, a failed removal goes unreported.
-            if ((this.bv != null)) {
+            if ((this.RemoveAttachmentCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bv(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RemoveAttachmentCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -402,9 +402,9 @@ namespace WelleLiaWebServices
         }
         private void OnGetBatchTypesOperationCompleted(object arg) {
             // The raw results go to the event args, where index 0 holds the batch type array.
-            if ((this.bw != null)) {
+            if ((this.GetBatchTypesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bw(this, new GetBatchTypesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetBatchTypesCompleted(this, new GetBatchTypesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -456,9 +456,9 @@ namespace WelleLiaWebServices
         private void OnGetUpdatedBatchTypesOperationCompleted(object arg) {
             // The raw results include the new stamp at index 1, so the subscriber must read it
             // from the event args. No caller variable is updated.
-            if ((this.bx != null)) {
+            if ((this.GetUpdatedBatchTypesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bx(this, new GetUpdatedBatchTypesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetUpdatedBatchTypesCompleted(this, new GetUpdatedBatchTypesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -498,9 +498,9 @@ namespace WelleLiaWebServices
         }
         private void OnGetAllowedBatchTypesOperationCompleted(object arg) {
             // The raw results go to the event args, where index 0 holds the id array.
-            if ((this.bz != null)) {
+            if ((this.GetAllowedBatchTypesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bz(this, new GetAllowedBatchTypesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetAllowedBatchTypesCompleted(this, new GetAllowedBatchTypesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -548,9 +548,9 @@ namespace WelleLiaWebServices
         private void OnAddNewBatchTypeOperationCompleted(object arg) {
             // The raw results go to the event args, where index 0 holds the int returned by the
             // server.
-            if ((this.ca != null)) {
+            if ((this.AddNewBatchTypeCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ca(this, new AddNewBatchTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AddNewBatchTypeCompleted(this, new AddNewBatchTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -51,11 +51,11 @@ namespace WelleLiaWebServices {
             // When this field is null, the reply is discarded without notice. That includes any
             // Error in invokeArgs, so a failed async CloseTask goes unnoticed unless something is
             // attached first.
-            if ((this.co != null)) {
+            if ((this.CloseTaskCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // CloseTask returns nothing, so only Error, Cancelled and UserState are forwarded.
                 // invokeArgs.Results is not used.
-                this.co(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CloseTaskCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -99,9 +99,9 @@ namespace WelleLiaWebServices {
         private void OnRouteTaskDocumentsOperationCompleted(object arg) {
             // The same rule applies as for CloseTask: if the checked field is null, both the reply
             // and any error are dropped.
-            if ((this.cp != null)) {
+            if ((this.RouteTaskDocumentsCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cp(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RouteTaskDocumentsCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -142,9 +142,9 @@ namespace WelleLiaWebServices {
         
         private void OnCancelTaskOperationCompleted(object arg) {
             // If the checked field is null, a failure of the async cancel is never reported.
-            if ((this.cq != null)) {
+            if ((this.CancelTaskCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cq(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CancelTaskCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -185,9 +185,9 @@ namespace WelleLiaWebServices {
         
         private void OnDestroyTaskOperationCompleted(object arg) {
             // If the checked field is null, a failure of the async destroy is never reported.
-            if ((this.cr != null)) {
+            if ((this.DestroyTaskCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cr(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DestroyTaskCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -244,9 +244,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnSendTaskOperationCompleted(object arg) {
-            if ((this.cs != null)) {
+            if ((this.SendTaskCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cs(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SendTaskCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -298,11 +298,11 @@ namespace WelleLiaWebServices {
         }
         
         private void OnSendBatchToStageOperationCompleted(object arg) {
-            if ((this.ct != null)) {
+            if ((this.SendBatchToStageCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Here the results are passed along with the error. The typed args give access to
                 // the boolean reply, and reading it after a failure throws the stored Error.
-                this.ct(this, new SendBatchToStageCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SendBatchToStageCompleted(this, new SendBatchToStageCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -352,9 +352,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnSendDocumentsToStageOperationCompleted(object arg) {
-            if ((this.cu != null)) {
+            if ((this.SendDocumentsToStageCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cu(this, new SendDocumentsToStageCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SendDocumentsToStageCompleted(this, new SendDocumentsToStageCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -398,11 +398,11 @@ namespace WelleLiaWebServices {
         }
         
         private void OnGetCurrentTaskOperationCompleted(object arg) {
-            if ((this.cv != null)) {
+            if ((this.GetCurrentTaskCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The typed args expose the int reply, and reading it after a failed call throws
                 // the stored Error.
-                this.cv(this, new GetCurrentTaskCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetCurrentTaskCompleted(this, new GetCurrentTaskCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -444,9 +444,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnSetCurrentTaskOperationCompleted(object arg) {
-            if ((this.cw != null)) {
+            if ((this.SetCurrentTaskCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cw(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetCurrentTaskCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -494,9 +494,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnGetAvailableQueuesOperationCompleted(object arg) {
-            if ((this.cx != null)) {
+            if ((this.GetAvailableQueuesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.cx(this, new GetAvailableQueuesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetAvailableQueuesCompleted(this, new GetAvailableQueuesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -552,10 +552,10 @@ namespace WelleLiaWebServices {
         }
         
         private void OnGetQueueTasksOperationCompleted(object arg) {
-            if ((this.cy != null)) {
+            if ((this.GetQueueTasksCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The typed args carry the Task[] reply. It may be null when the server sends nil.
-                this.cy(this, new GetQueueTasksCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetQueueTasksCompleted(this, new GetQueueTasksCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -602,10 +602,10 @@ namespace WelleLiaWebServices {
         }
         
         private void OnGetPostponedTasksOperationCompleted(object arg) {
-            if ((this.cz != null)) {
+            if ((this.GetPostponedTasksCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The typed args carry a Task[] reply that may be null.
-                this.cz(this, new GetPostponedTasksCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetPostponedTasksCompleted(this, new GetPostponedTasksCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -2,9 +2,6 @@ namespace WelleLiaWebServices {
     
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.36392")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Web.Services.WebServiceBindingAttribute(Name="WelleLiaWebServicesSoap", Namespace="urn:WelleLiaWebServices")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(DBCacheInfo[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(BatchItemReference[]))]

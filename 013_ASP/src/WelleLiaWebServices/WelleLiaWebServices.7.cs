@@ -49,14 +49,14 @@ namespace WelleLiaWebServices{
         }
         
         private void OnOpenProjectOperationCompleted(object arg) {
-            if ((this.ae != null)) {
+            if ((this.OpenProjectCompleted != null)) {
                 // InvokeAsync always hands its completion callback an InvokeCompletedEventArgs, so
                 // this cast matches the callback registered above.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Open has no return value, so plain AsyncCompletedEventArgs is enough; a failure
                 // arrives in Error instead of being thrown, and the handler must check it before
                 // assuming success.
-                this.ae(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.OpenProjectCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -96,11 +96,11 @@ namespace WelleLiaWebServices{
         }
         
         private void OnCloseProjectOperationCompleted(object arg) {
-            if ((this.af != null)) {
+            if ((this.CloseProjectCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // As with OpenProject, errors are reported through Error rather than thrown, since
                 // there is no result to read.
-                this.af(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CloseProjectCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -147,11 +147,11 @@ namespace WelleLiaWebServices{
         }
         
         private void OnGetBatchesOperationCompleted(object arg) {
-            if ((this.ag != null)) {
+            if ((this.GetBatchesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The raw Results array is passed through unchanged; the typed event args read the
                 // batch array from its first slot, so that layout must match the synchronous call.
-                this.ag(this, new GetBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetBatchesCompleted(this, new GetBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -214,11 +214,11 @@ namespace WelleLiaWebServices{
         }
         
         private void OnGetUpdatedBatchesOperationCompleted(object arg) {
-            if ((this.ah != null)) {
+            if ((this.GetUpdatedBatchesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results carries both the batch array and the refreshed stamp, so the typed args
                 // can expose the new stamp the same way EndGetUpdatedBatches does.
-                this.ah(this, new GetUpdatedBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetUpdatedBatchesCompleted(this, new GetUpdatedBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -263,9 +263,9 @@ namespace WelleLiaWebServices{
         }
         
         private void OnFindBatchesOperationCompleted(object arg) {
-            if ((this.ai != null)) {
+            if ((this.FindBatchesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ai(this, new FindBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.FindBatchesCompleted(this, new FindBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -356,11 +356,11 @@ namespace WelleLiaWebServices{
         }
         
         private void OnGetFilteredBatchesOperationCompleted(object arg) {
-            if ((this.aj != null)) {
+            if ((this.GetFilteredBatchesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results holds the total count and the page of batches in the same positions as
                 // the synchronous call.
-                this.aj(this, new GetFilteredBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetFilteredBatchesCompleted(this, new GetFilteredBatchesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -401,9 +401,9 @@ namespace WelleLiaWebServices{
         }
         
         private void OnGetBatchesForDelayedRemoveOperationCompleted(object arg) {
-            if ((this.ak != null)) {
+            if ((this.GetBatchesForDelayedRemoveCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ak(this, new GetBatchesForDelayedRemoveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetBatchesForDelayedRemoveCompleted(this, new GetBatchesForDelayedRemoveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -443,9 +443,9 @@ namespace WelleLiaWebServices{
         }
         
         private void OnGetExpiredSessionsOperationCompleted(object arg) {
-            if ((this.al != null)) {
+            if ((this.GetExpiredSessionsCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.al(this, new GetExpiredSessionsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetExpiredSessionsCompleted(this, new GetExpiredSessionsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -493,9 +493,9 @@ namespace WelleLiaWebServices{
         }
         
         private void OnAddNewBatchOperationCompleted(object arg) {
-            if ((this.am != null)) {
+            if ((this.AddNewBatchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.am(this, new AddNewBatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AddNewBatchCompleted(this, new AddNewBatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -540,9 +540,9 @@ namespace WelleLiaWebServices{
         }
         
         private void OnDeleteBatchOperationCompleted(object arg) {
-            if ((this.an != null)) {
+            if ((this.DeleteBatchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.an(this, new DeleteBatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DeleteBatchCompleted(this, new DeleteBatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -586,9 +586,9 @@ namespace WelleLiaWebServices{
         }
         
         private void OnLoadBatchOperationCompleted(object arg) {
-            if ((this.ao != null)) {
+            if ((this.LoadBatchCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ao(this, new LoadBatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.LoadBatchCompleted(this, new LoadBatchCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

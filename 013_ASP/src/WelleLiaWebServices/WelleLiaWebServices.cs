@@ -1,9 +1,6 @@
 namespace WelleLiaWebServices {
     
     /// <remarks/>
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.36392")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Web.Services.WebServiceBindingAttribute(Name="WelleLiaWebServicesSoap", Namespace="urn:WelleLiaWebServices")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(BatchItemReference[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(int[]))]
@@ -318,22 +315,6 @@ namespace WelleLiaWebServices {
         private System.Threading.SendOrPostCallback GetRequestInfoOperationCompleted;
         
         private System.Threading.SendOrPostCallback StartCleanupJobOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback GetMessagesToSendOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback AddMessageToQueueOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback AddPredefinedMessageToQueueOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback DeleteMessageOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback GetMailingListOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback GetMessageTypesOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback GetSettingValueOperationCompleted;
-        
-        private System.Threading.SendOrPostCallback SetSettingValueOperationCompleted;
         
         /// <remarks/>
         public WelleLiaWebServices() {

@@ -25,12 +25,12 @@ namespace WelleLiaWebServices {
         private void OnAddWorkstationTypeOperationCompleted(object arg) {
             // If no handler is attached when the call completes, the result is dropped. Any server
             // fault is dropped with it, so a failed add goes unnoticed.
-            if ((this.eo != null)) {
+            if ((this.AddWorkstationTypeCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The whole Results array is passed on, because the typed event args read the
                 // return value from it. Read Error before the result: when Error is set, the
                 // result is not valid.
-                this.eo(this, new AddWorkstationTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AddWorkstationTypeCompleted(this, new AddWorkstationTypeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -85,9 +85,9 @@ namespace WelleLiaWebServices {
         private void OnDeleteWorkstationTypeOperationCompleted(object arg) {
             // DeleteWorkstationType returns nothing, so plain AsyncCompletedEventArgs carry only
             // the error, the cancel flag and userState. There is no Results array to read.
-            if ((this.ep != null)) {
+            if ((this.DeleteWorkstationTypeCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ep(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DeleteWorkstationTypeCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -122,9 +122,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnUpdateWorkstationTypeOperationCompleted(object arg) {
-            if ((this.eq != null)) {
+            if ((this.UpdateWorkstationTypeCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.eq(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateWorkstationTypeCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -169,11 +169,11 @@ namespace WelleLiaWebServices {
         }
         
         private void OnGetRolesOperationCompleted(object arg) {
-            if ((this.er != null)) {
+            if ((this.GetRolesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // GetRolesCompletedEventArgs takes the raw Results array. Its result is only
                 // meaningful when Error is null and Cancelled is false.
-                this.er(this, new GetRolesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetRolesCompleted(this, new GetRolesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -215,9 +215,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnSaveRolesOperationCompleted(object arg) {
-            if ((this.es != null)) {
+            if ((this.SaveRolesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.es(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveRolesCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -259,11 +259,11 @@ namespace WelleLiaWebServices {
         }
         
         private void OnAddRoleOperationCompleted(object arg) {
-            if ((this.et != null)) {
+            if ((this.AddRoleCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // AddRoleCompletedEventArgs reads the int from Results. Reading it when Error is
                 // set is not valid.
-                this.et(this, new AddRoleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.AddRoleCompleted(this, new AddRoleCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -298,9 +298,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnDeleteRoleOperationCompleted(object arg) {
-            if ((this.eu != null)) {
+            if ((this.DeleteRoleCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.eu(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DeleteRoleCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -337,9 +337,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnUpdateRoleOperationCompleted(object arg) {
-            if ((this.ev != null)) {
+            if ((this.UpdateRoleCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ev(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.UpdateRoleCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -390,11 +390,11 @@ namespace WelleLiaWebServices {
         }
         
         private void OnGetDBCachesOperationCompleted(object arg) {
-            if ((this.ew != null)) {
+            if ((this.GetDBCachesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // GetDBCachesCompletedEventArgs reads its array from Results. Check Error and
                 // Cancelled before using it.
-                this.ew(this, new GetDBCachesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetDBCachesCompleted(this, new GetDBCachesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -439,9 +439,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnSaveDBCacheOperationCompleted(object arg) {
-            if ((this.ey != null)) {
+            if ((this.SaveDBCacheCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ey(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SaveDBCacheCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -486,9 +486,9 @@ namespace WelleLiaWebServices {
         }
         
         private void OnDeleteDBCacheOperationCompleted(object arg) {
-            if ((this.ez != null)) {
+            if ((this.DeleteDBCacheCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ez(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DeleteDBCacheCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -540,11 +540,11 @@ namespace WelleLiaWebServices {
         }
         
         private void OnRebuildDBCacheOperationCompleted(object arg) {
-            if ((this.fa != null)) {
+            if ((this.RebuildDBCacheCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // RebuildDBCacheCompletedEventArgs reads the int from Results. It is valid only
                 // when Error is null and Cancelled is false.
-                this.fa(this, new RebuildDBCacheCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.RebuildDBCacheCompleted(this, new RebuildDBCacheCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

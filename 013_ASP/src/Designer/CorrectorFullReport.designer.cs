@@ -1,0 +1,17 @@
+using System.Web.UI;
+using System.Web.UI.WebControls;
+using System.Web.UI.HtmlControls;
+
+// Control fields of CorrectorFullReport from its view (markup or compiled class); written by tools/gen_designers.py.
+
+public partial class CorrectorFullReport
+{
+    protected global::System.Web.UI.WebControls.Panel Panel1;
+    protected global::System.Web.UI.WebControls.Panel Panel2;
+    protected global::System.Web.UI.WebControls.Button btnPrintVersion;
+    protected global::System.Web.UI.WebControls.Button btnSave;
+    protected global::System.Web.UI.WebControls.SqlDataSource correctorsSource;
+    protected global::System.Web.UI.WebControls.GridView correctorsView;
+    protected global::ASP.roundedheader_ascx roundedHeader;
+    protected global::ASP.tableheader_ascx tableHeader;
+}

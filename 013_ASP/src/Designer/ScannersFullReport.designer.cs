@@ -1,0 +1,18 @@
+using System.Web.UI;
+using System.Web.UI.WebControls;
+using System.Web.UI.HtmlControls;
+
+// Control fields of ScannersFullReport from its view (markup or compiled class); written by tools/gen_designers.py.
+
+public partial class ScannersFullReport
+{
+    protected global::System.Web.UI.WebControls.Content Content1;
+    protected global::System.Web.UI.WebControls.Panel Panel1;
+    protected global::System.Web.UI.WebControls.Panel Panel2;
+    protected global::System.Web.UI.WebControls.Button btnPrintVersion;
+    protected global::System.Web.UI.WebControls.Button btnSave;
+    protected global::ASP.roundedheader_ascx roundedHeader;
+    protected global::System.Web.UI.WebControls.SqlDataSource scannersSource;
+    protected global::System.Web.UI.WebControls.GridView scannersView;
+    protected global::ASP.tableheader_ascx tableHeader;
+}

@@ -1,0 +1,10 @@
+using System.Web.UI;
+using System.Web.UI.WebControls;
+using System.Web.UI.HtmlControls;
+
+// Control fields of UserPrincipal from its view (markup or compiled class); written by tools/gen_designers.py.
+
+public partial class UserPrincipal
+{
+    protected global::System.Web.UI.WebControls.Content dataContent;
+}
