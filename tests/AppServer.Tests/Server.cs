@@ -34,8 +34,8 @@ namespace AppServer.Tests
             };
         }
 
-#endif
 
+#endif
         public static WelleLiaAuthService Auth()
         {
             return new WelleLiaAuthService { Url = AuthUrl };

@@ -7,7 +7,8 @@
 // a save sends multipart/form-data with action=save, streamName Base64-encoded (UTF-8) and the content as the
 // file part "blob", and gets 200. Object types: 0 document, 1 page image, 2 template, 3 invoice settings,
 // 4 batch type, 5 page thumbnail, 8 task. Page images (1, 5) come from the pages added through API v2; a
-// page's text and every other stream is what was saved before.
+// page's text and every other stream is what was saved before; a batch type (4) that has no saved stream gets the
+// definition that API v2's GetBatchTypeXml gives.
 using System;
 using System.IO;
 using System.Text;
@@ -17,7 +18,7 @@ namespace AppServer
 {
     public class FileService : IHttpHandler
     {
-        const int PageImage = 1, PageThumbnail = 5;
+        const int PageImage = 1, BatchType = 4, PageThumbnail = 5;
 
         public bool IsReusable { get { return true; } }
 
@@ -54,6 +55,9 @@ namespace AppServer
             byte[] data = Store.Scalar<byte[]>("SELECT Bytes FROM FileObjects WHERE ObjectType=@p0 AND ObjectId=@p1 AND StreamName=@p2", objectType, objectId, stream);
             if (data == null && (objectType == PageImage || objectType == PageThumbnail))
                 data = Store.Scalar<byte[]>("SELECT Image FROM Pages WHERE Id=@p0", objectId);
+            if (data == null && objectType == BatchType)
+                data = Encoding.UTF8.GetBytes(Version2.BatchTypeXml(objectId)?.ToString() ?? "");
+            if (data != null && data.Length == 0) data = null;
             if (data == null) { Fail(resp, 404, "No stream '" + stream + "' of object " + objectType + "/" + objectId + "."); return; }
             resp.ContentType = objectType == PageImage || objectType == PageThumbnail ? "application/octet-stream" : "text/xml";
             resp.BinaryWrite(data);

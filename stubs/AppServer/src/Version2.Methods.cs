@@ -752,5 +752,16 @@ namespace AppServer
             Workflow.Session(sessionId);
             Store.Exec("DELETE FROM Attachments WHERE Type=@p0 AND ObjectId=@p1 AND BatchId=@p2 AND ProjectId=@p3 AND FileName=@p4", type, objectId, batchId, projectId, fileName);
         }
+
+        [WebMethod]
+        [SoapDocumentMethodAttribute("#GetBatchTypeXml", RequestNamespace="urn:http://www.torlatix.com/WelleLia", ResponseNamespace="urn:http://www.torlatix.com/WelleLia", Use=SoapBindingUse.Literal, ParameterStyle=SoapParameterStyle.Wrapped)]
+        [return: XmlElementAttribute("return")]
+        public string GetBatchTypeXml(int projectId, int batchTypeId)
+        {
+            // signature agreed with 002's proxy (no other signature exists)
+            if (Store.Scalar<int>("SELECT COUNT(*) FROM BatchTypes WHERE Id=@p0 AND ProjectId=@p1", batchTypeId, projectId) == 0)
+                throw Fault("Batch type {0} does not exist in project {1}.", batchTypeId, projectId);
+            return BatchTypeXml(batchTypeId).ToString();
+        }
     }
 }

@@ -9,6 +9,7 @@ using System.Linq;
 using System.Web.Services;
 using System.Web.Services.Description;
 using System.Web.Services.Protocols;
+using System.Xml.Linq;
 using System.Xml.Serialization;
 
 namespace AppServer
@@ -197,6 +198,35 @@ namespace AppServer
         }
 
         static int[] Ids(int[] ids) { return ids ?? new int[0]; }
+
+        static readonly Dictionary<int, string> StageTypeNames = new Dictionary<int, string>
+        {
+            { 100, "Import" }, { 150, "Rescan" }, { 200, "Recognition" }, { 250, "Unattended" }, { 260, "Script" }, { 300, "BatchAssembling" },
+            { 390, "PrepareDataVerification" }, { 400, "DataVerification" }, { 410, "CommitDataVerificaion" }, { 490, "PrepareVerification" },
+            { 500, "Verification" }, { 510, "CommitVerificaion" }, { 520, "DoubleVerificationMerge" }, { 600, "BatchValidation" },
+            { 700, "ExportConfirmation" }, { 780, "PrepareExport" }, { 800, "Export" }, { 900, "Processed" }, { 1000, "Exceptions" }, { 2000, "UserDefined" }
+        };
+
+        /// <summary>The batch type's definition as the stations read it (namespace and names of the document XML schema):
+        /// name, routing schema (stages and their edges), registration properties and templates.</summary>
+        public static XDocument BatchTypeXml(int batchTypeId)
+        {
+            XNamespace bt = "http://www.torlatix.com/WelleLia/BatchType";
+            var type = Store.One("SELECT * FROM BatchTypes WHERE Id=@p0", ReadBatchType, batchTypeId);
+            if (type == null) return null;
+            var stages = Workflow.Stages("BatchTypeId IN (@p0, 0)", batchTypeId);
+            Func<int, int> idOf = t => stages.Where(s => s.Type == t).Select(s => s.ExternalId).FirstOrDefault();
+            return new XDocument(new XElement(bt + "BatchType", new XAttribute(XNamespace.Xmlns + "bt", bt),
+                new XAttribute("name", type.Name), new XAttribute("defaultPriority", "Normal"),
+                new XElement(bt + "RoutingSchema", new XAttribute("deleteExportedDocumentsImmediately", "false"), new XAttribute("deleteExportedDocumentsDelay", "0"),
+                    new XElement(bt + "Stages", stages.Select(s => new XElement(bt + "Stage",
+                        new XAttribute("id", s.ExternalId), new XAttribute("type", StageTypeNames.TryGetValue(s.Type, out string n) ? n : "UserDefined"), new XAttribute("name", s.Name),
+                        new XElement(bt + "Edges", s.NextType != 0 && idOf(s.NextType) != 0 ? new XElement(bt + "Edge", new XAttribute("destination", idOf(s.NextType))) : null))))),
+                new XElement(bt + "ImageProcessingOptions", new XAttribute("rotate", "NoRotation")),
+                new XElement(bt + "RegistrationProperties", WithDefs(type).PropertyDefs.Select(d => new XElement(bt + "Property", new XAttribute("name", d.Name), new XAttribute("isRequired", d.IsRequired ? "true" : "false")))),
+                new XElement(bt + "SelectedDefinitions", Store.Query("SELECT Id, Name FROM Templates WHERE BatchTypeId IN (@p0, 0) AND ProjectId=(SELECT ProjectId FROM BatchTypes WHERE Id=@p0) ORDER BY Id",
+                    r => new XElement(bt + "Definition", new XAttribute("id", r.I("Id")), new XAttribute("name", r.S("Name"))), batchTypeId))));
+        }
 
         static List<StageRow> StagesFor(int projectId, int batchTypeId, int stageType, string stageName)
         {
