@@ -723,6 +723,15 @@ namespace Torlatix.WelleLia.WebStations.GetTask {
         }
         
         /// <summary>
+        ///    Ищет локализованную строку, аналогичную The application is not hosted at a valid address.
+        /// </summary>
+        public static string InvalidClientConfiguration {
+            get {
+                return ResourceManager.GetString("InvalidClientConfiguration", resourceCulture);
+            }
+        }
+        
+        /// <summary>
         ///    Ищет локализованную строку, аналогичную Your.
         /// </summary>
         public static string LocalBatchText {

@@ -1,6 +1,4 @@
 namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     public partial class WelleLiaWebServiceSoapClient : System.ServiceModel.ClientBase<WelleLiaWebServiceSoap>, WelleLiaWebServiceSoap {
         
         public void OpenSessionAsync(object userState) {

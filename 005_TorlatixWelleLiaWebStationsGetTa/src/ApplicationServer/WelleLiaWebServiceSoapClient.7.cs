@@ -3,8 +3,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer
     using System;
     
     
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     public partial class WelleLiaWebServiceSoapClient : System.ServiceModel.ClientBase<WelleLiaWebServiceSoap>, WelleLiaWebServiceSoap {
         
         public void GetBatchPercentCompletedAsync(int batchId, object userState) {

@@ -4,8 +4,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
     using System;
     
     
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     public partial class WelleLiaWebServiceSoapClient : System.ServiceModel.ClientBase<Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.WelleLiaWebServiceSoap>, Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.WelleLiaWebServiceSoap {
         
         [EditorBrowsableAttribute(EditorBrowsableState.Advanced)]

@@ -58,216 +58,56 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         /// Each completion event stores its handlers in its own delegate field; adding and removing
         /// only combine delegates, so removing a handler that was never added has no effect.
         /// </summary>
-        public event System.EventHandler<OpenSessionCompletedEventArgs> OpenSessionCompleted {
-            // Handlers added twice are invoked twice, and both additions must be removed to stop
-            // them.
-            add {
-                this.bl += value;
-            }
-            remove {
-                this.bl -= value;
-            }
-        }
+        public event System.EventHandler<OpenSessionCompletedEventArgs> OpenSessionCompleted;
         
-        public event System.EventHandler<OpenSessionExCompletedEventArgs> OpenSessionExCompleted {
-            add {
-                this.bm += value;
-            }
-            remove {
-                this.bm -= value;
-            }
-        }
+        public event System.EventHandler<OpenSessionExCompletedEventArgs> OpenSessionExCompleted;
         
-        public event System.EventHandler<GetProjectsCompletedEventArgs> GetProjectsCompleted {
-            add {
-                this.bn += value;
-            }
-            remove {
-                this.bn -= value;
-            }
-        }
+        public event System.EventHandler<GetProjectsCompletedEventArgs> GetProjectsCompleted;
         
-        public event System.EventHandler<GetProjectsForUserCompletedEventArgs> GetProjectsForUserCompleted {
-            add {
-                this.bo += value;
-            }
-            remove {
-                this.bo -= value;
-            }
-        }
+        public event System.EventHandler<GetProjectsForUserCompletedEventArgs> GetProjectsForUserCompleted;
         
-        public event System.EventHandler<GetProcessingStagesCompletedEventArgs> GetProcessingStagesCompleted {
-            add {
-                this.bp += value;
-            }
-            remove {
-                this.bp -= value;
-            }
-        }
+        public event System.EventHandler<GetProcessingStagesCompletedEventArgs> GetProcessingStagesCompleted;
         
-        public event System.EventHandler<GetProcessingStagesExtCompletedEventArgs> GetProcessingStagesExtCompleted {
-            add {
-                this.bq += value;
-            }
-            remove {
-                this.bq -= value;
-            }
-        }
+        public event System.EventHandler<GetProcessingStagesExtCompletedEventArgs> GetProcessingStagesExtCompleted;
         
-        public event System.EventHandler<GetTemplatesCompletedEventArgs> GetTemplatesCompleted {
-            add {
-                this.br += value;
-            }
-            remove {
-                this.br -= value;
-            }
-        }
+        public event System.EventHandler<GetTemplatesCompletedEventArgs> GetTemplatesCompleted;
         
-        public event System.EventHandler<GetBatchTypeTemplatesCompletedEventArgs> GetBatchTypeTemplatesCompleted {
-            add {
-                this.bs += value;
-            }
-            remove {
-                this.bs -= value;
-            }
-        }
+        public event System.EventHandler<GetBatchTypeTemplatesCompletedEventArgs> GetBatchTypeTemplatesCompleted;
         
         /// <summary>
         /// Calls with no return value report completion through the plain AsyncCompletedEventArgs,
         /// which carries only the error, cancellation flag and user state.
         /// </summary>
-        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> CloseSessionCompleted {
-            add {
-                this.bt += value;
-            }
-            remove {
-                this.bt -= value;
-            }
-        }
+        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> CloseSessionCompleted;
         
-        public event System.EventHandler<OpenProjectCompletedEventArgs> OpenProjectCompleted {
-            add {
-                this.bu += value;
-            }
-            remove {
-                this.bu -= value;
-            }
-        }
+        public event System.EventHandler<OpenProjectCompletedEventArgs> OpenProjectCompleted;
         
-        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> CloseProjectCompleted {
-            add {
-                this.bv += value;
-            }
-            remove {
-                this.bv -= value;
-            }
-        }
+        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> CloseProjectCompleted;
         
-        public event System.EventHandler<GetBatchTypesCompletedEventArgs> GetBatchTypesCompleted {
-            add {
-                this.bw += value;
-            }
-            remove {
-                this.bw -= value;
-            }
-        }
+        public event System.EventHandler<GetBatchTypesCompletedEventArgs> GetBatchTypesCompleted;
         
-        public event System.EventHandler<AddNewBatchCompletedEventArgs> AddNewBatchCompleted {
-            add {
-                this.bx += value;
-            }
-            remove {
-                this.bx -= value;
-            }
-        }
+        public event System.EventHandler<AddNewBatchCompletedEventArgs> AddNewBatchCompleted;
         
-        /// <summary>
-        /// The field names skip from bx to bz; this event is backed by bz, so a new event must not
-        /// assume the next letter in the sequence is free.
-        /// </summary>
-        public event System.EventHandler<DeleteBatchCompletedEventArgs> DeleteBatchCompleted {
-            add {
-                this.bz += value;
-            }
-            remove {
-                this.bz -= value;
-            }
-        }
+        public event System.EventHandler<DeleteBatchCompletedEventArgs> DeleteBatchCompleted;
         
-        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> AddNewImageCompleted {
-            add {
-                this.ca += value;
-            }
-            remove {
-                this.ca -= value;
-            }
-        }
+        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> AddNewImageCompleted;
         
-        public event System.EventHandler<AddNewDocumentCompletedEventArgs> AddNewDocumentCompleted {
-            add {
-                this.cb += value;
-            }
-            remove {
-                this.cb -= value;
-            }
-        }
+        public event System.EventHandler<AddNewDocumentCompletedEventArgs> AddNewDocumentCompleted;
         
-        public event System.EventHandler<AddNewEmptyDocumentCompletedEventArgs> AddNewEmptyDocumentCompleted {
-            add {
-                this.cc += value;
-            }
-            remove {
-                this.cc -= value;
-            }
-        }
+        public event System.EventHandler<AddNewEmptyDocumentCompletedEventArgs> AddNewEmptyDocumentCompleted;
         
-        public event System.EventHandler<AddNewPageCompletedEventArgs> AddNewPageCompleted {
-            add {
-                this.cd += value;
-            }
-            remove {
-                this.cd -= value;
-            }
-        }
+        public event System.EventHandler<AddNewPageCompletedEventArgs> AddNewPageCompleted;
         
-        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> ProcessBatchCompleted {
-            add {
-                this.ce += value;
-            }
-            remove {
-                this.ce -= value;
-            }
-        }
+        public event System.EventHandler<System.ComponentModel.AsyncCompletedEventArgs> ProcessBatchCompleted;
         
         /// <summary>
         /// This event reports completion of the GetBatchPercentCompleted call, hence the doubled
         /// word in its name.
         /// </summary>
-        public event System.EventHandler<GetBatchPercentCompletedCompletedEventArgs> GetBatchPercentCompletedCompleted {
-            add {
-                this.cf += value;
-            }
-            remove {
-                this.cf -= value;
-            }
-        }
+        public event System.EventHandler<GetBatchPercentCompletedCompletedEventArgs> GetBatchPercentCompletedCompleted;
         
-        public event System.EventHandler<GetDocumentsCompletedEventArgs> GetDocumentsCompleted {
-            add {
-                this.cg += value;
-            }
-            remove {
-                this.cg -= value;
-            }
-        }
+        public event System.EventHandler<GetDocumentsCompletedEventArgs> GetDocumentsCompleted;
         
-        public event System.EventHandler<GetDocumentResultsListCompletedEventArgs> GetDocumentResultsListCompleted {
-            add {
-                this.ch += value;
-            }
-            remove {
-                this.ch -= value;
-            }
-        }
+        public event System.EventHandler<GetDocumentResultsListCompletedEventArgs> GetDocumentResultsListCompleted;
     }
 }
