@@ -22,18 +22,17 @@ namespace AppServer.Tests
         [Fact]
         public void FreeDocumentsGetTasksAndTheConsoleDeletesTheBatch()
         {
+            // a batch never sent to processing: its document stays at import in no task
             var scanner = Server.Api("scanner", "scanner");
             int session = scanner.OpenSessionEx(13, 11);
             int batchId = scanner.AddNewBatchExt(session, 1, new Batch { Name = "free", BatchTypeId = scanner.GetBatchTypes(1)[0].Id }, 0);
             scanner.AddNewDocumentEx(session, batchId, new DocumentEx(), Server.Image("a.png"), false);
-            scanner.CloseSession(session);
+            Assert.DoesNotContain(scanner.GetAvailableTasks(session, 1, 100).Tasks ?? new Task[0], t => t.BatchId == batchId);
 
             var console = Server.Console("Administrator", "admin");
             console.CreateTasksForFreeDocuments(batchId);
-            var verifier = Server.Api("verifier", "verifier");
-            int vSession = verifier.OpenSessionEx(2, 12);
-            Assert.Contains(verifier.GetAvailableTasksExt(vSession, 1, 400, false).Tasks, t => t.BatchId == batchId);
-            verifier.CloseSession(vSession);
+            Assert.Contains(scanner.GetAvailableTasks(session, 1, 100).Tasks, t => t.BatchId == batchId);
+            scanner.CloseSession(session);
 
             int cSession = console.OpenSession();
             Assert.True(console.DeleteBatch(cSession, batchId));

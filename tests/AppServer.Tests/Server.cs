@@ -24,18 +24,15 @@ namespace AppServer.Tests
             return s;
         }
 
-#if WITH013
-        public static WelleLiaWebServices.WelleLiaWebServices Console(string user, string password)
+        public static ConsoleProxy Console(string user, string password)
         {
-            return new WelleLiaWebServices.WelleLiaWebServices
+            return new ConsoleProxy
             {
                 Url = DefaultUrl, CookieContainer = new CookieContainer(), PreAuthenticate = true,
                 Credentials = new NetworkCredential(user, password)
             };
         }
 
-
-#endif
         public static WelleLiaAuthService Auth()
         {
             return new WelleLiaAuthService { Url = AuthUrl };
@@ -46,5 +43,13 @@ namespace AppServer.Tests
         {
             return new File { Name = name, Bytes = Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAAAAAA6fptVAAAACklEQVR4nGNgAAAAAgABSK+kcQAAAABJRU5ErkJggg==") };
         }
+    }
+
+    /// <summary>013's proxy. Its partial files carry the class's WebServiceBinding three times, which the SOAP
+    /// client refuses ("Only one WebServiceBinding attribute may be specified"); the client reads the attribute of
+    /// the type itself only, so this type gives it one.</summary>
+    [System.Web.Services.WebServiceBinding(Name = "WelleLiaWebServicesSoap", Namespace = "urn:WelleLiaWebServices")]
+    class ConsoleProxy : WelleLiaWebServices.WelleLiaWebServices
+    {
     }
 }

@@ -51,7 +51,10 @@ namespace AppServer
         {
             if (cookie == null || string.IsNullOrEmpty(cookie.Value)) return null;
             int id = Store.Scalar<int>("SELECT UserId FROM AuthTickets WHERE Ticket=@p0 AND Expires>@p1", cookie.Value, Store.Now);
-            return id == 0 ? (int?)null : id;
+            if (id == 0) return null;
+            // each use keeps the ticket alive
+            Store.Exec("UPDATE AuthTickets SET Expires=@p1 WHERE Ticket=@p0", cookie.Value, DateTime.UtcNow.Add(TicketLifetime).ToFileTimeUtc());
+            return id;
         }
 
         static int UserFromBasic(string header)
