@@ -17,6 +17,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 	{
 		public const int VerificationStationType = 12;
 		public const int FrontOfficeRoleType = 13;
+		public const int AdministratorRoleType = 10;
 		/// <summary>Role types of the verification station: data verifier, verifier, senior verifier.</summary>
 		public static readonly int[] VerificationRoleTypes = { 2, 3, 6 };
 
@@ -135,8 +136,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			RoleProperties current = UserSettings.UserRole;
 			if (current == null || UserSettings.CurrentProjectId <= 0)
 				return false;
-			return GetUserVerificationRolesForProject(UserSettings.CurrentProjectId)
-				.Any(role => role.Type == current.Type && role.Name == current.Name);
+			int[] userRoleTypes = call(service => service.GetUserRoles(UserSettings.CurrentProjectId)) ?? new int[0];
+			return userRoleTypes.Contains(current.Type) || userRoleTypes.Contains(AdministratorRoleType);
 		}
 
 		public static void OpenSession(bool eForm)
@@ -207,41 +208,51 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 		#region User, projects, roles, settings
 
+		/// <summary>
+		/// The projects where the user holds a verification role (for e-forms: the front-office role).
+		/// </summary>
 		public static ProjectInformation[] GetAvailableProjects(bool eForm)
 		{
 			int userId = UserSettings.UserId;
-			int[] roleTypes = eForm ? new[] { FrontOfficeRoleType } : VerificationRoleTypes;
 			return call(service =>
 			{
 				var projects = new List<ProjectInformation>();
-				foreach (int roleType in roleTypes)
+				foreach (Project project in service.GetProjectsForUser(userId, eForm ? FrontOfficeRoleType : -1) ?? new Project[0])
 				{
-					foreach (Project project in service.GetProjectsForUser(userId, roleType) ?? new Project[0])
-					{
-						if (projects.Any(known => known.Id == project.Id))
-							continue;
-						Guid guid;
-						Guid.TryParse(project.Guid, out guid);
-						projects.Add(new ProjectInformation(project.Id, guid, project.Name, project.IsTestProject));
-					}
+					if (!eForm && !getRolesForProject(service, project.Id).Any(isRoleForVerification))
+						continue;
+					Guid guid;
+					Guid.TryParse(project.Guid, out guid);
+					projects.Add(new ProjectInformation(project.Id, guid, project.Name, project.IsTestProject));
 				}
 				return projects.ToArray();
 			});
 		}
 
 		/// <summary>
-		/// The user's verification roles in a project (roles of the project that the user holds).
+		/// The user's verification roles in a project.
 		/// </summary>
 		public static RoleProperties[] GetUserVerificationRolesForProject(int projectId)
 		{
-			return call(service =>
-			{
-				int[] userRoleIds = service.GetUserRoles(projectId) ?? new int[0];
-				return (service.GetRoles(projectId) ?? new Role[0])
-					.Where(role => userRoleIds.Contains(role.Id) && VerificationRoleTypes.Contains(role.Type))
-					.Select(role => new RoleProperties(role.Type, role.Name, role.Attributes, role.Id))
-					.ToArray();
-			});
+			return call(service => getRolesForProject(service, projectId).Where(isRoleForVerification).ToArray());
+		}
+
+		/// <summary>
+		/// The roles of the project whose types the user holds (all of them for an administrator).
+		/// </summary>
+		private static RoleProperties[] getRolesForProject(WelleLiaWebServiceApiVersion2 service, int projectId)
+		{
+			Role[] roles = service.GetRoles(projectId) ?? new Role[0];
+			int[] userRoleTypes = service.GetUserRoles(projectId) ?? new int[0];
+			bool isAdministrator = userRoleTypes.Contains(AdministratorRoleType);
+			return roles.Where(role => isAdministrator || userRoleTypes.Contains(role.Type))
+				.Select(role => new RoleProperties(role.Type, role.Name, role.Attributes, role.Id))
+				.ToArray();
+		}
+
+		private static bool isRoleForVerification(RoleProperties role)
+		{
+			return !role.HasAnyPermission(RolePermissions.IsHidden | RolePermissions.IsDisabled) && VerificationRoleTypes.Contains(role.Type);
 		}
 
 		public static User GetUser(int userId)
@@ -259,14 +270,14 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		}
 
 		/// <summary>
-		/// A setting of the user kept on the server (null without a signed-in user).
+		/// A setting of the user kept on the server (empty without a signed-in user).
 		/// </summary>
 		public static string GetUserString(string key)
 		{
 			int userId = UserSettings.UserId;
 			if (userId <= 0)
-				return null;
-			return call(service => service.GetSettingValue(userId, 0, 0, key));
+				return string.Empty;
+			return UserSettings.DecodeString(call(service => service.GetSettingValue(userId, 0, 0, key)));
 		}
 
 		public static void SetUserString(string key, string value)
@@ -274,7 +285,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			int userId = UserSettings.UserId;
 			if (userId <= 0)
 				return;
-			call(service => service.SetSettingValue(userId, 0, 0, key, value ?? string.Empty));
+			call(service => service.SetSettingValue(userId, 0, 0, key, UserSettings.EncodeString(value)));
 		}
 
 		#endregion
