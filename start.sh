@@ -9,6 +9,9 @@ ROOT="$(cd "$(dirname "$0")" && pwd)"
 cd "$ROOT"
 RUN="$ROOT/.run"
 export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
+# >>> vbnc shim (011): ASP.NET under Mono compiles VB markup with `vbnc` from PATH; stubs/vbnc runs the Roslyn VB compiler
+export PATH="$ROOT/stubs/vbnc:$PATH"
+# <<< vbnc shim
 # The one SQLite store shared by the application-server stand-in and the database stand-in (stubs/AppServer/Store.sql).
 export WELLELIA_STORE="$RUN/data/WelleLia.db"
 FCGI_PORT=9081
