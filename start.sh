@@ -4,6 +4,8 @@
 #  - writes .run/nginx/nginx.conf, starts nginx on 127.0.0.1:80 and one fastcgi-mono-server4 with every site,
 #  - starts the extra stand-in services (marked blocks below), prints the URLs.
 # A second run stops what the first started (by the pids it recorded) and starts afresh.
+# The whole script is one block, so that bash reads it all before it runs (an edit while it runs does no harm).
+{
 set -uo pipefail
 ROOT="$(cd "$(dirname "$0")" && pwd)"
 cd "$ROOT"
@@ -137,3 +139,5 @@ echo "  http://127.0.0.1/WelleLia11/Server/WebServices.dll?Handler=Version2   (A
 echo "  http://127.0.0.1/WelleLia11/Server/WebServicesExternal.dll?Handler=Version2"
 echo "  http://127.0.0.1/WelleLia11/Server/AuthService.dll?Handler=AuthService  (also /wellelia10/server/...)"
 echo "  http://127.0.0.1/WelleLia11/Server/WebServices.dll?Handler=DbCache, /WelleLia11/Server/FileService.dll"
+exit 0
+}
