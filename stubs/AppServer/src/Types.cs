@@ -1,4 +1,4 @@
-// Data classes of the wire format (XmlSerializer, document/literal), transcribed from the callers' proxy.
+// Part of the application-server stand-in: data classes of API v2's wire format (XmlSerializer, document/literal), as the callers' proxy (011) declares them.
 using System;
 using System.Xml.Serialization;
 
