@@ -150,7 +150,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 
     private IEnumerator<int> closeTaskSequence()
     {
-      this.CloseTaskEx(this.VerificationPostProcessingStageType);
+      this.CloseTaskEx(VerificationPostProcessingStageType);
       yield return 1;
       this.raiseTaskClosed(null);
     }
@@ -1213,7 +1213,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
           }
         }
 
-        if (stage.Type == this.ExceptionsStageType)
+        if (stage.Type == ExceptionsStageType)
         {
           return true;
         }
@@ -1364,7 +1364,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
       // A task in the data-verification stage is handed to that page. The session is closed first,
       // and App.NavigateToDataVerification is called only after the close has completed. The
       // sequence then goes on to set the batch fields and get a ticket.
-      if (infoArguments.Result.StageType == this.DataVerificationStageType)
+      if (infoArguments.Result.StageType == DataVerificationStageType)
       {
         this.CloseSession();
         yield return 1;
@@ -1490,7 +1490,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
         // Thread.Sleep blocks whatever thread resumes the sequence for a random time. The lower
         // bound is ExceptionsStageType and the upper bound is exclusive at 2000 ms, so
         // ExceptionsStageType must stay below 2000 or Random.Next throws.
-        Thread.Sleep(rnd.Next(this.ExceptionsStageType, 2000));
+        Thread.Sleep(rnd.Next(ExceptionsStageType, 2000));
       }
     }
 
@@ -1531,7 +1531,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 
         // Random pause before the next attempt. The same rule applies: the lower bound
         // ExceptionsStageType must be less than 2000.
-        Thread.Sleep(rnd.Next(this.ExceptionsStageType, 2000));
+        Thread.Sleep(rnd.Next(ExceptionsStageType, 2000));
       }
     }
 

@@ -1,3 +1,4 @@
+using Torlatix.WelleLia.WebStations.Verification;
 namespace Torlatix.WelleLia.WebStations.TaskView
 {
     public class ChangeTemplateOperation : IUndoablePageOperation

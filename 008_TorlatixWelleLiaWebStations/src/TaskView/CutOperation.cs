@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using Torlatix.WelleLia.WebStations.Verification;
 
 namespace Torlatix.WelleLia.WebStations.TaskView
 {

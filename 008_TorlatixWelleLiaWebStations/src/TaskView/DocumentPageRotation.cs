@@ -20,5 +20,6 @@ namespace Torlatix.WelleLia.WebStations.TaskView {
         /// The page is rotated by 270 degrees clockwise
         /// </summary>
         Degree270,
+        Degree0 = None,
     }
 }

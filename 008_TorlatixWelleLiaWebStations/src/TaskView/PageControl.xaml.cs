@@ -736,7 +736,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
             {
                 stringValue = value.ToString();
             }
-            return String.Format(Resources.StrRes.KeyFieldValueFormat, stringValue);
+            return String.Format(Verification.Resources.StrRes.KeyFieldValueFormat, stringValue);
         }
 
         public object ConvertBack(object value, Type targetType, object parameter, CultureInfo culture)

@@ -92,5 +92,9 @@ namespace Torlatix.WelleLia.WebStations.Verification {
         /// System-defined color.
         /// </summary>
         Yellow,
+        GrayDark,
+        GreyHeader,
+        ErrorPresentedSomewhere,
+        TransparentBrush,
     }
 }

@@ -71,6 +71,10 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				0x00FFFFFF,	// Transparent.
 				0xFFFFFFFF,	// White.
 				0xFFFFFF00,	// Yellow.
+				0xFF404040,	// Gray Dark.
+				0xFFE4E4E4,	// Grey Header.
+				0xFFFFD0D0,	// Error Presented Somewhere.
+				0x00FFFFFF,	// Transparent Brush.
 			};
 
 		#endregion

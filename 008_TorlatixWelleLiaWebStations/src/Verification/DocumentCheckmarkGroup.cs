@@ -20,9 +20,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		{
 			get
 			{
-				foreach (DocumentCheckmark field in Descendants)
+				foreach (DocumentCheckmark checkmark in Descendants)
 				{
-					if (field.NeedVerification)
+					if (checkmark.NeedVerification)
 						return true;
 				}
 				return false;

@@ -63,7 +63,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             // that column is removed, restoring the original width.
             rgn.Columns[columnIndex].RightPos = rgn.Columns[columnIndex + 1].RightPos;   
             rgn.Columns.RemoveAt(columnIndex + 1);
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
 
@@ -82,7 +82,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             for (int i = 0; i < changedCells.Count; i++)
                 changedCells[i].SetRegion(newCellRegions[i], 0);
 
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
     }
@@ -145,7 +145,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
                 --row.RowNumber;
 
             rgn.HorzSeparators.RemoveAt(separatorIndex);
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
 
@@ -162,7 +162,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             for (int i = 0; i < changedCells.Count; i++)
                 changedCells[i].SetRegion(newCellRegions[i], 0);
 
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
     }
@@ -231,7 +231,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
             rgn.Columns[changedColumnIndex].LeftPos = (int)oldColumn.X;
             rgn.Columns[changedColumnIndex].RightPos = (int)oldColumn.Y;
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
 
@@ -251,7 +251,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             for (int i = 0; i < changedCells.Count; i++)
                 changedCells[i].SetRegion(newCellRegions[i], 0);
 
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
     }
@@ -325,7 +325,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             foreach (DocumentTableRow row in changedRows)
                 ++row.RowNumber;
 
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
 
@@ -348,7 +348,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             for (int i = 0; i < changedCells.Count; i++)
                 changedCells[i].SetRegion(newCellRegions[i], 0);
             
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
     }
@@ -431,7 +431,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             }
 
             rgn.Columns[columnIndex].Id = oldID;
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
 
@@ -461,7 +461,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             }
 
             rgn.Columns[columnIndex].Id = newID;
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
     }
@@ -512,7 +512,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             TableBorder tableBorder = (TableBorder)App.DocumentEditor.RegionViewControl.FindCurrentFieldRegion(_tableBorder);
 
             table.MoveSeparator(tableBorder, isHorizontal, index, -offset);
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
 
@@ -521,7 +521,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             TableBorder tableBorder = (TableBorder)App.DocumentEditor.RegionViewControl.FindCurrentFieldRegion(_tableBorder);
 
             table.MoveSeparator(tableBorder, isHorizontal, index, offset);
-            table.UpdateMatchedCellValues(tableBorder, true);
+            table.UpdateMatchedCellValues(tableBorder, true, new List<IUndoableOperation>());
             tableBorder.UpdateControlCoordinatesFromDocumentField();
         }
     }

@@ -301,12 +301,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
       }
       var op = new MatchTableColumnOperation(
                         this,
-                        columnIndex: columnIndex,
-                        oldColumnId: oldColumnId,
-                        newColumnId: newColumnId,
-                        oldRegions: oldRegions,
-                        newRegions: newRegions,
-                        regionBorder: tableBorder);
+                        columnIndex,
+                        oldColumnId,
+                        newColumnId,
+                        oldRegions,
+                        newRegions,
+                        tableBorder);
       // Inside a larger edit the operation joins the caller's group. When there is no group, it is
       // registered on its own with the undo stack.
       if (operations != null)
@@ -384,50 +384,31 @@ namespace Torlatix.WelleLia.WebStations.Verification
         switch (field.Type)
         {
         case TemplateFieldType.Checkmark:
-          cells.Add(new DocumentCheckmark(field.Id, field.Name, isVisible: true, regions: regions,
-                                                    isDefaultValueChecked: false, isRequired: false,
-                                                    isRequiredByUser: false, additionalRecognition: false,
-                                                    isCell: false, autoRecognizedVariants: new string[0], templateField: field));
+          cells.Add(new DocumentCheckmark(field.Id, field.Name, true, regions, false, false, false, false, false,
+                                                    new string[0], field));
           break;
         case TemplateFieldType.Picture:
-          cells.Add(new DocumentPictureField(field.Id, field.Name, isVisible: true, regions: regions,
-                                                      isVerificationSkipped: false, isRequired: false,
-                                                      isRequiredByUser: false, additionalRecognition: false, templateField: field));
+          cells.Add(new DocumentPictureField(field.Id, field.Name, true, regions, false, false, false, false, field));
           break;
         case TemplateFieldType.Currency:
-          cells.Add(new DocumentCurrencyField(field.Id, field.Name, isVisible: true, regions: regions,
-                                                        isVerificationSkipped: false, isRequired: false,
-                                                        isRequiredByUser: false, additionalRecognition: false,
-                                                        autoRecognizedVariants: new string[0], autoRecognizeMultilineText: false,
-                                                        text: string.Empty, symbolUncertainties: new bool[0],
-                                                        dependentFieldName: string.Empty, autoRecognizedVariantRegions: new FieldRegion[0],
-                                                        templateField: field));
+          cells.Add(new DocumentCurrencyField(field.Id, field.Name, true, regions, false, false, false, false,
+                                                        new string[0], false, string.Empty, new bool[0], string.Empty,
+                                                        new FieldRegion[0], field));
           break;
         case TemplateFieldType.DateTime:
-          cells.Add(new DocumentDateTimeField(field.Id, field.Name, isVisible: true, regions: regions,
-                                                        isVerificationSkipped: false, isRequired: false,
-                                                        isRequiredByUser: false, additionalRecognition: false,
-                                                        autoRecognizedVariants: new string[0], autoRecognizeMultilineText: false,
-                                                        text: string.Empty, symbolUncertainties: new bool[0],
-                                                        dependentFieldName: string.Empty, autoRecognizedVariantRegions: new FieldRegion[0],
-                                                        templateField: field));
+          cells.Add(new DocumentDateTimeField(field.Id, field.Name, true, regions, false, false, false, false,
+                                                        new string[0], false, string.Empty, new bool[0], string.Empty,
+                                                        new FieldRegion[0], field));
           break;
         case TemplateFieldType.Numeric:
-          cells.Add(new DocumentNumericField(field.Id, field.Name, isVisible: true, regions: regions,
-                                                      isVerificationSkipped: false, isRequired: false,
-                                                      isRequiredByUser: false, additionalRecognition: false,
-                                                      autoRecognizedVariants: new string[0], autoRecognizeMultilineText: false,
-                                                      text: string.Empty, symbolUncertainties: new bool[0],
-                                                      dependentFieldName: string.Empty, autoRecognizedVariantRegions: new FieldRegion[0],
-                                                      templateField: field));
+          cells.Add(new DocumentNumericField(field.Id, field.Name, true, regions, false, false, false, false,
+                                                      new string[0], false, string.Empty, new bool[0], string.Empty,
+                                                      new FieldRegion[0], field));
           break;
         case TemplateFieldType.Text:
-          cells.Add(new DocumentTextField(field.Id, field.Name, isVisible: true, regions: regions,
-                                                      isVerificationSkipped: false, isRequired: false,
-                                                      isRequiredByUser: false, additionalRecognition: false,
-                                                      autoRecognizedVariants: new string[0], autoRecognizeMultilineText: false,
-                                                      text: string.Empty, symbolUncertainties: new bool[0],
-                                                      autoRecognizedVariantRegions: new FieldRegion[0], templateField: field));
+          cells.Add(new DocumentTextField(field.Id, field.Name, true, regions, false, false, false, false,
+                                                      new string[0], false, string.Empty, new bool[0],
+                                                      new FieldRegion[0], field));
           break;
         default:
           // Only the field types listed above can be table cells. Any other type fails the
@@ -598,15 +579,15 @@ namespace Torlatix.WelleLia.WebStations.Verification
       var operations = new List<IUndoableOperation>();
       operations.Add(new RemoveHorzSeparatorOperation(
                      this,
-                     verticalSeparatorIndex: index,
-                     oldVerticalSeparatorPos: separatorPos,
-                     deleteRowIndex: bottomRowIndex,
-                     deleteRowOp: rowToDelete,
-                     reindexedRows: reindexedRows,
-                     changedCells: changedCells,
-                     oldCellRegions: oldRegions,
-                     newCellRegions: newRegions,
-                     regionBorder: tableBorder));
+                     index,
+                     separatorPos,
+                     bottomRowIndex,
+                     rowToDelete,
+                     reindexedRows,
+                     changedCells,
+                     oldRegions,
+                     newRegions,
+                     tableBorder));
 
       UpdateMatchedCellValues(tableBorder, updateCellRegionsOnly: false, operations: operations);
       App.DocumentEditor.UndoableOperations.AddOperation(new UndoableOperationGroup(operations.ToArray()));
@@ -715,15 +696,15 @@ namespace Torlatix.WelleLia.WebStations.Verification
       operations.Add(
         new RemoveVertSeparatorOperation(
           this,
-          horizantalSeparatorIndex: remainingColumnIndex,
-          columnDefaultSpan: defaultSpan,
-          columnNewSpan: newSpan,
-          removedColumnIndex: oldSeparatorIndex,
-          removedColumn: removedColumn,
-          changedCells: changedCells,
-          oldCellRegions: oldRegions,
-          newCellRegions: newRegins,
-          regionBorder: tableBorder));
+          remainingColumnIndex,
+          defaultSpan,
+          newSpan,
+          oldSeparatorIndex,
+          removedColumn,
+          changedCells,
+          oldRegions,
+          newRegins,
+          tableBorder));
 
       UpdateMatchedCellValues(tableBorder, updateCellRegionsOnly: false, operations: operations);
       App.DocumentEditor.UndoableOperations.AddOperation(new UndoableOperationGroup(operations.ToArray()));

@@ -105,7 +105,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			return result;
 		}
 
-		public static IEnumerable<Point> ZoomPoints(IEnumerable<Point> points, Double zoom)
+		public static IEnumerable<Point> ZoomPoints(this IEnumerable<Point> points, Double zoom)
 		{
 			return points.Select(point => new Point(Math.Round(zoom * point.X), Math.Round(zoom * point.Y)));
 		}
@@ -114,7 +114,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		/// Scales and inflates rectangles; inflating may make neighbors overlap, so they are
 		/// renormalized, falling back to the plain scaled rectangles if that yields null.
 		/// </summary>
-		public static IEnumerable<Point> ZoomRectPoints(IEnumerable<Rect> rects, Double zoom, Int32 inflate)
+		public static IEnumerable<Point> ZoomRectPoints(this IEnumerable<Rect> rects, Double zoom, Int32 inflate)
 		{
 			IEnumerable<Rect> zoomedRects = rects.Select(rect => rect.Zoom(zoom).Inflate(inflate));
 			if (inflate != 0)
@@ -124,7 +124,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				rects.Select(rect => rect.Zoom(zoom)));
 		}
 
-		public static IEnumerable<Point> ShiftPoints(IEnumerable<Point> points, Point shift)
+		public static IEnumerable<Point> ShiftPoints(this IEnumerable<Point> points, Point shift)
 		{
 			return points.Select(point => new Point(Math.Round(point.X + shift.X), Math.Round(point.Y + shift.Y)));
 		}

@@ -254,7 +254,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
                 // A ticket cookie, when present, takes precedence; otherwise Basic credentials are
                 // sent only if a password is set, and when neither applies the request carries no
                 // credentials.
-                string ticket = App.GeneralInformation.UseClientHttp ? App.GetCookieValue(App.TicketCookieName) : "";
+                string ticket = App.GeneralInformation.UseClientHttp ? App.GetCookieValue(App.TicketCookieName, "") : "";
                 if (!string.IsNullOrEmpty(ticket))
                 {
                     poDetailProxy.CookieContainer = new System.Net.CookieContainer();
@@ -583,7 +583,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
                         // Adds two to a positive layout width; zero or less is passed unchanged.
                         if (width > 0) width += 2;
                         control = new TextFieldControl(field, parent, false, null, width, false, _document, true);
-                        ControlFontMapping.Add(((TextFieldControl)control).ValueTextBox, getFontDesc(parent.XmlLayout));
+                        ControlFontMapping.Add(((TextFieldControl)control).ValueTextBox, getFontDesc(parent.XmlLayout, false));
                     }
                     else
                     {
@@ -620,7 +620,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
                         && parent.XmlLayout != null)
                     {
                         control = new CheckmarkGroupControl(field, parent, false, false, getLayoutItemWidth(parent.XmlLayout));
-                        ControlFontMapping.Add(((CheckmarkGroupControl)control).ValueComboBox, getFontDesc(parent.XmlLayout));
+                        ControlFontMapping.Add(((CheckmarkGroupControl)control).ValueComboBox, getFontDesc(parent.XmlLayout, false));
                     }
                     else
                     {

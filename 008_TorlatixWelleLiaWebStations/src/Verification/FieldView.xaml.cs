@@ -516,6 +516,20 @@ namespace Torlatix.WelleLia.WebStations.Verification
             return resultParent;
         }
 
+        /// <summary>
+        /// An invoice section without a form layout: its fields one under another as in any other section, then
+        /// the database look-ups of its groups (vendor, business unit, order), which need the field controls.
+        /// </summary>
+        private void createChildControlsForInvoice(DocumentField section, FieldControl sectionControl)
+        {
+            createChildControls(section, sectionControl);
+            foreach (DocumentField field in section.Descendants)
+            {
+                if (field.TemplateField is TemplateGroup && _fieldControls.ContainsKey(field))
+                    AddLookupToGroup(field);
+            }
+        }
+
         private void createChildControlsForSubForm(DocumentField group, FieldControl groupControl, XElement groupLayout)
         {
             groupControl.XmlLayout = groupLayout;

@@ -205,7 +205,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			if (Field is DocumentTable)
 			{
 				DocumentTable table = (DocumentTable)Field;
-				addedField = table.CreateRow(null, table.Descendants.Count);
+				addedField = table.CreateRow(null, table.Descendants.Count, -1);
 				App.DocumentEditor.UndoableOperations.AddOperation(
 					new AddTableRowsOperation(table, null, new DocumentField[] { addedField }, new int[] { addedField.GetIndex() }));
 			}

@@ -20,5 +20,8 @@ namespace Torlatix.WelleLia.WebStations.Verification {
         /// The last error is focused.
         /// </summary>
         FocusLastError,
+        FocusAsDefault = FocusFirstField,
+        Verification = FocusFirstError,
+        VerificationFromLast = FocusLastError,
     }
 }

@@ -88,6 +88,7 @@ namespace Torlatix.WelleLia.WebStations.Verification {
         /// Document that is being processed by a user-defined script.
         /// </summary>
         Exceptions = 1000,
+        Failure = Exceptions,
         /// <summary>
         /// Document that has passed one of the user processing stages.
         /// </summary>

@@ -234,7 +234,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			IRegionBorder[] borders;
 			if (!_regionView.FieldBorderMapping.TryGetValue(textField, out borders) || borders.Length == 0)
 			{
-				operation = textField.SetText(string.Empty, new bool[0]);
+				operation = textField.SetText(string.Empty, new bool[0], textField.IsVerified, false);
 			}
 			else
 			{
@@ -245,7 +245,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				// same character, so both must stay equal.
 				string partition = new string('\xE019', 1);
 				string text = String.Join(partition, texts);
-				operation = textField.SetText(text, Enumerable.Repeat(false, text.Length).ToArray());
+				operation = textField.SetText(text, Enumerable.Repeat(false, text.Length).ToArray(), textField.IsVerified, false);
 			}
 
 			IsFieldTextSetting = false;

@@ -4,6 +4,7 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
+using System.Windows.Media;
 using Torlatix.WelleLia.WebStations.Verification.Resources;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
 

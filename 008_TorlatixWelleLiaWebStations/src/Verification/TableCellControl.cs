@@ -25,12 +25,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
         #region Construction
 
-        /// <summary>
-        /// The cell counts as simple when its field does not belong to a table row, or when the
-        /// owning table is marked fake; this flag is fixed for the life of the control.
-        /// </summary>
         public TableCellControl(DocumentField field, int cellIndex, FieldControl parent, int rowIndex, VerificationDocument document)
-            : base(field, parent, false, document:document, isSimpleTableCell: !(field.Parent is DocumentTableRow) || field.Parent.Parent.IsFakeTable)
+            : base(field, parent, false, _document: document)
         {
             _rowIndex = rowIndex;
             _cellIndex = cellIndex;

@@ -48,5 +48,8 @@ namespace Torlatix.WelleLia.WebStations.Verification {
         /// The section that which contains both text and tables.
         /// </summary>
         Section,
+        TableRow,
+        CheckBox = Checkmark,
+        String = Text,
     }
 }

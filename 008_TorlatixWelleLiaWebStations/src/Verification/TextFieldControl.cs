@@ -637,7 +637,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				// A ticket cookie is used only when the client HTTP stack is in use. Otherwise,
 				// and also when the cookie is empty, the code falls back to a Basic Authorization
 				// header, but only when a password is set.
-				string ticketCookie = App.GeneralInformation.UseClientHttp ? App.GetCookieValue( App.TicketCookieName ) : "";
+				string ticketCookie = App.GeneralInformation.UseClientHttp ? App.GetCookieValue( App.TicketCookieName, "" ) : "";
 				if( !string.IsNullOrEmpty( ticketCookie ) ) {
 					poDetailProxy.CookieContainer = new System.Net.CookieContainer();
 					// The cookie is set for scheme plus host only, with no port or path.

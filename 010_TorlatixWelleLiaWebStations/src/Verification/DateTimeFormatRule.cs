@@ -1,6 +1,7 @@
 using System;
 using System.Text;
 using System.Linq;
+using Torlatix.WelleLia.WebStations.Verification.Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {

@@ -662,5 +662,76 @@ namespace Torlatix.WelleLia.WebStations.Verification.Resources {
                 return ResourceManager.GetString("YearMonthDayFormat", resourceCulture);
             }
         }
+            internal static string AttributeAvailableQueueIds {
+            get {
+                return ResourceManager.GetString("AttributeAvailableQueueIds", resourceCulture);
+            }
+        }
+        
+        internal static string AttributeEnabledQueueIds {
+            get {
+                return ResourceManager.GetString("AttributeEnabledQueueIds", resourceCulture);
+            }
+        }
+        
+        internal static string AttributeNeedEForm {
+            get {
+                return ResourceManager.GetString("AttributeNeedEForm", resourceCulture);
+            }
+        }
+        
+        internal static string AttributePreProcessing {
+            get {
+                return ResourceManager.GetString("AttributePreProcessing", resourceCulture);
+            }
+        }
+        
+        internal static string AttributeQueueId {
+            get {
+                return ResourceManager.GetString("AttributeQueueId", resourceCulture);
+            }
+        }
+        
+        internal static string AttributeReturnToDocView {
+            get {
+                return ResourceManager.GetString("AttributeReturnToDocView", resourceCulture);
+            }
+        }
+        
+        internal static string AttributeRolePermissions {
+            get {
+                return ResourceManager.GetString("AttributeRolePermissions", resourceCulture);
+            }
+        }
+        
+        internal static string AttributeUserRole {
+            get {
+                return ResourceManager.GetString("AttributeUserRole", resourceCulture);
+            }
+        }
+        
+        internal static string DocumentsPage {
+            get {
+                return ResourceManager.GetString("DocumentsPage", resourceCulture);
+            }
+        }
+        
+        internal static string EFormTaskPage {
+            get {
+                return ResourceManager.GetString("EFormTaskPage", resourceCulture);
+            }
+        }
+        
+        internal static string QueueListPage {
+            get {
+                return ResourceManager.GetString("QueueListPage", resourceCulture);
+            }
+        }
+        
+        internal static string VerifyDataPage {
+            get {
+                return ResourceManager.GetString("VerifyDataPage", resourceCulture);
+            }
+        }
     }
 }

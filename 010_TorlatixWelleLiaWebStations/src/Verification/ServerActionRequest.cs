@@ -4,6 +4,7 @@ using System.Net;
 using System.Windows;
 using System.Windows.Browser;
 using System.Windows.Controls;
+using Torlatix.WelleLia.WebStations.Verification.Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification {
 	public class ServerActionRequest {

@@ -4,6 +4,7 @@ using System.Text.RegularExpressions;
 using System.Windows;
 using System.Xml.Linq;
 using Torlatix.WelleLia.WebStations.Verification.Extensions;
+using Torlatix.WelleLia.WebStations.Verification.Resources;
 
 namespace Torlatix.WelleLia.WebStations.Verification
 {
@@ -259,7 +260,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
       int documentIndex = App.FindDocumentIndex( _document.Information.DocumentId );
       App.DocumentControls[ documentIndex ].DocumentXml = _document;
       _pageImageView.ClearCurrentPageBitmap();
-      App.ShowDocumentAfterRuleCheck( _document, true );
+      App.ShowDocumentAfterRuleCheck( false, _document, null, true );
     }
   }
 }
