@@ -116,8 +116,17 @@ echo $! > "$RUN/fastcgi.pid"
 nginx -p "$RUN/nginx" -c "$RUN/nginx/nginx.conf" -e "$RUN/nginx/logs/error.log" || { echo "nginx failed to start" >&2; exit 1; }
 
 # first request (waits until the server answers, at most ~2 minutes): compiles the stand-in and creates the store
+http_status() {  # http_status <path>: the status code of a GET on 127.0.0.1:80 (bash only, no curl needed)
+  local line
+  exec 3<>/dev/tcp/127.0.0.1/80 || return 1
+  printf 'GET %s HTTP/1.0\r\nHost: 127.0.0.1\r\n\r\n' "$1" >&3
+  IFS=' ' read -r -t 120 _ line _ <&3
+  exec 3<&-
+  echo "$line"
+}
+code=
 for _ in $(seq 240); do
-  code=$(curl -s -o /dev/null -w '%{http_code}' -m 120 "http://127.0.0.1/WelleLia11/Server/WebServices.dll?Handler=Version2&wsdl")
+  code=$(http_status "/WelleLia11/Server/WebServices.dll?Handler=Version2&wsdl" 2>/dev/null)
   [ "$code" = 200 ] && break; sleep 0.5
 done
 [ "$code" = 200 ] || { echo "the application-server stand-in does not answer (HTTP $code); see .run/fastcgi.out" >&2; exit 1; }
