@@ -60,6 +60,16 @@ namespace AppServer.Tests
             Assert.DoesNotContain(verifier.GetAvailableTasksExt(vSession, 1, 400, false).Tasks ?? new TaskExt[0], t => t.BatchId == batchId);
             verifier.CloseSession(vSession);
 
+            // verification commits the task: the documents pass export (a result file each) and are processed
+            vSession = verifier.OpenSessionEx(3, VerificationStation);
+            int next = verifier.GetAvailableTasksExt(vSession, 1, 500, false).Tasks.Single(t => t.BatchId == batchId).Id;
+            Assert.True(verifier.OpenTask(vSession, next));
+            verifier.CloseTaskEx(vSession, next, 510);
+            Assert.Equal(900, verifier.GetDetailedBatch(batchId).StageExternalId);
+            string result = Assert.Single(scanner.GetDocumentResultsList(docId));
+            Assert.Contains("page1.png", System.Text.Encoding.UTF8.GetString(scanner.LoadDocumentResult(docId, result).Bytes));
+            verifier.CloseSession(vSession);
+
             Assert.True(scanner.DeleteBatch(session, batchId));
             Assert.Throws<SoapException>(() => scanner.GetBatch(batchId));
             scanner.CloseSession(session);

@@ -1,11 +1,13 @@
 // Part of the application-server stand-in: sessions, rights and the document workflow over the store.
 // Automatic stages (import, recognition, assembly, scripts, export) have no engine here: documents pass
-// them at once and stop at the next queue stage (a task for an operator) or at Processed (900).
+// them at once and stop at the next queue stage (a task for an operator) or at Processed (900); passing the
+// export stage leaves each document's data as its result file (Document<id>.xml).
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
 using System.Web.Services.Protocols;
+using System.Xml.Linq;
 
 namespace AppServer
 {
@@ -24,7 +26,7 @@ namespace AppServer
 
     public static class Workflow
     {
-        public const int Processed = 900, Exceptions = 1000, Import = 100;
+        public const int Processed = 900, Exceptions = 1000, Import = 100, Export = 800;
         public const int Waiting = 1, InProcess = 2, Delayed = 4;
 
         public static SoapException Fault(string message, params object[] args)
@@ -121,7 +123,10 @@ namespace AppServer
             StageRow stage = StageOf(batch.T, stageType);
             if (stage == null) throw Fault("The batch type has no stage {0}.", stageType);
             for (int guard = 0; !stage.IsQueue && stage.NextType != 0 && guard < 50; guard++)
+            {
+                if (stage.Type == Export) foreach (int d in docIds) ExportDocument(d);
                 stage = StageOf(batch.T, stage.NextType) ?? throw Fault("The batch type has no stage {0}.", stage.NextType);
+            }
             foreach (int d in docIds)
             {
                 Store.Exec("DELETE FROM TaskDocuments WHERE DocumentId=@p0", d);
@@ -140,6 +145,24 @@ namespace AppServer
             }
             UpdateBatchStage(batchId);
             return taskId;
+        }
+
+        /// <summary>The export stage's result of a document: its data (batch and document registration properties,
+        /// pages) as XML, kept as the document's result file.</summary>
+        static void ExportDocument(int documentId)
+        {
+            var doc = Store.One("SELECT d.Id, d.BatchId, b.Name AS BatchName FROM Documents d JOIN Batches b ON b.Id=d.BatchId WHERE d.Id=@p0",
+                r => new { Id = r.I("Id"), Batch = r.I("BatchId"), BatchName = r.S("BatchName") }, documentId);
+            if (doc == null) return;
+            Func<string, string, int, XElement[]> props = (table, key, id) => Store.Query("SELECT Name, Value FROM " + table + " WHERE " + key + "=@p0 ORDER BY rowid",
+                r => new XElement("Property", new XAttribute("name", r.S("Name")), new XAttribute("value", r.S("Value"))), id).ToArray();
+            var xml = new XElement("Document", new XAttribute("id", doc.Id), new XAttribute("batchId", doc.Batch), new XAttribute("batchName", doc.BatchName),
+                new XElement("BatchProperties", props("BatchProperties", "BatchId", doc.Batch)),
+                new XElement("Properties", props("DocumentProperties", "DocumentId", doc.Id)),
+                new XElement("Pages", Store.Query("SELECT Id, PageIndex, SourceFileName FROM Pages WHERE DocumentId=@p0 ORDER BY PageIndex",
+                    r => new XElement("Page", new XAttribute("id", r.I("Id")), new XAttribute("index", r.I("PageIndex")), new XAttribute("source", r.S("SourceFileName"))), doc.Id)));
+            Store.Exec("INSERT OR REPLACE INTO DocumentResults (DocumentId, FileName, Bytes) VALUES (@p0,@p1,@p2)",
+                doc.Id, "Document" + doc.Id + ".xml", System.Text.Encoding.UTF8.GetBytes(xml.ToString()));
         }
 
         public static void DropEmptyTasks(int batchId)
