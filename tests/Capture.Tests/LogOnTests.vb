@@ -1,0 +1,70 @@
+''' <summary>Log-on page: the error paths, the good log-on with the EULA step, the language switch and log-off.</summary>
+Public Class LogOnTests
+    Private Shared Function TryLogOn(ByVal login As String, ByVal password As String) As Browser
+        Dim b As New Browser()
+        b.Get("Login.aspx")
+        b.Click("LogOnButton", New Dictionary(Of String, String) From {{"LoginTextBox", login}, {"PasswordTextBox", password}})
+        Return b
+    End Function
+
+    <Theory>
+    <InlineData("", "", "Enter the login.")>
+    <InlineData("scanner", "wrong", "Invalid login or password.")>
+    <InlineData("verifier", "verifier", "No projects are available to you.")>
+    Public Sub FailedLogOnStaysOnLoginPageWithMessage(ByVal login As String, ByVal password As String, ByVal message As String)
+        Dim b = TryLogOn(login, password)
+        Assert.Equal("Login.aspx", b.Page)
+        Assert.Contains(message, b.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EulaMustBeAcceptedOnceAfterLogOn()
+        Dim server = Station.Server()
+        server.SetSettingValue(server.AddUserIfNotExist(), 0, 0, Station.EulaSetting, "0")   ' the operator has accepted no EULA yet
+        Dim b = TryLogOn(Station.Login, Station.Password)
+        Assert.Equal("EULAPage.aspx", b.Page)
+        b.Click("CancelButton")                                                  ' declining leaves the station
+        Assert.Equal("Login.aspx", b.Page)
+
+        b = TryLogOn(Station.Login, Station.Password)
+        Assert.Equal("EULAPage.aspx", b.Page)
+        Assert.Contains("End User License Agreement", b.Text)
+        b.ClickText("Accept the EULA")                                                        ' Accept the EULA
+        Assert.NotEqual("EULAPage.aspx", b.Page)
+        Assert.Equal("1", server.GetSettingValue(server.AddUserIfNotExist(), 0, 0, Station.EulaSetting))
+
+        Assert.NotEqual("EULAPage.aspx", TryLogOn(Station.Login, Station.Password).Page)
+    End Sub
+
+    <Fact>
+    Public Sub LogOnLeadsToTaskPageThatHostsTheBatchListApplication()
+        Dim b = Station.LogOn()
+        Assert.Equal("GetTaskPage.aspx", b.Page)
+        Dim body = b.Tag("body")
+        Assert.Equal(Station.ProjectName, body("projectName"))
+        Assert.Equal("http://127.0.0.1", body("applicationServerUrl"))
+        Assert.Equal(Station.Server().AddUserIfNotExist().ToString(), body("userId"))
+        Assert.Equal("en-US", body("curLanguage"))
+        Assert.Contains("<param name=""source"" value=""GetTask.xap"" />", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub LanguageSwitchReloadsLogOnPageInTheChosenLanguage()
+        Dim b As New Browser()
+        b.Get("Login.aspx")
+        b.Post(New Dictionary(Of String, String) From {{"languageCombo", "de"}}, "languageCombo")
+        Assert.Equal("Login.aspx", b.Page)
+        Assert.Matches("<option selected=""selected"" value=""de"">", b.Html)
+        Assert.Equal("de", b.Cookies.GetCookies(New Uri(Browser.SiteUrl)).Cast(Of Net.Cookie)().First(Function(c) c.Name = "FCUserLang").Value)
+    End Sub
+
+    <Fact>
+    Public Sub LogOffEndsTheSession()
+        Dim b = Station.LogOn()
+        b.Get("SelectProjectPage.aspx")
+        b.Post(New Dictionary(Of String, String), "switchUserButton")
+        Assert.Equal("Login.aspx", b.Page)
+        b.Get("GetTaskPage.aspx")
+        Assert.Equal("Login.aspx", b.Page)                                       ' pages check the session and send the user back
+    End Sub
+End Class
