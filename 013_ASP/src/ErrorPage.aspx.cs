@@ -9,7 +9,7 @@ using System.Threading;
 using System.Web.Services;
 using System.Web.Services.Protocols;
 
-public class ErrorPage : System.Web.UI.Page 
+public partial class ErrorPage : System.Web.UI.Page 
 {
 	protected Label Label1;
 	protected Label lblErrorMessage;

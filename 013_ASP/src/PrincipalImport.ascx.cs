@@ -188,7 +188,13 @@ public class PrincipalImport : UserControl
 
     protected void RowCreated(object sender, GridViewRowEventArgs e)
     {
-        if (e.Row.RowType == DataControlRowType.DataRow)
+        if (e.Row.RowType == DataControlRowType.Header)
+        {
+            CheckBox all = (CheckBox)e.Row.FindControl("chkImportSelectAll");
+            if (all != null)
+                all.Attributes["onclick"] = "checkImportAll(this);";
+        }
+        else if (e.Row.RowType == DataControlRowType.DataRow)
         {
             DataRowView data = e.Row.DataItem as DataRowView;
             CheckBox chk = (CheckBox)e.Row.FindControl("chkImport");

@@ -24,7 +24,7 @@ namespace ASP {
             // instances.
             this.AppRelativeVirtualPath = "~/Sessions.aspx";
             if ((global::ASP.sessions_aspx.@__initialized == false)) {
-                global::ASP.sessions_aspx.@__stringResource = this.ReadStringResource();
+                global::ASP.sessions_aspx.@__stringResource = null;
                 // The array length must match the number of entries below; adding a dependency
                 // without raising 16 throws IndexOutOfRangeException.
                 dependencies = new string[16];
@@ -2052,9 +2052,7 @@ namespace ASP {
             #line hidden
             
             #line 123 "Sessions.aspx"
-            // Writes 779 bytes from offset 7743 of the page's string resource; the offsets must
-            // stay in step with that resource.
-            this.WriteUTF8ResourceString(@__w, 7743, 779, true);
+            @__w.Write("');\r\n            var anyChecked = false;\r\n            for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n                var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n                for (var i = 0; i < inputs.length; i++)\r\n                    if (inputs[i].type == 'checkbox' && inputs[i].checked) anyChecked = true;\r\n            }\r\n            document.getElementById(btnDeleteId).disabled = !anyChecked;\r\n        }\r\n\r\n        function checkAllSession(btnDeleteId, selectAllId) {\r\n            var gridRef = document.getElementById('");
             
             #line default
             #line hidden
@@ -2066,7 +2064,7 @@ namespace ASP {
             #line hidden
             
             #line 126 "Sessions.aspx"
-            this.WriteUTF8ResourceString(@__w, 8522, 685, true);
+            @__w.Write("');\r\n            var isChecked = document.getElementById(selectAllId).checked;\r\n            for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n                var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n                for (var i = 0; i < inputs.length; i++)\r\n                    if (inputs[i].type == 'checkbox' && !inputs[i].disabled) inputs[i].checked = isChecked;\r\n            }\r\n            checkSession(btnDeleteId);\r\n        }\r\n    </script>\r\n    <table cellpadding=\"0\" cellspacing=\"0\"><tr>\r\n        <td>\r\n            ");
             
             #line default
             #line hidden

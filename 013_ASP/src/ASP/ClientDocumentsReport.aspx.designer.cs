@@ -19,7 +19,7 @@ namespace ASP {
         public clientdocumentsreport_aspx() {
             this.AppRelativeVirtualPath = "~/ClientDocumentsReport.aspx";
             if (stringResource == null)
-                stringResource = this.ReadStringResource();
+                stringResource = null;
             Server.ScriptTimeout = 30000000;
         }
 
@@ -62,7 +62,7 @@ namespace ASP {
             IParserAccessor content = container;
             content.AddParsedSubObject(new LiteralControl("\r\n    "));
             content.AddParsedSubObject(__BuildControlmainScriptManager());
-            content.AddParsedSubObject(this.CreateResourceBasedLiteralControl(13222, 355, false));
+            content.AddParsedSubObject(new LiteralControl("\r\n    <table width=\"100%\" cellpadding=\"0\" cellspacing=\"0\">\r\n        <tr>\r\n            <td class=\"PageHeader\">\r\n                "));
             content.AddParsedSubObject(__BuildControllitClientDocumentsReport());
             content.AddParsedSubObject(new LiteralControl("\r\n            </td>\r\n        </tr>\r\n        <tr>\r\n            <td>\r\n                "));
             content.AddParsedSubObject(__BuildControlDocumentsReportsParametersUIClientDoc());

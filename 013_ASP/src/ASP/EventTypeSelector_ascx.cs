@@ -27,7 +27,7 @@ namespace ASP {
             // The check and the assignment are not locked, so two first requests can both read the
             // resource; each read stores the same data, so the race only repeats work.
             if ((eventtypeselector_ascx.@__initialized == false)) {
-                eventtypeselector_ascx.@__stringResource = this.ReadStringResource();
+                eventtypeselector_ascx.@__stringResource = null;
                 eventtypeselector_ascx.@__initialized = true;
             }
         }

@@ -13,7 +13,7 @@ namespace ASP {
         public exceptionsreportparametersui_ascx() {
             this.AppRelativeVirtualPath = "~/ExceptionsReportParametersUI.ascx";
             if ((__initialized == false)) {
-                __stringResource = this.ReadStringResource();
+                __stringResource = null;
                 __initialized = true;
             }
         }

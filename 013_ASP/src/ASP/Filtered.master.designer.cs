@@ -17,7 +17,7 @@ namespace ASP {
         public filtered_master() {
             this.AppRelativeVirtualPath = "~/Filtered.master";
             if ((__initialized == false)) {
-                __stringResource = this.ReadStringResource();
+                __stringResource = null;
                 __initialized = true;
             }
             this.ContentPlaceHolders.Add("filtercontent");

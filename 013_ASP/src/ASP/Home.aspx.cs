@@ -28,7 +28,7 @@ namespace ASP
             // reuse the same string resource and dependency list.
             if (!__initialized)
             {
-                __stringResource = this.ReadStringResource();
+                __stringResource = null;
                 // The array size must equal the number of entries below, 18 files covering the
                 // page, its two master pages and every user control with its code file.
                 string[] dependencies = new string[18];

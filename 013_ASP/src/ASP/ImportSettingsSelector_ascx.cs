@@ -17,7 +17,7 @@ namespace ASP {
         public importsettingsselector_ascx() {
             this.AppRelativeVirtualPath = "~/ImportSettingsSelector.ascx";
             if ((importsettingsselector_ascx.@__initialized == false)) {
-                importsettingsselector_ascx.@__stringResource = this.ReadStringResource();
+                importsettingsselector_ascx.@__stringResource = null;
                 importsettingsselector_ascx.@__initialized = true;
             }
         }

@@ -17,7 +17,7 @@ namespace ASP {
         public principalusersselector_ascx() {
             this.AppRelativeVirtualPath = "~/PrincipalUsersSelector.ascx";
             if ((global::ASP.principalusersselector_ascx.__initialized == false)) {
-                global::ASP.principalusersselector_ascx.__stringResource = this.ReadStringResource();
+                global::ASP.principalusersselector_ascx.__stringResource = null;
                 global::ASP.principalusersselector_ascx.__initialized = true;
             }
         }

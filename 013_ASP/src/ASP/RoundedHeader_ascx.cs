@@ -14,7 +14,7 @@ namespace ASP {
         public roundedheader_ascx() {
             this.AppRelativeVirtualPath = "~/RoundedHeader.ascx";
             if ((roundedheader_ascx.@__initialized == false)) {
-                roundedheader_ascx.@__stringResource = this.ReadStringResource();
+                roundedheader_ascx.@__stringResource = null;
                 roundedheader_ascx.@__initialized = true;
             }
         }

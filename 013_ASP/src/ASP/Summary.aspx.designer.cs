@@ -15,7 +15,7 @@ namespace ASP {
         public summary_aspx() {
             this.AppRelativeVirtualPath = "~/Summary.aspx";
             if ((__initialized == false)) {
-                __stringResource = this.ReadStringResource();
+                __stringResource = null;
                 string[] dependencies;
                 dependencies = new string[22];
                 dependencies[0] = "~/StagesBrief.ascx.cs";

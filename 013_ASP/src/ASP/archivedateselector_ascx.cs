@@ -16,7 +16,7 @@ namespace ASP {
             // The string resource is read once per type and cached in a static, so later instances
             // reuse it.
             if ((global::ASP.archivedateselector_ascx.__initialized == false)) {
-                global::ASP.archivedateselector_ascx.__stringResource = this.ReadStringResource();
+                global::ASP.archivedateselector_ascx.__stringResource = null;
                 global::ASP.archivedateselector_ascx.__initialized = true;
             }
         }

@@ -15,7 +15,7 @@ namespace ASP {
             string[] dependencies;
             this.AppRelativeVirtualPath = "~/CorrectorFullReport.aspx";
             if ((global::ASP.correctorfullreport_aspx.@__initialized == false)) {
-                global::ASP.correctorfullreport_aspx.@__stringResource = this.ReadStringResource();
+                global::ASP.correctorfullreport_aspx.@__stringResource = null;
                 dependencies = new string[16];
                 dependencies[0] = "~/CorrectorFullReport.aspx";
                 dependencies[1] = "~/TableHeader.ascx";

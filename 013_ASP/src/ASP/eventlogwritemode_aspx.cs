@@ -18,7 +18,7 @@ namespace ASP {
             // File dependencies are computed once per type; a change to any listed file recompiles
             // the page.
             if ((global::ASP.eventlogwritemode_aspx.__initialized == false)) {
-                global::ASP.eventlogwritemode_aspx.__stringResource = this.ReadStringResource();
+                global::ASP.eventlogwritemode_aspx.__stringResource = null;
                 string[] dependencies;
                 dependencies = new string[6];
                 dependencies[0] = "~/EventLogWriteMode.aspx";

@@ -29,7 +29,7 @@ namespace ASP
       // instances reuse the string resource and the dependency list.
       if (!ASP.fullerrorlog_aspx.__initialized)
       {
-        ASP.fullerrorlog_aspx.__stringResource = this.ReadStringResource();
+        ASP.fullerrorlog_aspx.__stringResource = null;
         // Any change to these pages, masters, controls or code-behind files marks this compiled
         // page out of date, so the whole list must track the page's real dependencies.
         string[] filePaths = new string[16] { "~/TableHeader.ascx", "~/FullErrorLog.aspx.cs", "~/Filtered.master", "~/BlueRoundedFooter.ascx", "~/Filtered.master.cs", "~/TableHeader.ascx.cs", "~/BlueRoundedHeader.ascx", "~/BlueRoundedFooter.ascx.cs", "~/Monitoring.master.cs", "~/Monitoring.master", "~/FullErrorLog.aspx", "~/Project.master", "~/Project.master.cs", "~/BlueRoundedHeader.ascx.cs", "~/RoundedHeader.ascx.cs", "~/RoundedHeader.ascx" };

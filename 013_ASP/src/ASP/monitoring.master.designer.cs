@@ -25,7 +25,7 @@ namespace ASP
         public monitoring_master() {
             AppRelativeVirtualPath = "~/Monitoring.master";
             if ((__initialized == false)) {
-                __stringResource = ReadStringResource();
+                __stringResource = null;
                 __initialized = true;
             }
             ContentPlaceHolders.Add("monitoringcontent");

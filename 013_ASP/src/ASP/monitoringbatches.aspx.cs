@@ -21,7 +21,7 @@ namespace ASP
             // static field.
             if (stringResource == null)
             {
-                stringResource = ReadStringResource();
+                stringResource = null;
             }
             Server.ScriptTimeout = 30000000; 
         }
@@ -79,9 +79,9 @@ namespace ASP
             // script and must stay paired with these offsets and lengths.
             writer.Write("\r\n    <script type=\"text/javascript\">\r\n        function checkBatch(btnDeleteId) {\r\n            var gridRef = document.getElementById('");
             writer.Write(batchesView.ClientID);
-            WriteUTF8ResourceString(writer, 6285, 777, true);
+            writer.Write("');\r\n            var anyChecked = false;\r\n            for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n                var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n                for (var i = 0; i < inputs.length; i++)\r\n                    if (inputs[i].type == 'checkbox' && inputs[i].checked) anyChecked = true;\r\n            }\r\n            document.getElementById(btnDeleteId).disabled = !anyChecked;\r\n        }\r\n\r\n        function checkAllBatch(btnDeleteId, selectAllId) {\r\n            var gridRef = document.getElementById('");
             writer.Write(batchesView.ClientID);
-            WriteUTF8ResourceString(writer, 7062, 681, true);
+            writer.Write("');\r\n            var isChecked = document.getElementById(selectAllId).checked;\r\n            for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n                var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n                for (var i = 0; i < inputs.length; i++)\r\n                    if (inputs[i].type == 'checkbox' && !inputs[i].disabled) inputs[i].checked = isChecked;\r\n            }\r\n            checkBatch(btnDeleteId);\r\n        }\r\n    </script>\r\n    <table cellpadding=\"0\" cellspacing=\"0\"><tr>\r\n        <td>\r\n            ");
             // Controls are rendered by position, so this index order must match the
             // AddParsedSubObject order in BuildMainContent: save, print version, delete, rounded
             // header, frame panel, data source. Adding or reordering a child shifts every index

@@ -30,7 +30,7 @@ namespace ASP {
             // The flag is checked and set without a lock, so two instances built at the same
             // moment may both read the resource; both store the same content.
             if ((global::ASP.principalimport_ascx.@__initialized == false)) {
-                global::ASP.principalimport_ascx.@__stringResource = this.ReadStringResource();
+                global::ASP.principalimport_ascx.@__stringResource = null;
                 global::ASP.principalimport_ascx.@__initialized = true;
             }
         }
@@ -830,7 +830,7 @@ namespace ASP {
 
             @__parser.AddParsedSubObject(@__ctrl15);
 
-            @__parser.AddParsedSubObject(this.CreateResourceBasedLiteralControl(3438, 267, true));
+            @__parser.AddParsedSubObject(new global::System.Web.UI.LiteralControl("\r\n                        </td>\r\n                    </tr>\r\n                </table>\r\n            </div>\r\n            <div class=\"modalWindowStatusPlace\">\r\n                <span>\r\n                    "));
 
             global::System.Web.UI.HtmlControls.HtmlImage @__ctrl16 = this.@__BuildControlimgIndicator();
 
@@ -1090,11 +1090,11 @@ namespace ASP {
             @__w.Write(this.imgIndicator.ClientID);
             @__w.Write("\');\r\n        imgRef.style.display = \'inline\';\r\n        var errRef = document.getElementById(\'");
             @__w.Write(this.lblError.ClientID);
-            this.WriteUTF8ResourceString(@__w, 3705, 321, true);
+            @__w.Write("');\r\n        if (errRef) errRef.innerHTML = '';\r\n    }\r\n\r\n    function checkImportAll(chkAll) {\r\n        var gridRef = document.getElementById('");
             @__w.Write(this.usersView.ClientID);
-            this.WriteUTF8ResourceString(@__w, 4026, 710, true);
+            @__w.Write("');\r\n        for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n            var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n            for (var i = 0; i < inputs.length; i++)\r\n                if (inputs[i].type == 'checkbox' && !inputs[i].disabled) inputs[i].checked = chkAll.checked;\r\n        }\r\n    }\r\n\r\n    function checkImport() {\r\n        var gridRef = document.getElementById('");
             @__w.Write(this.usersView.ClientID);
-            this.WriteUTF8ResourceString(@__w, 4736, 552, true);
+            @__w.Write("');\r\n        var all = true;\r\n        for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n            var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n            for (var i = 0; i < inputs.length; i++)\r\n                if (inputs[i].type == 'checkbox' && !inputs[i].disabled && !inputs[i].checked) all = false;\r\n        }\r\n        return all;\r\n    }\r\n</script>\r\n");
             // Index 0 is the hidden popup target, 1 the dialog UpdatePanel, 2 pnlGroupsList, 3 the
             // ModalPopupExtender and 4 usersSource.
             parameterContainer.Controls[0].RenderControl(@__w);

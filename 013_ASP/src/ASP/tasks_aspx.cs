@@ -24,7 +24,7 @@ namespace ASP
             // branch runs only for the first instance in the application domain. Later instances
             // reuse the stored values.
             if ((tasks_aspx.@__initialized == false)) {
-                tasks_aspx.@__stringResource = this.ReadStringResource();
+                tasks_aspx.@__stringResource = null;
                 // The array size must equal the number of entries. An unset slot would be passed
                 // on as null.
                 dependencies = new string[16];

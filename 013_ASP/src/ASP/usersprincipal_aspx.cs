@@ -717,13 +717,9 @@ namespace ASP
             __w.Write("\r\n    <script type=\"text/javascript\">\r\n        function checkUser(btnDeleteId" +
                     ") {\r\n            var gridRef = document.getElementById(\'");
             __w.Write(this.usersView.ClientID);
-            // The two resource blocks written here hold the rest of the client-side checkUser
-            // script and the page markup that follows it. The grid's ClientID is written between
-            // them so the script can find the grid whatever naming container prefix ASP.NET gives
-            // it.
-            this.WriteUTF8ResourceString(__w, 11781, 776, true);
+            __w.Write("');\r\n            var anyChecked = false;\r\n            for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n                var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n                for (var i = 0; i < inputs.length; i++)\r\n                    if (inputs[i].type == 'checkbox' && inputs[i].checked) anyChecked = true;\r\n            }\r\n            document.getElementById(btnDeleteId).disabled = !anyChecked;\r\n        }\r\n\r\n        function checkAllUser(btnDeleteId, selectAllId) {\r\n            var gridRef = document.getElementById('");
             __w.Write(this.usersView.ClientID);
-            this.WriteUTF8ResourceString(__w, 12557, 665, true);
+            __w.Write("');\r\n            var isChecked = document.getElementById(selectAllId).checked;\r\n            for (var r = 1; gridRef && r < gridRef.rows.length; r++) {\r\n                var inputs = gridRef.rows[r].getElementsByTagName('input');\r\n                for (var i = 0; i < inputs.length; i++)\r\n                    if (inputs[i].type == 'checkbox' && !inputs[i].disabled) inputs[i].checked = isChecked;\r\n            }\r\n            checkUser(btnDeleteId);\r\n        }\r\n    </script>\r\n    <table width=\"100%\" cellpadding=\"0\" cellspacing=\"0\">\r\n        <tr>\r\n            <td>\r\n                ");
             parameterContainer.Controls[1].RenderControl(__w);
             __w.Write("\r\n                ");
             parameterContainer.Controls[2].RenderControl(__w);
@@ -792,7 +788,7 @@ namespace ASP
             // per application domain, by the first instance. Later instances reuse them, so a
             // change to this list only takes effect after a rebuild.
             if ((usersprincipal_aspx.__initialized == false)) {
-                usersprincipal_aspx.__stringResource = this.ReadStringResource();
+                usersprincipal_aspx.__stringResource = null;
                 string[] dependencies;
                 dependencies = new string[16];
                 dependencies[0] = "~/UsersPrincipal.aspx";

@@ -16,7 +16,7 @@ namespace ASP {
             // Resource loading runs on the first construction only; the static flag guards later
             // instances.
             if ((global::ASP.verifcorrectfilter_ascx.__initialized == false)) {
-                global::ASP.verifcorrectfilter_ascx.__stringResource = this.ReadStringResource();
+                global::ASP.verifcorrectfilter_ascx.__stringResource = null;
                 global::ASP.verifcorrectfilter_ascx.__initialized = true;
             }
         }

@@ -2,7 +2,6 @@ namespace WelleLiaWebServices {
     
     
     /// <remarks/>
-    [System.Web.Services.WebServiceBindingAttribute(Name="WelleLiaWebServicesSoap", Namespace="urn:WelleLiaWebServices")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(DBCacheInfo[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(BatchItemReference[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(ProjectInfo[]))]

@@ -1,7 +1,6 @@
 namespace WelleLiaWebServices {
     
     /// <remarks/>
-    [System.Web.Services.WebServiceBindingAttribute(Name="WelleLiaWebServicesSoap", Namespace="urn:WelleLiaWebServices")]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(BatchItemReference[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(int[]))]
     [System.Xml.Serialization.XmlIncludeAttribute(typeof(TemplateInfo[]))]

@@ -1,0 +1,1 @@
+<%@ Page Language="C#" Inherits="ASP.batchdocuments_aspx" ClassName="batchdocuments_aspx_stub" %>

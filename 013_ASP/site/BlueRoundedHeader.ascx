@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.blueroundedheader_ascx" ClassName="blueroundedheader_ascx_stub" %>

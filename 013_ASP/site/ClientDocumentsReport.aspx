@@ -1,0 +1,1 @@
+<%@ Page Language="C#" Inherits="ASP.clientdocumentsreport_aspx" ClassName="clientdocumentsreport_aspx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Page Language="C#" Inherits="ASP.correctorfullreport_aspx" ClassName="correctorfullreport_aspx_stub" %>

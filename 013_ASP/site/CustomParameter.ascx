@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.customparameter_ascx" ClassName="customparameter_ascx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Page Language="C#" Inherits="ASP.customreport_aspx" ClassName="customreport_aspx_stub" %>

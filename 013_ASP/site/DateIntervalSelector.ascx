@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.dateintervalselector_ascx" ClassName="dateintervalselector_ascx_stub" %>

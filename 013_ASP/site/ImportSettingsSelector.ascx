@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.importsettingsselector_ascx" ClassName="importsettingsselector_ascx_stub" %>

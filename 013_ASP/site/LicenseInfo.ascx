@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.licenseinfo_ascx" ClassName="licenseinfo_ascx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.periodfilter_ascx" ClassName="periodfilter_ascx_stub" %>

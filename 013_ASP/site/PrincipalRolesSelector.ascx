@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.principalrolesselector_ascx" ClassName="principalrolesselector_ascx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.sla_ascx" ClassName="sla_ascx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.simpleprincipalusersselector_ascx" ClassName="simpleprincipalusersselector_ascx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.taskstateselector_ascx" ClassName="taskstateselector_ascx_stub" %>

@@ -1,0 +1,1 @@
+<%@ Page Language="C#" Inherits="ASP.tasks_aspx" ClassName="tasks_aspx_stub" %>

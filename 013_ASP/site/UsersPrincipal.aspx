@@ -1,0 +1,1 @@
+<%@ Page Language="C#" Inherits="ASP.usersprincipal_aspx" ClassName="usersprincipal_aspx_stub" %>

@@ -1,0 +1,124 @@
+#!/usr/bin/env python3
+"""Writes site/App_LocalResources/<page or control>.resx for every view whose markup uses
+meta:resourcekey or whose classes read GetLocalResourceObject/GetLocalResourceString: the
+markup's own default texts, English defaults found in the compiled classes, else the key in
+words."""
+import re, os, glob, json
+from xml.sax.saxutils import escape
+HERE = os.path.dirname(os.path.abspath(__file__))
+SRC = os.path.join(HERE, '..', 'src')
+SITE = os.path.join(HERE, '..', 'site')
+OUT = os.path.join(SITE, 'App_LocalResources')
+os.chdir(SRC)
+LOCALIZABLE = ('Text', 'ToolTip', 'HeaderText', 'ErrorMessage', 'Title', 'AlternateText', 'NavigateUrl', 'FooterText', 'InitialValue', 'EmptyDataText')
+
+def words(key):
+    k = key.split('.')[0]
+    k = re.sub(r'^(MSG|LBL|BTN|BUTTON|GRID_FIELD|LABEL|CHK|TXT|LNK|LINK)_', '', k)
+    k = re.sub(r'_(BUTTON|BTN|LABEL|LBL|TEXT)$', '', k)
+    w = k.replace('_', ' ').strip().lower()
+    return (w[:1].upper() + w[1:]) if w else key
+
+def english(v):
+    return v is not None and v.strip() != '' and all(ord(c) < 128 for c in v) and '<%' not in v
+
+res = {}   # file name -> {key: value}
+def put(fname, key, value):
+    d = res.setdefault(fname, {})
+    if key == 'PAGE_NAME.Title' and not english(value):
+        n = re.sub(r'([a-z])([A-Z])', r'\1 \2', fname.split('.')[0])
+        value = n[:1].upper() + n[1:].lower()
+    if key not in d or (not english(d[key]) and english(value)):
+        d[key] = value if english(value) else words(key)
+
+views = [f for f in glob.glob('**/*.as?x', recursive=True) + glob.glob('**/*.master', recursive=True)
+         if os.path.basename(f) not in ('MonitoringTasks.aspx', 'CustomReportPage.aspx', 'Monitoring.master')]
+class_files = {}   # class name -> set of view file names
+for f in views:
+    s = open(f, encoding='utf-8-sig').read()
+    fn = os.path.basename(f)
+    m = re.search(r'<%@\s*(Page|Control|Master)([^%]*)%>', s)
+    if m:
+        inh = re.search(r'Inherits="([^"]+)"', m.group(2))
+        if inh: class_files.setdefault(inh.group(1), set()).add(fn)
+        rk = re.search(r'meta:resourcekey="([^"]+)"', m.group(2))
+        if rk:
+            t = re.search(r'\bTitle="([^"]*)"', m.group(2))
+            put(fn, rk.group(1) + '.Title', t.group(1) if t else None)
+    body = re.sub(r'<%@[^%]*%>', '', s)
+    for em in re.finditer(r'<([\w:]+)((?:[^>"\']|"[^"]*"|\'[^\']*\')*?)(/?)>', body):
+        attrs = em.group(2)
+        rk = re.search(r'meta:resourcekey="([^"]+)"', attrs)
+        if not rk: continue
+        a = dict(re.findall(r'([\w\-]+)\s*=\s*"([^"]*)"', attrs))
+        found = False
+        for p in LOCALIZABLE:
+            if p in a:
+                put(fn, rk.group(1) + '.' + p, a[p]); found = True
+        if not found:
+            inner = None
+            if not em.group(3):
+                end = body.find('</' + em.group(1), em.end())
+                if end > 0:
+                    inner = re.sub(r'\s+', ' ', body[em.end():end]).strip()
+                    if '<' in inner: inner = None
+            put(fn, rk.group(1) + '.Text', inner)
+
+# compiled classes: their virtual path
+cs_files = glob.glob('**/*.cs', recursive=True)
+texts = {}
+for f in cs_files:
+    s = open(f, encoding='utf-8-sig').read()
+    for m in re.finditer(r'class (\w+)\s*:\s*(?:global::)?([\w\.]+)', s):
+        vp = re.search(r'AppRelativeVirtualPath = "~/([^"]+)"', s[m.end():m.end() + 3000])
+        if vp and m.group(1).endswith(('_aspx', '_ascx', '_master')):
+            class_files.setdefault('ASP.' + m.group(1), set()).add(os.path.basename(vp.group(1)))
+            class_files.setdefault(m.group(2), set()).add(os.path.basename(vp.group(1)))
+# base classes: a key read in a base is looked up under the view of the class derived from it
+bases = {}
+for f in cs_files:
+    s = open(f, encoding='utf-8-sig').read()
+    for m in re.finditer(r'class (\w+)\s*:\s*(?:global::)?([\w\.]+)', s):
+        bases.setdefault(m.group(2).replace('ASP.', ''), set()).add(m.group(1))
+def views_of(cls, seen=None):
+    seen = seen or set()
+    if cls in seen: return set()
+    seen.add(cls)
+    r = set(class_files.get(cls, ())) | set(class_files.get('ASP.' + cls, ()))
+    for d in bases.get(cls, ()):
+        r |= views_of(d, seen)
+    return r
+for f in cs_files:
+    s = open(f, encoding='utf-8-sig').read()
+    classes = [(m.start(), m.group(1)) for m in re.finditer(r'\bclass (\w+)', s)]
+    for m in re.finditer(r'GetLocalResource(?:Object|String)\("([^"]+)"\)', s):
+        owner = None
+        for pos, c in classes:
+            if pos < m.start(): owner = c
+        if not owner: continue
+        key = m.group(1)
+        prop = key.split('.')[-1] if '.' in key else None
+        default = None
+        if prop:
+            before = s[max(0, m.start() - 600):m.start()]
+            dm = re.findall(r'\.%s = "((?:[^"\\]|\\.)*)";' % re.escape(prop), before)
+            if dm: default = dm[-1].encode().decode('unicode_escape') if '\\' in dm[-1] else dm[-1]
+        for fn in views_of(owner):
+            put(fn, key, default)
+
+HEAD = '''<?xml version="1.0" encoding="utf-8"?>
+<root>
+  <resheader name="resmimetype"><value>text/microsoft-resx</value></resheader>
+  <resheader name="version"><value>2.0</value></resheader>
+  <resheader name="reader"><value>System.Resources.ResXResourceReader, System.Windows.Forms, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089</value></resheader>
+  <resheader name="writer"><value>System.Resources.ResXResourceWriter, System.Windows.Forms, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089</value></resheader>
+'''
+os.makedirs(OUT, exist_ok=True)
+for f in glob.glob(os.path.join(OUT, '*.resx')): os.remove(f)
+for fn, d in sorted(res.items()):
+    with open(os.path.join(OUT, fn + '.resx'), 'w', encoding='utf-8') as o:
+        o.write(HEAD)
+        for k in sorted(d):
+            o.write('  <data name="%s" xml:space="preserve"><value>%s</value></data>\n' % (escape(k, {'"': '&quot;'}), escape(d[k])))
+        o.write('</root>\n')
+print(len(res), 'files', sum(len(d) for d in res.values()), 'keys')

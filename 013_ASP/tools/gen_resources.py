@@ -1,0 +1,50 @@
+#!/usr/bin/env python3
+"""Writes site/App_GlobalResources/{Resource,FiltersResource}.resx: the neutral (English) values of
+the global resources, taken from the "Looks up a localized string similar to ..." comments of
+src/Resources/*.Designer.cs (less the "xxx" placeholders), plus the keys the code reads that the designer classes lack."""
+import re, os, html
+from xml.sax.saxutils import escape
+HERE = os.path.dirname(os.path.abspath(__file__))
+SRC = os.path.join(HERE, '..', 'src', 'Resources')
+OUT = os.path.join(HERE, '..', 'site', 'App_GlobalResources')
+EXTRA = {'Resource': {
+    'MAIL_SUBJECT_USER_NEW': 'New user account',
+    'MSG_CREATED': 'Created',
+    'MSG_ERROR_MAILSEND_CONFIG': 'The mail settings are not complete. Set the SMTP server on the Notifications page.',
+    'MSG_ERROR_MAILSEND_CONFIG1': 'The message could not be sent: {0}',
+    'MSG_ERROR_USER_SAVE': 'The user could not be saved: {0}',
+    'MSG_ERROR_USER_SAVE_UNKNOW': 'The user could not be saved.',
+    'MSG_FULL_NAME': 'Full name',
+    'MSG_ID': 'Id',
+    'MSG_LOGIN': 'Login',
+    'MSG_USER_MAIL': 'E-mail',
+    'MSG_USER_SAVE_SUCCESS': 'The user has been saved.',
+    'MSG_DIRECTOR_REPORT_INCLUDE_DETAILS': 'Include details',
+    'MSG_DIRECTOR_REPORT_SRVER_PROMPT': 'Server',
+}}
+HEAD = '''<?xml version="1.0" encoding="utf-8"?>
+<root>
+  <resheader name="resmimetype"><value>text/microsoft-resx</value></resheader>
+  <resheader name="version"><value>2.0</value></resheader>
+  <resheader name="reader"><value>System.Resources.ResXResourceReader, System.Windows.Forms, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089</value></resheader>
+  <resheader name="writer"><value>System.Resources.ResXResourceWriter, System.Windows.Forms, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089</value></resheader>
+'''
+os.makedirs(OUT, exist_ok=True)
+for name in ('Resource', 'FiltersResource'):
+    s = open(os.path.join(SRC, name + '.Designer.cs'), encoding='utf-8-sig').read()
+    items = {}
+    for m in re.finditer(r'///   Looks up a localized string similar to (.*?)\n\s*/// </summary>\s*\n\s*(?:public|internal) static string (\w+)', s, re.S):
+        text = re.sub(r'\n\s*///\s?', '\n', m.group(1))
+        if text.endswith('.'): text = text[:-1]
+        items[m.group(2)] = html.unescape(text)
+    # "xxx" marks names the console takes from the database (role and stage names): left out, so
+    # that ResourceHelper falls back to the database's name
+    items = {k: v for k, v in items.items() if v != 'xxx'}
+    for k, v in EXTRA.get(name, {}).items():
+        items.setdefault(k, v)
+    with open(os.path.join(OUT, name + '.resx'), 'w', encoding='utf-8') as f:
+        f.write(HEAD)
+        for k in sorted(items):
+            f.write('  <data name="%s" xml:space="preserve"><value>%s</value></data>\n' % (k, escape(items[k])))
+        f.write('</root>\n')
+    print(name, len(items))
