@@ -87,6 +87,7 @@ namespace AppServer.Tests
             var verifier = Server.Api("verifier", "verifier");
             int first = verifier.OpenSessionEx(DataVerifier, VerificationStation), second = verifier.OpenSessionEx(DataVerifier, VerificationStation);
             int taskId = verifier.GetAvailableTasksExt(first, 1, 400, false).Tasks.Single(t => t.BatchId == batchId).Id;
+            Assert.Contains(verifier.GetAvailableTasksExt(first, 1, 0, false).Tasks, t => t.Id == taskId); // stage 0: any
             Assert.True(verifier.OpenTask(first, taskId));
             Assert.False(verifier.OpenTask(second, taskId));
             verifier.CancelTask(first, taskId);

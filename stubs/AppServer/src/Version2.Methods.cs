@@ -489,7 +489,7 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public TaskList GetAvailableTasks(int sessionId, int projectId, int processingStage)
         {
-            return List(VisibleTasks(Workflow.Session(sessionId), projectId, st => st.Type == processingStage, "t.Status IN (1,2)", false));
+            return List(VisibleTasks(Workflow.Session(sessionId), projectId, OfType(processingStage), "t.Status IN (1,2)", false));
         }
 
         [WebMethod]
@@ -505,7 +505,7 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public TaskList GetPostponedTasks(int sessionId, int projectId, int processingStage)
         {
-            return List(VisibleTasks(Workflow.Session(sessionId), projectId, st => st.Type == processingStage, "t.Status=4", false));
+            return List(VisibleTasks(Workflow.Session(sessionId), projectId, OfType(processingStage), "t.Status=4", false));
         }
 
         [WebMethod]
@@ -513,7 +513,7 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public TaskListExt GetAvailableTasksExt(int sessionId, int projectId, int processingStage, bool onlyPrivateBatches)
         {
-            return ListExt(VisibleTasks(Workflow.Session(sessionId), projectId, st => st.Type == processingStage, "t.Status IN (1,2)", onlyPrivateBatches));
+            return ListExt(VisibleTasks(Workflow.Session(sessionId), projectId, OfType(processingStage), "t.Status IN (1,2)", onlyPrivateBatches));
         }
 
         [WebMethod]
@@ -521,7 +521,7 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public int GetTask(int sessionId, int projectId, int stageType, bool onlyPreprocessedTasks)
         {
-            return TakeTask(sessionId, projectId, st => st.Type == stageType, false);
+            return TakeTask(sessionId, projectId, OfType(stageType), false);
         }
 
         [WebMethod]
@@ -537,7 +537,7 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public int GetTaskExt(int sessionId, int projectId, int stageType, bool onlyPreprocessedTasks, bool onlyPrivateBatches)
         {
-            return TakeTask(sessionId, projectId, st => st.Type == stageType, onlyPrivateBatches);
+            return TakeTask(sessionId, projectId, OfType(stageType), onlyPrivateBatches);
         }
 
         [WebMethod]

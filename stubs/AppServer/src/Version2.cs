@@ -199,6 +199,9 @@ namespace AppServer
 
         static int[] Ids(int[] ids) { return ids ?? new int[0]; }
 
+        /// <summary>Stages of a type; type 0 (Any) takes every stage.</summary>
+        static Func<StageRow, bool> OfType(int type) { return st => type <= 0 || st.Type == type; }
+
         static readonly Dictionary<int, string> StageTypeNames = new Dictionary<int, string>
         {
             { 100, "Import" }, { 150, "Rescan" }, { 200, "Recognition" }, { 250, "Unattended" }, { 260, "Script" }, { 300, "BatchAssembling" },
@@ -230,7 +233,7 @@ namespace AppServer
 
         static List<StageRow> StagesFor(int projectId, int batchTypeId, int stageType, string stageName)
         {
-            return Workflow.Stages("(ProjectId=@p0 OR @p0<=0) AND (BatchTypeId=@p1 OR @p1<=0) AND (Type=@p2 OR @p2<0) AND (@p3 IS NULL OR @p3='' OR Name=@p3)",
+            return Workflow.Stages("(ProjectId=@p0 OR @p0<=0) AND (BatchTypeId=@p1 OR @p1<=0) AND (Type=@p2 OR @p2<=0) AND (@p3 IS NULL OR @p3='' OR Name=@p3)",
                 projectId, batchTypeId, stageType, stageName);
         }
     }
