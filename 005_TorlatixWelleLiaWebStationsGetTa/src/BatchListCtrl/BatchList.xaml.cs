@@ -65,8 +65,7 @@ namespace Torlatix.WelleLia.WebStations.GetTask.BatchListCtrl
 						break;
 					case 3: result = (isAscending ? 1 : -1) * x.CreationTime.CompareTo(y.CreationTime); break;
 					case 4: result = (isAscending ? 1 : -1) * x.DocCount.CompareTo(y.DocCount); break;
-					// The Page column sorts by DocCount, the same key as the Doc column.
-					case 5: result = (isAscending ? 1 : -1) * x.DocCount.CompareTo(y.DocCount); break;
+					case 5: result = (isAscending ? 1 : -1) * x.PageCount.CompareTo(y.PageCount); break;
 					default: Tools.ArgumentAssert(false, ""); break;
 				}
 				// Every tie ends with creation time in the chosen direction, so equal keys get a
