@@ -846,8 +846,6 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
             return true;
         }
-        internal ScrollViewer FieldViewScroll;
-        internal Grid FieldViewGrid;
 
         private Dictionary<DocumentField, FieldControl> _fieldControls = new Dictionary<DocumentField, FieldControl>();
         private Dictionary<FrameworkElement, PictureControl> _pictureControlBorders = new Dictionary<FrameworkElement, PictureControl>();
