@@ -1,24 +1,8 @@
 // Message, data and event-args types of the application-server client that the generated client
 // (WelleLiaWebServiceSoapClient*.cs) and ServerWrapper use and the first commit leaves out. Request/response
 // classes are copied from 009 (AppSvrApi), the rest from the same contract as 008 uses; the completed-event
-// args follow the object[] order of this client's OnEnd* methods.
+// args are written from the object[] order of this client's OnEnd* methods (out values by their parameter name).
 namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
-
-    public partial class OpenSessionExCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public OpenSessionExCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
 
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
     public partial class GetProcessingStagesRequest {
@@ -236,22 +220,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class GetProcessingStagesExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetProcessingStagesExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public stagesExt Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((stagesExt)(this.results[0]));
-            }
-        }
-    }
-
     [System.Runtime.Serialization.DataContractAttribute(Name="Template", Namespace="urn:http://www.torlatix.com/WelleLia")]
     public partial class Template : object, System.ComponentModel.INotifyPropertyChanged {
         private int IdField;
@@ -320,38 +288,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
             if ((propertyChanged != null)) {
                 propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
-            }
-        }
-    }
-
-    public partial class GetTemplatesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetTemplatesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public templates Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((templates)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class GetBatchTypeTemplatesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetBatchTypeTemplatesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public templateIds Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((templateIds)(this.results[0]));
             }
         }
     }
@@ -551,22 +487,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
             if ((propertyChanged != null)) {
                 propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
-            }
-        }
-    }
-
-    public partial class GetBatchTypesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetBatchTypesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public batchTypes Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((batchTypes)(this.results[0]));
             }
         }
     }
@@ -785,22 +705,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         public int @return;
 
         public AddNewBatchResponseBody() {
-        }
-    }
-
-    public partial class DeleteBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public DeleteBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public bool Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((bool)(this.results[0]));
-            }
         }
     }
 
@@ -1277,22 +1181,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class IsSessionExistsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public IsSessionExistsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public bool Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((bool)(this.results[0]));
-            }
-        }
-    }
-
         [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1422,22 +1310,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         
         public GetBatchResponseBody(Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.Batch @return) {
             this.@return = @return;
-        }
-    }
-
-    public partial class GetBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public Batch Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((Batch)(this.results[0]));
-            }
         }
     }
 
@@ -1776,22 +1648,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         public DetailedBatch @return;
 
         public GetDetailedBatchResponseBody() {
-        }
-    }
-
-    public partial class GetDetailedBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetDetailedBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public DetailedBatch Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((DetailedBatch)(this.results[0]));
-            }
         }
     }
 
@@ -2668,22 +2524,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class LoadAttachmentCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public LoadAttachmentCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public File Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((File)(this.results[0]));
-            }
-        }
-    }
-
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
     public partial class SaveAttachmentRequest {
         [System.ServiceModel.MessageBodyMemberAttribute(Name="SaveAttachment", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
@@ -2803,22 +2643,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
     public partial class RemoveAttachmentResponseBody {
 
         public RemoveAttachmentResponseBody() {
-        }
-    }
-
-    public partial class GetAttachmentNamesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetAttachmentNamesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public fileNames Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((fileNames)(this.results[0]));
-            }
         }
     }
 
@@ -3698,22 +3522,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class GetTaskInfoExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetTaskInfoExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public TaskExt Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((TaskExt)(this.results[0]));
-            }
-        }
-    }
-
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
     public partial class CreateTaskRequest {
         [System.ServiceModel.MessageBodyMemberAttribute(Name="CreateTask", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
@@ -3799,38 +3607,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         
         public CreateTaskResponseBody(int @return) {
             this.@return = @return;
-        }
-    }
-
-    public partial class CreateTaskCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public CreateTaskCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class OpenTaskCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public OpenTaskCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public bool Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((bool)(this.results[0]));
-            }
         }
     }
 
@@ -4381,22 +4157,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class GetTaskDocumentsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetTaskDocumentsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public TaskDocumentList Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((TaskDocumentList)(this.results[0]));
-            }
-        }
-    }
-
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
     [System.Diagnostics.DebuggerStepThroughAttribute]
     [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
@@ -4844,68 +4604,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class GetNewTicketCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetNewTicketCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public bool Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((bool)(this.results[1]));
-            }
-        }
-
-        public TicketInfo ticketInfo {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((TicketInfo)(this.results[1]));
-            }
-        }
-    }
-
-    public partial class UpdateTicketCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public UpdateTicketCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public bool Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((bool)(this.results[1]));
-            }
-        }
-
-        public TicketInfo ticketInfo {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((TicketInfo)(this.results[1]));
-            }
-        }
-    }
-
-    public partial class GetSettingValueCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetSettingValueCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public string Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((string)(this.results[0]));
-            }
-        }
-    }
-
     [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
     public partial class SetSettingValueRequest {
         [System.ServiceModel.MessageBodyMemberAttribute(Name="SetSettingValue", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
@@ -4923,22 +4621,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
     public partial class SetSettingValueResponseBody {
 
         public SetSettingValueResponseBody() {
-        }
-    }
-
-    public partial class AddUserIfNotExistCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public AddUserIfNotExistCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
         }
     }
 
@@ -5012,29 +4694,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class GetUserCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetUserCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public bool Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((bool)(this.results[1]));
-            }
-        }
-
-        public User user {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((User)(this.results[1]));
-            }
-        }
-    }
-
     [System.Runtime.Serialization.DataContractAttribute(Name="UserList", Namespace="urn:http://www.torlatix.com/WelleLia")]
     public partial class UserList : object, System.ComponentModel.INotifyPropertyChanged {
         private UsersType UsersField;
@@ -5088,22 +4747,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
     public class GetUsersRequestBody {
 
         public GetUsersRequestBody() {
-        }
-    }
-
-    public partial class GetUsersCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetUsersCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public UserList Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((UserList)(this.results[0]));
-            }
         }
     }
 
@@ -5228,54 +4871,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class CreateRequestCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public CreateRequestCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class GetRequestStatusCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetRequestStatusCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class GetRequestsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetRequestsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public requests Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((requests)(this.results[0]));
-            }
-        }
-    }
-
     [System.Runtime.Serialization.DataContractAttribute(Name="Queue", Namespace="urn:http://www.torlatix.com/WelleLia")]
     public partial class Queue : object, System.ComponentModel.INotifyPropertyChanged {
         private string NameField;
@@ -5393,86 +4988,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
-    public partial class GetAvailableQueuesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetAvailableQueuesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public queueInfo Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((queueInfo)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class AddNewBatchExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public AddNewBatchExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class GetBatchesExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetBatchesExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public batches Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((batches)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class GetTaskExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetTaskExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
-
-    public partial class GetTaskByStageIdExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetTaskByStageIdExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public int Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((int)(this.results[0]));
-            }
-        }
-    }
-
     [System.Runtime.Serialization.DataContractAttribute(Name="TaskListExt", Namespace="urn:http://www.torlatix.com/WelleLia")]
     public partial class TaskListExt : object, System.ComponentModel.INotifyPropertyChanged {
         private TasksType TasksField;
@@ -5538,22 +5053,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         public TaskListExt @return;
 
         public GetAvailableTasksExtResponseBody() {
-        }
-    }
-
-    public partial class GetAvailableTasksExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetAvailableTasksExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public TaskListExt Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((TaskListExt)(this.results[0]));
-            }
         }
     }
 
@@ -5626,22 +5125,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         public TaskListExt @return;
 
         public GetAvailableTasksByStageIdExtResponseBody() {
-        }
-    }
-
-    public partial class GetAvailableTasksByStageIdExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetAvailableTasksByStageIdExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public TaskListExt Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((TaskListExt)(this.results[0]));
-            }
         }
     }
 
@@ -5753,22 +5236,6 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         public UserStatistics userStat;
 
         public GetUserStatisticsResponseBody() {
-        }
-    }
-
-    public partial class GetUserStatisticsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
-        private object[] results;
-
-        public GetUserStatisticsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
-                base(exception, cancelled, userState) {
-            this.results = results;
-        }
-
-        public UserStatistics Result {
-            get {
-                base.RaiseExceptionIfNecessary();
-                return ((UserStatistics)(this.results[0]));
-            }
         }
     }
 
@@ -5937,6 +5404,22 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class AddNewBatchExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public AddNewBatchExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
     public partial class AddNewDocumentCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6017,6 +5500,70 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class AddUserIfNotExistCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public AddUserIfNotExistCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class CreateRequestCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public CreateRequestCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class CreateTaskCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public CreateTaskCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class DeleteBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public DeleteBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[0]));
+            }
+        }
+    }
+
     public partial class DeleteDocumentCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6065,6 +5612,38 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class GetAttachmentNamesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetAttachmentNamesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public fileNames Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((fileNames)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetAvailableQueuesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetAvailableQueuesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public queueInfo Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((queueInfo)(this.results[0]));
+            }
+        }
+    }
+
     public partial class GetAvailableTasksByStageIdCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6081,6 +5660,22 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class GetAvailableTasksByStageIdExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetAvailableTasksByStageIdExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TaskListExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TaskListExt)(this.results[0]));
+            }
+        }
+    }
+
     public partial class GetAvailableTasksCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6093,6 +5688,38 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.TaskList)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetAvailableTasksExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetAvailableTasksExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TaskListExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TaskListExt)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public Batch Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((Batch)(this.results[0]));
             }
         }
     }
@@ -6129,10 +5756,58 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class GetBatchTypeTemplatesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchTypeTemplatesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public templateIds Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((templateIds)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetBatchTypesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchTypesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.batchTypes Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.batchTypes)(this.results[0]));
+            }
+        }
+    }
+
     public partial class GetBatchesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
         public GetBatchesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public batches Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((batches)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetBatchesExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchesExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
                 base(exception, cancelled, userState) {
             this.results = results;
         }
@@ -6153,7 +5828,7 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             this.results = results;
         }
 
-        public int TaskId {
+        public int taskId {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((int)(this.results[0]));
@@ -6173,6 +5848,22 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((fileNames)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetDetailedBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetDetailedBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public DetailedBatch Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((DetailedBatch)(this.results[0]));
             }
         }
     }
@@ -6241,6 +5932,29 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class GetNewTicketCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetNewTicketCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TicketInfo ticketInfo {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TicketInfo)(this.results[0]));
+            }
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[1]));
+            }
+        }
+    }
+
     public partial class GetPostponedTasksCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6269,6 +5983,22 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((stages)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetProcessingStagesExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetProcessingStagesExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public stagesExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((stagesExt)(this.results[0]));
             }
         }
     }
@@ -6305,6 +6035,54 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class GetRequestStatusCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetRequestStatusCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetRequestsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetRequestsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public requests Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((requests)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetSettingValueCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetSettingValueCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public string Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((string)(this.results[0]));
+            }
+        }
+    }
+
     public partial class GetTaskByStageIdCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6313,7 +6091,23 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             this.results = results;
         }
 
-        public int TaskId {
+        public int taskId {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetTaskByStageIdExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskByStageIdExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((int)(this.results[0]));
@@ -6325,6 +6119,38 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         private object[] results;
 
         public GetTaskCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetTaskDocumentsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskDocumentsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TaskDocumentList Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TaskDocumentList)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetTaskExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
                 base(exception, cancelled, userState) {
             this.results = results;
         }
@@ -6353,6 +6179,93 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
         }
     }
 
+    public partial class GetTaskInfoExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskInfoExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.TaskExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((Torlatix.WelleLia.WebStations.GetTask.ApplicationServer.TaskExt)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetTemplatesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTemplatesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public templates Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((templates)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetUserCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetUserCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public User user {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((User)(this.results[0]));
+            }
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[1]));
+            }
+        }
+    }
+
+    public partial class GetUserStatisticsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetUserStatisticsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public UserStatistics Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((UserStatistics)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetUsersCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetUsersCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public UserList Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((UserList)(this.results[0]));
+            }
+        }
+    }
+
     public partial class HasRightsForBatchTypeCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
         private object[] results;
 
@@ -6365,6 +6278,38 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((bool)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class IsSessionExistsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public IsSessionExistsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class LoadAttachmentCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public LoadAttachmentCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public File Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((File)(this.results[0]));
             }
         }
     }
@@ -6445,6 +6390,61 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
             get {
                 base.RaiseExceptionIfNecessary();
                 return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class OpenSessionExCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public OpenSessionExCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class OpenTaskCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public OpenTaskCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class UpdateTicketCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public UpdateTicketCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TicketInfo ticketInfo {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TicketInfo)(this.results[0]));
+            }
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[1]));
             }
         }
     }
