@@ -438,5 +438,17 @@ Namespace Global.Resources
                 Return ResourceManager.GetString("ZeroDocumentVersion", resourceCulture)
             End Get
         End Property
+        
+        Public Shared ReadOnly Property PersonalPagePath() As String
+            Get
+                Return ResourceManager.GetString("PersonalPagePath", resourceCulture)
+            End Get
+        End Property
+        
+        Public Shared ReadOnly Property EditProfilePagePath() As String
+            Get
+                Return ResourceManager.GetString("EditProfilePagePath", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace
