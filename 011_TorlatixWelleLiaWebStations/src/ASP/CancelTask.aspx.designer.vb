@@ -17,7 +17,6 @@ Namespace Global.ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/CancelTask.aspx"
             If Not pageInitialized Then
-                pageStringResource = Me.ReadStringResource()
                 Dim dependencies(1) As String
                 dependencies(0) = "~/CancelTask.aspx"
                 dependencies(1) = "~/CancelTask.aspx.vb"
@@ -66,7 +65,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(pageStringResource, 0)
             Me.BuildControlTree(Me)
             Me.AddWrappedFileDependencies(pageFileDependencies)
             Me.Request.ValidateInput()

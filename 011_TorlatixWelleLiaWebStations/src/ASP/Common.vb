@@ -35,7 +35,6 @@ Namespace Global.ASP
             ' The guard means the string resource and file dependencies are computed only on the
             ' first construction. Later requests reuse the shared values.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 ' With an upper bound of 1, this array has two elements, indexes 0 and 1.
                 Dim dependencies(1) As String
                 dependencies(0) = "~/SelectProject.aspx"
@@ -569,9 +568,6 @@ Namespace Global.ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            ' The string resource pointer is set before the tree is built, so anything that
-            ' renders from it during the build finds it ready.
-            Me.SetStringResourcePointer(__stringResource, 0)
             ' The whole control tree is built here, before Init. Controls and their handlers must
             ' exist before view state and posted values are loaded. Otherwise selections in the
             ' lists and button clicks would be lost on postback.

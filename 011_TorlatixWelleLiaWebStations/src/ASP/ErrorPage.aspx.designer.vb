@@ -16,7 +16,6 @@ Public Class errorpage_aspx
 	Public Sub New()
 		Me.AppRelativeVirtualPath = "~/ErrorPage.aspx"
 		If Not initialized Then
-			stringResource = Me.ReadStringResource()
 			Dim dependencies(1) As String
 			dependencies(0) = "~/ErrorPage.aspx"
 			dependencies(1) = "~/ErrorPage.aspx.vb"
@@ -260,7 +259,6 @@ Public Class errorpage_aspx
 	<DebuggerNonUserCode()>
 	Protected Overrides Sub FrameworkInitialize()
 		MyBase.FrameworkInitialize()
-		Me.SetStringResourcePointer(stringResource, 0)
 		BuildControlTree(Me)
 		Me.AddWrappedFileDependencies(fileDependencies)
 		Request.ValidateInput()

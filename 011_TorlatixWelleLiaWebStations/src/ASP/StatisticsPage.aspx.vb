@@ -29,7 +29,6 @@ Namespace Global.ASP
             ' The string resource and the wrapped dependency list are loaded once and then shared
             ' by every later instance.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 ' Dim dependencies(1) gives two elements, indexes 0 and 1: the page markup and its
                 ' code file.
                 Dim dependencies(1) As String
@@ -477,12 +476,14 @@ Namespace Global.ASP
                 vbCrLf & vbTab & vbTab & vbTab & vbTab))
             Dim logoImage As Image = Me.__BuildControl__control5()
             parser.AddParsedSubObject(logoImage)
-            ' The markup between the logo and the project caption is taken from the shared string
-            ' resource, not written inline: 281 characters starting at offset 3015, flagged as
-            ' ASCII only. The offset and length must match the resource exactly. If the resource
-            ' text changes, this slice cuts into the wrong markup and the surrounding table
-            ' nesting breaks.
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3015, 281, True))
+            ' The markup between the logo and the project caption closes the logo row and opens the header table.
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "</td></tr>" &
+                vbCrLf & vbTab & vbTab & vbTab & "<tr><td><div class=""global_HorLineDivClass""><hr /></div></td></tr>" &
+                vbCrLf & vbTab & vbTab & vbTab & "<tr><td>" &
+                vbCrLf & vbTab & vbTab & vbTab & vbTab & "<table width=""100%"">" &
+                vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & "<tr>" &
+                vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "<td align=""left"" width=""1px"">" &
+                vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab))
             Dim projectCaption As Label = Me.__BuildControl__control6()
             parser.AddParsedSubObject(projectCaption)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "</td>" &
@@ -742,7 +743,6 @@ Namespace Global.ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(__stringResource, 0)
             Me.__BuildControlTree(Me)
             ' The two files named in the constructor are registered as dependencies of this
             ' request. Editing either of them invalidates the cached page.

@@ -15,7 +15,6 @@ Public Class updateticket_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/UpdateTicket.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
             Dim dependencies(1) As String
             dependencies(0) = "~/UpdateTicket.aspx"
             dependencies(1) = "~/UpdateTicket.aspx.vb"
@@ -64,7 +63,6 @@ Public Class updateticket_aspx
     <DebuggerNonUserCode()>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(__stringResource, 0)
         __BuildControlTree(Me)
         AddWrappedFileDependencies(__fileDependencies)
         Request.ValidateInput()

@@ -20,7 +20,6 @@ Public Class verificationaborted_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/VerificationAborted.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
             Dim dependencies(1) As String
             dependencies(0) = "~/VerificationAborted.aspx"
             dependencies(1) = "~/VerificationAborted.aspx.vb"
@@ -109,7 +108,6 @@ Public Class verificationaborted_aspx
     <DebuggerNonUserCode()>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(__stringResource, 0)
         __BuildControlTree(Me)
         AddWrappedFileDependencies(__fileDependencies)
         Request.ValidateInput()

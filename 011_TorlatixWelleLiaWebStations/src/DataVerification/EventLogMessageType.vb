@@ -116,6 +116,11 @@ Public Enum EventLogMessageType As Short
     ''' TryLogin web mathod execution
     ''' </summary>
     TryLogin = 26
+    HasSession = 27
+    IsTaskAvailable = 28
+    HasRightsForBatchType = 29
+    TestSessionTask = 30
+    OpenCurrentTask = 31
 End Enum
 
 End Namespace

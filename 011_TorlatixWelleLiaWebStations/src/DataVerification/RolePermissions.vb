@@ -10,6 +10,7 @@ Public Enum RolePermissions
     ''' Zero, so HasFlag(None) is always true and tells nothing.
     ''' </summary>
     None = &H0&
+    NoPermissions = None
     IsHidden = &H1& ' Пользователь этой роли не отображается в списке на сайте авторизации
     IsDisabled = &H2& ' Аккаунт пользователя отключен, или пароль является устаревшим
     AccessToOwnBatchesOnly = &H10& ' В интерфейсах оператора задания показываются только задания из собственных пакетов пользователя

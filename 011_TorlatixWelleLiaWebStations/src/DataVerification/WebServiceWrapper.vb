@@ -1,6 +1,6 @@
 Imports Torlatix.WelleLia.WebStations.ApplicationServerApi
 Imports System.Configuration
-Imports Torlatix.WelleLia.WebStations.Resources
+Imports Torlatix.WelleLia.WebStations.DataVerification.Resources
 Imports Microsoft.Win32
 
 Namespace DataVerification
