@@ -100,6 +100,30 @@ namespace AppServer.Tests
         }
 
         [Fact]
+        public void SendingToAStageGivesTheDocumentsToAUserThere()
+        {
+            var scanner = Server.Api("scanner", "scanner");
+            int session = scanner.OpenSessionEx(FrontOffice, FrontOfficeStation);
+            int batchId = NewBatch(scanner, session, out int docId);
+            scanner.ProcessBatch(session, batchId);
+
+            var verifier = Server.Api("verifier", "verifier");
+            int vSession = verifier.OpenSessionEx(DataVerifier, VerificationStation);
+            int typeId = verifier.GetBatch(batchId).BatchTypeId;
+            var users = verifier.GetAvailableUsers(1, typeId, 500).Users.Select(u => u.Name).ToArray();
+            Assert.Contains("verifier", users);
+            Assert.DoesNotContain("scanner", users);
+            int userId = verifier.AddUserIfNotExist();
+            int taskId = verifier.CreateTask(vSession, 500, 1, "check the total", userId, new[] { docId }, false);
+            var task = verifier.GetTaskInfoExt(taskId);
+            Assert.Equal(500, task.StageExternalId);
+            Assert.Equal(userId, task.UserId);
+            Assert.DoesNotContain(verifier.GetAvailableTasksExt(vSession, 1, 400, false).Tasks ?? new TaskExt[0], t => t.BatchId == batchId);
+            verifier.CloseSession(vSession);
+            Assert.True(scanner.DeleteBatch(session, batchId));
+        }
+
+        [Fact]
         public void CallsNeedAnOpenSessionAndTheRightPassword()
         {
             var scanner = Server.Api("scanner", "scanner");

@@ -103,10 +103,19 @@ namespace AppServer
 
         public static List<T> Query<T>(string sql, Func<IDataRecord, T> read, params object[] args)
         {
-            var list = new List<T>();
+            // the rows are read first, so that the reading function may query again with no read lock held
+            var table = new DataTable();
             using (var c = Open())
             using (var cmd = Command(c, sql, args))
             using (var r = cmd.ExecuteReader())
+            {
+                for (int i = 0; i < r.FieldCount; i++)
+                    table.Columns.Add(table.Columns.Contains(r.GetName(i)) ? r.GetName(i) + "#" + i : r.GetName(i), typeof(object));
+                var values = new object[r.FieldCount];
+                while (r.Read()) { r.GetValues(values); table.Rows.Add(values); }
+            }
+            var list = new List<T>();
+            using (var r = table.CreateDataReader())
                 while (r.Read()) list.Add(read(r));
             return list;
         }

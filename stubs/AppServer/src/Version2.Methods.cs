@@ -678,9 +678,9 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public UserList GetAvailableUsers(int projectId, int batchTypeId, int stageExternalId)
         {
-            var st = Workflow.StageOf(batchTypeId, stageExternalId);
-            if (st == null) return new UserList { Users = new User[0] };
-            var roles = st.Roles;
+            // users holding a role of the stage (stage 0: of any queue stage of the batch type)
+            var roles = Workflow.Stages("ProjectId=@p0 AND IsQueue=1 AND (BatchTypeId=@p1 OR BatchTypeId=0 OR @p1<=0) AND (ExternalId=@p2 OR @p2<=0)", projectId, batchTypeId, stageExternalId)
+                .SelectMany(st => st.Roles).Distinct().ToList();
             var users = Store.Query("SELECT DISTINCT u.Id, u.Name, u.FullName, r.Type FROM Users u JOIN UserRoles ur ON ur.UserId=u.Id JOIN Roles r ON r.Id=ur.RoleId " +
                 "WHERE r.ProjectId=@p0 AND u.IsDisabled=0 AND (ur.BatchTypeId=0 OR ur.BatchTypeId=@p1) ORDER BY u.Id",
                 r => new { U = new User { Id = r.I("Id"), Name = r.S("Name"), FullName = r.S("FullName") }, Role = r.I("Type") }, projectId, batchTypeId)
