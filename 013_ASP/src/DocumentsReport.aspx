@@ -1,4 +1,4 @@
-<%@ Page Title="<%$ Resources:Resource, MSG_DOCUMENTS_REPORT_TITLE %>" Language="C#" MasterPageFile="~/Monitoring.master" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" AutoEventWireup="true" CodeFile="DocumentsReport.aspx.cs" Inherits="DocumentsReport" %>
+<%@ Page Title="<%$ Resources:Resource, MSG_DOCUMENTS_REPORT_TITLE %>" Language="C#" MasterPageFile="~/Monitoring.master" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" AutoEventWireup="true" CodeBehind="DocumentsReport.aspx.cs" Inherits="DocumentsReport" %>
 <%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
 <%@ Register Src="~/DocumentsReportsParametersUI.ascx" TagName="DocumentsReportsParametersUI" TagPrefix="uc" %>
 <asp:Content ID="dataContent" ContentPlaceHolderID="MonitoringContent" runat="server">

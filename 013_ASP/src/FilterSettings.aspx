@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeFile="AdministrationUi.aspx.cs" Inherits="FilterSettingsPage" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" Title="<%$ Resources:FiltersResource, FILTER_SETTINGS_PAGE_TITLE %>" %>
+<%@ Page Language="C#" MasterPageFile="~/Monitoring.master" AutoEventWireup="true" CodeBehind="AdministrationUi.aspx.cs" Inherits="FilterSettingsPage" Theme="DefaultTheme" ViewStateEncryptionMode="Never" MaintainScrollPositionOnPostBack="true" Title="<%$ Resources:FiltersResource, FILTER_SETTINGS_PAGE_TITLE %>" %>
 <%@ Register Src="RoundedHeader.ascx" TagName="RoundedHeader" TagPrefix="uc1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="MonitoringContent" runat="server">

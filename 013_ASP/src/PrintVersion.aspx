@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="true" CodeFile="PrintVersion.aspx.cs" Inherits="PrintVersion"
+<%@ Page Language="C#" AutoEventWireup="true" CodeBehind="PrintVersion.aspx.cs" Inherits="PrintVersion"
     UICulture="auto" Culture="auto" Theme="DefaultTheme" ViewStateEncryptionMode="Never"
     MaintainScrollPositionOnPostBack="true" Title="<%$ Resources:Resource, PRINT_VERSION_PAGE_TITLE %>" %>
 

@@ -140,7 +140,7 @@ def markup_fields(path):
             else:
                 t = HTML.get(tl, 'System.Web.UI.HtmlControls.HtmlGenericControl')
         fields.append((fid, t))
-    inh = re.search(r'<%@\s*(?:Page|Control|Master)[^%]*?Inherits="([^"]+)"', s, flags=re.I)
+    inh = re.search(r'<%@\s*(?:Page|Control|Master)(?:[^%"]|"[^"]*")*?Inherits="([^"]+)"', s, flags=re.I)
     return (inh.group(1) if inh else None), fields
 
 def control_type(src):

@@ -22,9 +22,13 @@ def words(key):
 def english(v):
     return v is not None and v.strip() != '' and all(ord(c) < 128 for c in v) and '<%' not in v
 
+# texts of a few keys whose words alone read badly
+TEXTS = {'MSG_USER_DOESNT_HAVE_ADMIN_PERMISSION.Text': 'You have no permission to use this page. Ask an administrator for access.',
+         'SELECT_PROJECT_ITEM.Text': '<Select a project>'}
 res = {}   # file name -> {key: value}
 def put(fname, key, value):
     d = res.setdefault(fname, {})
+    if key in TEXTS: value = TEXTS[key]
     if key == 'PAGE_NAME.Title' and not english(value):
         n = re.sub(r'([a-z])([A-Z])', r'\1 \2', fname.split('.')[0])
         value = n[:1].upper() + n[1:].lower()
@@ -37,7 +41,7 @@ class_files = {}   # class name -> set of view file names
 for f in views:
     s = open(f, encoding='utf-8-sig').read()
     fn = os.path.basename(f)
-    m = re.search(r'<%@\s*(Page|Control|Master)([^%]*)%>', s)
+    m = re.search(r'<%@\s*(Page|Control|Master)((?:[^%"]|"[^"]*")*)%>', s)
     if m:
         inh = re.search(r'Inherits="([^"]+)"', m.group(2))
         if inh: class_files.setdefault(inh.group(1), set()).add(fn)
@@ -45,6 +49,9 @@ for f in views:
         if rk:
             t = re.search(r'\bTitle="([^"]*)"', m.group(2))
             put(fn, rk.group(1) + '.Title', t.group(1) if t else None)
+    # local resource expressions: <%$ Resources:KEY %> (no class name)
+    for lm in re.finditer(r'<%\$\s*Resources\s*:\s*([^,%\s]+)\s*%>', s):
+        put(fn, lm.group(1), None)
     body = re.sub(r'<%@[^%]*%>', '', s)
     for em in re.finditer(r'<([\w:]+)((?:[^>"\']|"[^"]*"|\'[^\']*\')*?)(/?)>', body):
         attrs = em.group(2)

@@ -22,6 +22,18 @@ EXTRA = {'Resource': {
     'MSG_DIRECTOR_REPORT_INCLUDE_DETAILS': 'Include details',
     'MSG_DIRECTOR_REPORT_SRVER_PROMPT': 'Server',
 }}
+# Where the designer text names more values than its only caller passes (string.Format would
+# throw), the text keeps to what the caller passes.
+FIT = {'Resource': {
+    'MSG_ERR_SQL_EXCEPTION': '<div style="font-family:Verdana; font-size:larger;">SQL command returned: <br/>{0} <br/>Please refer to your documentation for details.</div>',
+    'SERVICE_MSG_BATCH_PROCESSING': 'Processing batch: {0}..',
+    'CLEANUP_ERRMSG_EVENTLOG_DATE_DELETE': 'Unable to delete log records before date {0}:',
+    'CLEANUP_MSG_BATCH_DELETE': 'Batch {0} will be deleted',
+    'MSG_ERR_CUSTOM_REPORT_XML_DEFAULT_INT': 'Parameter {0}: the default value is not an integer.',
+    'MSG_BATCHES_TABLE_HEADER': 'Batches: {0}',
+    'MSG_BATCH_DOCUMENTS_HEADER': 'Documents of batch {0}',
+    'PERMISSIONSREQUEST_MSG_FORMAT': 'Permission requests: {0}',
+}}
 HEAD = '''<?xml version="1.0" encoding="utf-8"?>
 <root>
   <resheader name="resmimetype"><value>text/microsoft-resx</value></resheader>
@@ -40,6 +52,7 @@ for name in ('Resource', 'FiltersResource'):
     # "xxx" marks names the console takes from the database (role and stage names): left out, so
     # that ResourceHelper falls back to the database's name
     items = {k: v for k, v in items.items() if v != 'xxx'}
+    items.update(FIT.get(name, {}))
     for k, v in EXTRA.get(name, {}).items():
         items.setdefault(k, v)
     with open(os.path.join(OUT, name + '.resx'), 'w', encoding='utf-8') as f:
