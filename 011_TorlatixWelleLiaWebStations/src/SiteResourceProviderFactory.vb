@@ -1,16 +1,18 @@
 Imports System.Collections.Concurrent
 Imports System.Globalization
 Imports System.IO
+Imports System.Reflection
 Imports System.Resources
 Imports System.Web.Compilation
 
 ''' <summary>
-''' Resource provider of the Capture site (web.config, globalization/resourceProviderFactoryType). Mono compiles an
+''' Resource provider of the 011 sites (web.config, globalization/resourceProviderFactoryType). Mono compiles an
 ''' App_GlobalResources folder at run time into classes Resources.GlobalResources/NonLocalizedResources that clash
-''' with the same public classes of the site's library, and refuses to run; so the site's .resx files are compiled
-''' into its assemblies instead: global ones into the library (Resources.&lt;classKey&gt;.resources), each page's
-''' App_LocalResources file into this assembly (&lt;page&gt;.aspx.resources). Pages read them through
-''' GetGlobalResourceObject and GetLocalResourceObject as before.
+''' with the same public classes of this library, and refuses to run; so each site's .resx files are compiled into
+''' its assemblies instead: global ones as Resources.&lt;classKey&gt;.resources, each page's App_LocalResources file
+''' as &lt;page&gt;.aspx.resources. Pages read them through GetGlobalResourceObject and GetLocalResourceObject as
+''' before. The site's own assemblies are searched first and this library last, so a site's resources win over the
+''' Capture resources kept here.
 ''' </summary>
 Public Class SiteResourceProviderFactory
     Inherits ResourceProviderFactory
@@ -20,13 +22,25 @@ Public Class SiteResourceProviderFactory
     Public Overrides Function CreateGlobalResourceProvider(ByVal classKey As String) As IResourceProvider
         ' Mono hands the class key in with its namespace (Resources.GlobalResources), ASP.NET without it.
         Dim name As String = If(classKey.StartsWith("Resources.", StringComparison.Ordinal), classKey, "Resources." & classKey)
-        Return New ManagerResourceProvider(managers.GetOrAdd(name,
-            Function(n) New ResourceManager(n, GetType(Resources.GlobalResources).Assembly)))
+        Return New ManagerResourceProvider(managers.GetOrAdd(name, AddressOf createManager))
     End Function
 
     Public Overrides Function CreateLocalResourceProvider(ByVal virtualPath As String) As IResourceProvider
-        Return New ManagerResourceProvider(managers.GetOrAdd(Path.GetFileName(virtualPath),
-            Function(n) New ResourceManager(n, GetType(SiteResourceProviderFactory).Assembly)))
+        Return New ManagerResourceProvider(managers.GetOrAdd(Path.GetFileName(virtualPath), AddressOf createManager))
+    End Function
+
+    Private Shared Function createManager(ByVal baseName As String) As ResourceManager
+        Dim library As Assembly = GetType(SiteResourceProviderFactory).Assembly
+        For Each candidate As Assembly In AppDomain.CurrentDomain.GetAssemblies()
+            If candidate Is library OrElse candidate.IsDynamic Then Continue For
+            Try
+                If Array.IndexOf(candidate.GetManifestResourceNames(), baseName & ".resources") >= 0 Then
+                    Return New ResourceManager(baseName, candidate)
+                End If
+            Catch ex As NotSupportedException
+            End Try
+        Next
+        Return New ResourceManager(baseName, library)
     End Function
 
     Private NotInheritable Class ManagerResourceProvider
