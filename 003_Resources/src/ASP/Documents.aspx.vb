@@ -78,12 +78,11 @@ Public Class documents_aspx
     End Function
 
     Private Sub __Render__control6(ByVal __w As HtmlTextWriter, ByVal parameterContainer As Control)
-        ' The localized ConfirmDelete text is written between two fixed chunks of the string
-        ' resource. It is fetched at render time, so it follows the request's UI culture. The
-        ' offset and length pairs must stay in step with that resource.
-        MyBase.WriteUTF8ResourceString(__w, 14942, 966, True)
+        ' The localized ConfirmDelete text is written into the page's script. It is fetched at
+        ' render time, so it follows the request's UI culture.
+        __w.Write(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"">var confirmDeleteText = """)
         __w.Write(GetLocalResourceObject("ConfirmDelete"))
-        MyBase.WriteUTF8ResourceString(__w, 15908, 3016, False)
+        __w.Write(""";</script>" & vbCrLf)
     End Sub
 
     <DebuggerNonUserCode()> _
