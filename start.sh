@@ -101,7 +101,6 @@ http {
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
-      fastcgi_param REQUEST_URI \$uri\$is_args\$args;
       fastcgi_pass 127.0.0.1:$FCGI_PORT;
     }
   }

@@ -1,11 +1,12 @@
 -- Schema of the one SQLite store shared by the application-server stand-in (stubs/AppServer) and the
 -- database stand-in (stubs/SqlServer). Path: environment variable WELLELIA_STORE (start.sh sets
 -- .run/data/WelleLia.db), else appSetting "StorePath" of stubs/AppServer/web.config.
+-- Ids are never used twice (AUTOINCREMENT): a deleted batch's, task's or session's id names nothing later.
 -- Times are FILETIME values (100-ns ticks since 1601-01-01 UTC) as on the wire, unless named *Utc (ISO text).
 PRAGMA foreign_keys = ON;
 
 CREATE TABLE Users (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   Name TEXT NOT NULL UNIQUE COLLATE NOCASE,       -- login
   FullName TEXT NOT NULL DEFAULT '',
   Email TEXT NOT NULL DEFAULT '',
@@ -14,14 +15,14 @@ CREATE TABLE Users (
   IsDisabled INTEGER NOT NULL DEFAULT 0
 );
 CREATE TABLE Projects (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   Name TEXT NOT NULL UNIQUE COLLATE NOCASE,
   Guid TEXT NOT NULL,
   IsTestProject INTEGER NOT NULL DEFAULT 0
 );
 -- role types: 1 scanning operator, 2 data verifier, 3 verifier, 6 senior verifier, 10 administrator, 13 front office
 CREATE TABLE Roles (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ProjectId INTEGER NOT NULL REFERENCES Projects(Id) ON DELETE CASCADE,
   Type INTEGER NOT NULL,
   Name TEXT NOT NULL,
@@ -35,19 +36,19 @@ CREATE TABLE UserRoles (
   PRIMARY KEY (UserId, RoleId, BatchTypeId)
 );
 CREATE TABLE BatchTypes (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ProjectId INTEGER NOT NULL REFERENCES Projects(Id) ON DELETE CASCADE,
   Name TEXT NOT NULL,
   Description TEXT NOT NULL DEFAULT ''
 );
 CREATE TABLE PropertyDefs (                        -- registration properties of a batch type
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   BatchTypeId INTEGER NOT NULL REFERENCES BatchTypes(Id) ON DELETE CASCADE,
   Name TEXT NOT NULL,
   IsRequired INTEGER NOT NULL DEFAULT 0
 );
 CREATE TABLE Stages (                              -- processing stages; ExternalId is what tasks and documents name
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ExternalId INTEGER NOT NULL,
   ProjectId INTEGER NOT NULL REFERENCES Projects(Id) ON DELETE CASCADE,
   BatchTypeId INTEGER NOT NULL DEFAULT 0,          -- 0: every batch type
@@ -58,7 +59,7 @@ CREATE TABLE Stages (                              -- processing stages; Externa
   NextType INTEGER NOT NULL DEFAULT 0              -- the stage type a finished task goes to (0: Processed)
 );
 CREATE TABLE Templates (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ProjectId INTEGER NOT NULL REFERENCES Projects(Id) ON DELETE CASCADE,
   BatchTypeId INTEGER NOT NULL DEFAULT 0,
   Name TEXT NOT NULL,
@@ -66,7 +67,7 @@ CREATE TABLE Templates (
   IsDisabled INTEGER NOT NULL DEFAULT 0
 );
 CREATE TABLE Sessions (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   UserId INTEGER NOT NULL REFERENCES Users(Id) ON DELETE CASCADE,
   RoleType INTEGER NOT NULL DEFAULT 0,
   StationType INTEGER NOT NULL DEFAULT 0,
@@ -87,7 +88,7 @@ CREATE TABLE Settings (
 );
 CREATE TABLE ServerSettings (Name TEXT PRIMARY KEY, Value TEXT);   -- database connection, file storage path ...
 CREATE TABLE Batches (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ProjectId INTEGER NOT NULL REFERENCES Projects(Id),
   BatchTypeId INTEGER NOT NULL REFERENCES BatchTypes(Id),
   Name TEXT NOT NULL,
@@ -106,7 +107,7 @@ CREATE TABLE BatchProperties (
   PRIMARY KEY (BatchId, Name)
 );
 CREATE TABLE Documents (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   BatchId INTEGER NOT NULL REFERENCES Batches(Id) ON DELETE CASCADE,
   DocIndex INTEGER NOT NULL,
   Priority INTEGER NOT NULL DEFAULT 0,
@@ -130,7 +131,7 @@ CREATE TABLE DocumentResults (
   PRIMARY KEY (DocumentId, FileName)
 );
 CREATE TABLE Pages (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   DocumentId INTEGER NOT NULL REFERENCES Documents(Id) ON DELETE CASCADE,
   PageIndex INTEGER NOT NULL,
   SourceFileName TEXT NOT NULL DEFAULT '',
@@ -144,7 +145,7 @@ CREATE TABLE Pages (
   Image BLOB
 );
 CREATE TABLE Tasks (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ProjectId INTEGER NOT NULL,
   BatchId INTEGER NOT NULL REFERENCES Batches(Id) ON DELETE CASCADE,
   StageExternalId INTEGER NOT NULL,
@@ -164,7 +165,7 @@ CREATE TABLE TaskDocuments (
   PRIMARY KEY (TaskId, DocumentId)
 );
 CREATE TABLE Requests (                            -- server requests (rule checks): 0 Pending, 1 InProcess, 2 Completed, 3 Failed
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   BatchId INTEGER NOT NULL, TaskId INTEGER NOT NULL, SessionId INTEGER NOT NULL,
   Status INTEGER NOT NULL DEFAULT 0
 );
@@ -174,7 +175,7 @@ CREATE TABLE Attachments (                         -- Type: 9 document, 10 page,
   PRIMARY KEY (Type, ObjectId, BatchId, ProjectId, FileName)
 );
 CREATE TABLE PermissionRequests (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   UserId INTEGER NOT NULL REFERENCES Users(Id) ON DELETE CASCADE,
   Text TEXT NOT NULL,
   CreationDate INTEGER NOT NULL,
@@ -182,13 +183,13 @@ CREATE TABLE PermissionRequests (
   IsProcessed INTEGER NOT NULL DEFAULT 0
 );
 CREATE TABLE MessageQueue (                        -- outgoing mail (AddMessageToQueue)
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   PrincipalId INTEGER NOT NULL, Subject TEXT NOT NULL DEFAULT '', Body TEXT NOT NULL DEFAULT '',
   ProjectId INTEGER NOT NULL DEFAULT 0, BatchTypeId INTEGER NOT NULL DEFAULT 0, BatchId INTEGER NOT NULL DEFAULT 0,
   CreationDate INTEGER NOT NULL
 );
 CREATE TABLE DbCacheRows (                         -- DbCache look-up tables: one row = values by column
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   ProjectId INTEGER NOT NULL, CacheName TEXT NOT NULL COLLATE NOCASE
 );
 CREATE TABLE DbCacheValues (
@@ -202,7 +203,7 @@ CREATE TABLE FileObjects (                         -- file service streams: Obje
   PRIMARY KEY (ObjectType, ObjectId, StreamName)
 );
 CREATE TABLE EventLog (
-  Id INTEGER PRIMARY KEY,
+  Id INTEGER PRIMARY KEY AUTOINCREMENT,
   Time INTEGER NOT NULL, Type INTEGER NOT NULL, UserId INTEGER NOT NULL DEFAULT 0, SessionId INTEGER NOT NULL DEFAULT 0,
   ProjectId INTEGER NOT NULL DEFAULT 0, BatchId INTEGER NOT NULL DEFAULT 0, TaskId INTEGER NOT NULL DEFAULT 0,
   Message TEXT NOT NULL DEFAULT ''
