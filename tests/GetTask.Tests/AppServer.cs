@@ -20,6 +20,13 @@ namespace GetTask.Tests
         public static T Call<T>(Action<WelleLiaWebServiceSoapClient, EventHandler<T>> subscribe, Action<WelleLiaWebServiceSoapClient> start)
             where T : AsyncCompletedEventArgs
         {
+            return Call("scanner", subscribe, start);
+        }
+
+        /// <summary>One call as the given seed user (password = login).</summary>
+        public static T Call<T>(string login, Action<WelleLiaWebServiceSoapClient, EventHandler<T>> subscribe, Action<WelleLiaWebServiceSoapClient> start)
+            where T : AsyncCompletedEventArgs
+        {
             var client = new WelleLiaWebServiceSoapClient(new BasicHttpBinding { MaxReceivedMessageSize = int.MaxValue }, new EndpointAddress(Url));
             T result = null;
             var done = new ManualResetEventSlim();
@@ -28,7 +35,7 @@ namespace GetTask.Tests
             {
                 var header = new HttpRequestMessageProperty();
                 OperationContext.Current.OutgoingMessageProperties.Add(HttpRequestMessageProperty.Name, header);
-                header.Headers[System.Net.HttpRequestHeader.Authorization] = "Basic " + Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes("scanner:scanner"));
+                header.Headers[System.Net.HttpRequestHeader.Authorization] = "Basic " + Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(login + ":" + login));
                 start(client);
             }
             Assert.True(done.Wait(30000), "no answer from " + Url);
