@@ -68,9 +68,10 @@ namespace AppServer
 
         const string BatchCounts = "SELECT b.*, (SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id) AS Docs, " +
             "(SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id=p.DocumentId WHERE d.BatchId=b.Id) AS PageCount, " +
-            "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId>=300) AS Assembled, " +
-            "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId>=300) AS Recognized, " +
-            "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId>=510 AND d.StageExternalId<1000) AS Verified, " +
+            // a document at a stage has passed the stages before it
+            "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId>300 AND d.StageExternalId<1000) AS Assembled, " +
+            "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId>200 AND d.StageExternalId<1000) AS Recognized, " +
+            "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId>500 AND d.StageExternalId<1000) AS Verified, " +
             "(SELECT COUNT(*) FROM Documents d WHERE d.BatchId=b.Id AND d.StageExternalId=900) AS Exported, " +
             "(SELECT COUNT(*) FROM Attachments a WHERE a.Type=11 AND a.ObjectId=b.Id) AS Attached FROM Batches b ";
 
