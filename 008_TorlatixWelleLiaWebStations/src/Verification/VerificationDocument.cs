@@ -36,7 +36,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			_header = parser.CreateHeader();
 			_pageInformations = parser.CreatePageInformations();
 			_properties = new DocumentProperties(parser);
-			foreach (DocumentAction action in Enum.GetValues(typeof(DocumentAction)))
+			for (DocumentAction action = DocumentAction.Creation; action < DocumentAction.Count; action++)
 			{
 				ActionInformation actionInformation = parser.CreateActionInformation(action);
 				if (actionInformation != null)
