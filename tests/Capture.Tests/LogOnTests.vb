@@ -49,6 +49,18 @@ Public Class LogOnTests
     End Sub
 
     <Fact>
+    Public Sub TaskPageRecordsTheBatchStageItIsSentBackWith()
+        Dim b = Station.LogOn()
+        Dim server = Station.Server()
+        Dim userId = server.AddUserIfNotExist()
+        server.SetSettingValue(userId, 1, 0, "FrontOfficeBatchStages", "")
+        b.Get("GetTaskPage.aspx?BatchStage=57_200")
+        b.Get("GetTaskPage.aspx?BatchStage=58_800")
+        b.Get("GetTaskPage.aspx?BatchStage=59_500")                              ' no stage the station records
+        Assert.Equal("57;2;58;3", server.GetSettingValue(userId, 1, 0, "FrontOfficeBatchStages"))
+    End Sub
+
+    <Fact>
     Public Sub LanguageSwitchReloadsLogOnPageInTheChosenLanguage()
         Dim b As New Browser()
         b.Get("Login.aspx")
