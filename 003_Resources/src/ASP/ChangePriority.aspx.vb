@@ -88,8 +88,8 @@ Private Function __BuildControl__control2() As System.Web.UI.HtmlControls.HtmlHe
 	Dim __ctrl2 As System.Web.UI.HtmlControls.HtmlLink
 	__ctrl2 = __BuildControl__control4()
 	__parser.AddParsedSubObject(__ctrl2)
-	' This writes a slice of the string resource loaded in the constructor. The two numbers locate
-	' that slice, so they must stay in step with that resource.
+	' The head's script includes, as literal text (the string resource they were read from is not
+	' in the tree).
 	__parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
 
 	Return __ctrl

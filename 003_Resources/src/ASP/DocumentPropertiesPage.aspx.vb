@@ -28,8 +28,8 @@ Namespace Global.ASP
             ' domain. Every later instance reuses the same string resource and dependency list
             ' instead of reading them again.
             If Not __initialized Then
-                ' This is the block of static markup text that CreateResourceBasedLiteralControl
-                ' later slices by offset and length.
+                ' The page's string resource is not in the tree; its literal text is in the control
+                ' tree itself.
                 __stringResource = Nothing
                 Dim dependencies(0) As String
                 dependencies(0) = "~/DocumentPropertiesPage.aspx"
@@ -79,10 +79,8 @@ Namespace Global.ASP
         Private Function __BuildControl__control5() As PlaceHolder
             Dim resourceHolder As New PlaceHolder()
             Dim parser As IParserAccessor = resourceHolder
-            ' The first two arguments are an offset and a length into the string resource loaded
-            ' in the constructor. The third argument marks that text as ASCII-only. If the
-            ' resource changes and these numbers stay the same, the head literal cuts its text in
-            ' the wrong place.
+            ' The head's script includes, as literal text (the string resource they were read
+            ' from is not in the tree).
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
             Return resourceHolder
         End Function

@@ -85,9 +85,8 @@ Namespace Global.ASP
             __parser.AddParsedSubObject(titleControl)
             Dim linkControl As HtmlLink = Me.__BuildControl__control5()
             __parser.AddParsedSubObject(linkControl)
-            ' The head markup after the link is taken from the page's string resource, starting at
-            ' offset 0 and 668 characters long. Editing that markup changes both numbers, and the
-            ' slice must still match the resource.
+            ' The head markup after the link: the script includes, as literal text (the string
+            ' resource it was read from is not in the tree).
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
             Return __ctrl
         End Function

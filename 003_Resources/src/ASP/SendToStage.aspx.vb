@@ -58,8 +58,8 @@ Partial Public Class sendtostage_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & "<base target=""_self"" />" & vbCrLf & vbTab & vbTab))
         Dim link As HtmlLink = __BuildControl__control4()
         parser.AddParsedSubObject(link)
-        ' This block is copied from the string resource read in the constructor, at the given
-        ' offset and length. It only works after the resource pointer has been set.
+        ' The head's script includes, as literal text (the string resource they were read from is
+        ' not in the tree).
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery-1.7.2.min.js""></script>" & vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return head
     End Function
