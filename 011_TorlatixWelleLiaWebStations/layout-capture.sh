@@ -12,6 +12,9 @@ out="$here/Capture/bin/Debug/net48"
 mkdir -p "$dst/bin"
 cp -r "$here/Capture/site/." "$dst/"
 cp "$out"/*.dll "$dst/bin/"
+# jQuery for the log-on page's old-browser warning: Debian's package libjs-jquery
+mkdir -p "$dst/Scripts"
+cp /usr/share/javascript/jquery/jquery.min.js "$dst/Scripts/" 2>/dev/null || echo "layout-capture: libjs-jquery not installed; the log-on page's old-browser warning needs it" >&2
 echo '<precompiledApp version="2" updatable="true"/>' > "$dst/PrecompiledApp.config"
 asm=Torlatix.WelleLia.WebStations.Capture
 compiled() {  # compiled <file> <type> <resultType> [assembly]

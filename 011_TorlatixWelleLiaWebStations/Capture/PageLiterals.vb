@@ -8,6 +8,9 @@ Public Module PageLiterals
     ''' <summary>Head scripts of every page: GlobalScripts.js holds the functions the pages and applications call.</summary>
     Public Const ScriptsHead As String = vbCrLf & vbTab & "<script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf
 
+    ''' <summary>Head scripts of the log-on page: jQuery (Debian's libjs-jquery, laid out into Scripts/) for its old-browser warning.</summary>
+    Public Const LoginHead As String = vbCrLf & vbTab & "<script type=""text/javascript"" src=""Scripts/jquery.min.js""></script>" & ScriptsHead
+
     ''' <summary>Opens the header table of the project and EULA pages (role title, operator name, log-off link).</summary>
     Public Const HeaderTableStart As String = vbCrLf & vbTab & "<table width=""100%"" id=""headerInnerTable"">" & vbCrLf & vbTab & "<tr>" & vbCrLf & vbTab & "<td>" & vbCrLf
 

@@ -62,7 +62,7 @@ Public Class login_aspx
         parser.AddParsedSubObject(title)
         Dim link As HtmlLink = __BuildControlIconLink()
         parser.AddParsedSubObject(link)
-        parser.AddParsedSubObject(New LiteralControl(PageLiterals.ScriptsHead))
+        parser.AddParsedSubObject(New LiteralControl(PageLiterals.LoginHead))
         Return head
     End Function
 
