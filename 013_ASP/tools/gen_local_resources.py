@@ -113,6 +113,20 @@ for f in cs_files:
         for fn in views_of(owner):
             put(fn, key, default)
 
+# compiled classes that read their keys through a helper (LocalText(key), CreateLabel(id, key), ...):
+# every key-like literal of the file
+for f in cs_files:
+    s = open(f, encoding='utf-8-sig').read()
+    if not re.search(r'GetLocalResource(?:Object|String)\((?!")', s): continue
+    classes = [(m.start(), m.group(1)) for m in re.finditer(r'\bclass (\w+)', s)]
+    for m in re.finditer(r'"([A-Z][A-Z0-9]*_[A-Z0-9_]+(?:\.(?:Text|HeaderText|ToolTip|ErrorMessage|Title))?)"', s):
+        owner = None
+        for pos, c in classes:
+            if pos < m.start(): owner = c
+        if owner:
+            for fn in views_of(owner):
+                put(fn, m.group(1), None)
+
 HEAD = '''<?xml version="1.0" encoding="utf-8"?>
 <root>
   <resheader name="resmimetype"><value>text/microsoft-resx</value></resheader>
