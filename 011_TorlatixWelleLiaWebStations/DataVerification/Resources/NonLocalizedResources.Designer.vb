@@ -84,12 +84,6 @@ Namespace Global.Resources
             End Get
         End Property
 
-        Public Shared ReadOnly Property VerificationXapFile() As String
-            Get
-                Return ResourceManager.GetString("VerificationXapFile", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property LanguageAttribute() As String
             Get
                 Return ResourceManager.GetString("LanguageAttribute", resourceCulture)
