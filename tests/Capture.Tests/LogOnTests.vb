@@ -18,6 +18,22 @@ Public Class LogOnTests
     End Sub
 
     <Fact>
+    Public Sub SixtyFourBitBrowserCannotLogOn()
+        Dim b As New Browser("Mozilla/5.0 (Windows NT 10.0; Win64; x64; Trident/7.0; rv:11.0) like Gecko")
+        b.Get("Login.aspx")
+        Assert.Contains("The 64-bit browser is not supported.", b.Text)
+        Assert.DoesNotContain("LogOnButton", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub OldBrowserIsWarned()
+        Dim b As New Browser("Mozilla/5.0 (X11; Linux i686; rv:10.0) Gecko/20100101 Firefox/10.0")
+        b.Get("Login.aspx")
+        Assert.Contains("window.alert('Your browser version is out of date.", b.Html)
+        Assert.Contains("src=""Scripts/jquery.min.js""", b.Html)
+    End Sub
+
+    <Fact>
     Public Sub EulaMustBeAcceptedOnceAfterLogOn()
         Dim server = Station.Server()
         server.SetSettingValue(server.AddUserIfNotExist(), 0, 0, Station.EulaSetting, "0")   ' the operator has accepted no EULA yet
