@@ -1,0 +1,44 @@
+using System.Net;
+using Xunit;
+
+namespace Administration.Tests
+{
+    /// <summary>The console's jobs, as a user does them in the running site.</summary>
+    public class JobTests
+    {
+        [Fact]
+        public void AdministratorIsTakenFromTheDefaultPageToTheSummary()
+        {
+            using (var site = new Site("Administrator", "admin"))
+            {
+                site.Get("DefaultPage.aspx");
+                Assert.Equal(HttpStatusCode.OK, site.Status);
+                Assert.EndsWith("Summary.aspx", site.Url);
+                Assert.Contains("Productivity", site.Text);
+                // no licence is held: the licence box says so
+                Assert.Contains("Inaccessible data", site.Text);
+            }
+        }
+
+        [Fact]
+        public void UserWithoutMonitoringPermissionIsDenied()
+        {
+            using (var site = new Site("scanner", "scanner"))
+            {
+                site.Get("Summary.aspx");
+                Assert.Contains("no permission", site.Text);
+                Assert.DoesNotContain("Productivity", site.Text);
+            }
+        }
+
+        [Fact]
+        public void WrongPasswordIsRefused()
+        {
+            using (var site = new Site("Administrator", "wrong"))
+            {
+                site.Get("Summary.aspx");
+                Assert.Equal(HttpStatusCode.Unauthorized, site.Status);
+            }
+        }
+    }
+}
