@@ -10,6 +10,11 @@ set -uo pipefail
 ROOT="$(cd "$(dirname "$0")" && pwd)"
 cd "$ROOT"
 RUN="$ROOT/.run"
+# one start at a time (several may be called at once); what it starts doesn't keep the lock (9>&-), and it is
+# let go before the extra services start
+mkdir -p "$RUN"
+exec 9>"$RUN/start.lock"
+flock -w 300 9 || { echo "another ./start.sh does not end" >&2; exit 1; }
 export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
 # >>> vbnc shim (011): ASP.NET under Mono compiles VB markup with `vbnc` from PATH; stubs/vbnc runs the Roslyn VB compiler
 export PATH="$ROOT/stubs/vbnc:$PATH"
@@ -50,8 +55,8 @@ if [ "${1:-}" = "--stop" ]; then echo "web system stopped"; exit 0; fi
 mapfile -t SITES < <(grep -vE '^\s*(#|$)' sites.txt)
 
 if [ "$build" = 1 ]; then
-  dotnet build All.slnx -nologo -v q -clp:ErrorsOnly || exit 1
-  dotnet build stubs/AppServer/AppServer.csproj -nologo -v q -clp:ErrorsOnly || exit 1
+  dotnet build All.slnx -nologo -v q -clp:ErrorsOnly 9>&- || exit 1
+  dotnet build stubs/AppServer/AppServer.csproj -nologo -v q -clp:ErrorsOnly 9>&- || exit 1
 fi
 
 mkdir -p "$RUN/www" "$RUN/nginx/logs" "$RUN/nginx/tmp" "$RUN/data"
@@ -61,7 +66,7 @@ for line in "${SITES[@]}"; do
   name="${vpath#/}"; name="${name%/}"
   dir="$RUN/www/$name"
   rm -rf "$dir"; mkdir -p "$dir"
-  bash "$script" "$dir" || { echo "layout of $vpath failed ($script)" >&2; exit 1; }
+  bash "$script" "$dir" 9>&- || { echo "layout of $vpath failed ($script)" >&2; exit 1; }
   apps="${apps:+$apps,}/$name:$dir"
 done
 
@@ -109,10 +114,10 @@ NGINX
 
 # fastcgi-mono-server4: every site in one process
 setsid nohup fastcgi-mono-server4 --socket=tcp:127.0.0.1:$FCGI_PORT --applications="$apps" \
-  --logfile="$RUN/fastcgi-mono.log" --loglevels=Error,Warning >"$RUN/fastcgi.out" 2>&1 </dev/null &
+  --logfile="$RUN/fastcgi-mono.log" --loglevels=Error,Warning >"$RUN/fastcgi.out" 2>&1 </dev/null 9>&- &
 echo $! > "$RUN/fastcgi.pid"
 
-nginx -p "$RUN/nginx" -c "$RUN/nginx/nginx.conf" -e "$RUN/nginx/logs/error.log" || { echo "nginx failed to start" >&2; exit 1; }
+nginx -p "$RUN/nginx" -c "$RUN/nginx/nginx.conf" -e "$RUN/nginx/logs/error.log" 9>&- || { echo "nginx failed to start" >&2; exit 1; }
 
 # first request (waits until the server answers, at most ~2 minutes): compiles the stand-in and creates the store
 http_status() {  # http_status <path>: the status code of a GET on 127.0.0.1:80 (bash only, no curl needed)
@@ -130,6 +135,7 @@ for _ in $(seq 240); do
 done
 [ "$code" = 200 ] || { echo "the application-server stand-in does not answer (HTTP $code); see .run/fastcgi.out" >&2; exit 1; }
 
+exec 9>&-
 # >>> extra services: start (add a marked block per service; record its pid in $RUN/<name>.pid)
 # >>> database stand-in (stubs/SqlServer): TDS on 127.0.0.1:$SQLSERVER_PORT over the shared store
 SQLSERVER_PORT="${SQLSERVER_PORT:-1433}"
