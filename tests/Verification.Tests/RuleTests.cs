@@ -43,7 +43,8 @@ namespace Verification.Tests
             Assert.Equal(0, count.RuleErrorCount);
             Assert.Equal(1, count.RuleWarningCount);
             Assert.Equal(1, count.UnmatchedErrorCount);
-            Assert.False(Field(document, 1).HasRuleError); // a warning does not make the field erroneous
+            Assert.True(Field(document, 1).HasRuleError); // a warning is shown on the field too
+            Assert.Equal(RuleErrorCriticality.Warning, Field(document, 1).Rules.OfType<ServerRule>().Single().ErrorCriticality);
         }
 
         [Theory]

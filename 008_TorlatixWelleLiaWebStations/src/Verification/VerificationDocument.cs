@@ -277,7 +277,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		private static void updateRuleErrors(IEnumerable<RuleBase> rules)
 		{
 			foreach (DocumentDataField field in rules.SelectMany(rule => rule.Fields).OfType<DocumentDataField>().Distinct())
-				field.HasRuleError = field.Rules.Any(rule => rule.HasError && rule.ErrorCriticality == RuleErrorCriticality.Error);
+				field.HasRuleError = field.Rules.Any(rule => rule.HasError);
 		}
 	}
 }
