@@ -83,6 +83,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				call(service => service.GetUser(userId, out user));
 				string name = (user == null) ? login : (!string.IsNullOrEmpty(user.FullName) ? user.FullName : user.Name);
 				UserSettings.UserFullName = string.IsNullOrEmpty(name) ? login : name;
+				UserSettings.ApplicationServerDatabaseGuid = call(service => service.GetSettingValue(0, 0, 0, NonLocalizedResources.DatabaseGuidParameter)) ?? string.Empty;
 
 				if (GetAvailableProjects(eForm).Length == 0)
 				{
