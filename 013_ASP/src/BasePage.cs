@@ -1,7 +1,10 @@
 using System;
+using System.Collections.Generic;
+using System.Data.Common;
 using System.Globalization;
 using System.Threading;
 using System.Web.UI;
+using System.Web.UI.WebControls;
 
 /// <summary>
 /// Base of the console's pages: the interface language chosen by the user, the record-count
@@ -35,6 +38,48 @@ public class BasePage : Page
     /// </summary>
     protected virtual void Page_Error(object sender, EventArgs e)
     {
+    }
+
+    private readonly HashSet<SqlDataSource> _dbNullSources = new HashSet<SqlDataSource>();
+
+    /// <summary>
+    /// A select parameter that a page sets to TypeCode.DBNull (ReportBasePage.UpdateSelectParameter,
+    /// "no filter") is sent as DBNull. Mono's Parameter gives null for it, and the data source would
+    /// then cancel the select (CancelSelectOnNullParameter) and show an empty table.
+    /// </summary>
+    protected override void OnInitComplete(EventArgs e)
+    {
+        base.OnInitComplete(e);
+        hookDataSources(this);
+    }
+
+    protected override void OnLoadComplete(EventArgs e)
+    {
+        hookDataSources(this);
+        base.OnLoadComplete(e);
+    }
+
+    private void hookDataSources(Control parent)
+    {
+        foreach (Control child in parent.Controls)
+        {
+            SqlDataSource source = child as SqlDataSource;
+            if (source != null && _dbNullSources.Add(source))
+                source.Selecting += delegate(object sender, SqlDataSourceSelectingEventArgs e) { sendDbNullParameters(source, e); };
+            hookDataSources(child);
+        }
+    }
+
+    private static void sendDbNullParameters(SqlDataSource source, SqlDataSourceSelectingEventArgs e)
+    {
+        foreach (Parameter parameter in source.SelectParameters)
+        {
+            if (parameter.Type != TypeCode.DBNull)
+                continue;
+            foreach (DbParameter commandParameter in e.Command.Parameters)
+                if (commandParameter.Value == null && commandParameter.ParameterName.TrimStart('@', ':').Equals(parameter.Name, StringComparison.OrdinalIgnoreCase))
+                    commandParameter.Value = DBNull.Value;
+        }
     }
 
     public string GetLocalResourceString(string id)
