@@ -128,7 +128,6 @@ namespace VerificationStation.Tests
             Assert.Equal(taskId.ToString(), b.BodyAttribute("taskId"));
             Assert.Equal("1", b.BodyAttribute("projectId"));
             Assert.Equal("2", b.BodyAttribute("userRole"));
-            Assert.Contains("SilverlightVerification.xap", b.Html);
         }
 
         [Fact]

@@ -10,7 +10,7 @@ using Torlatix.WelleLia.WebStations.ApplicationServerApi;
 namespace VerificationStation.Tests
 {
     /// <summary>A browser on /Verification/ of the running web system: cookies, GET, and form posts that send the page's fields back.</summary>
-    class Browser
+    public class Browser
     {
         public static readonly string Root = Server.Root + "/Verification/";
         readonly Dictionary<string, string> _cookies = new Dictionary<string, string>();
@@ -148,7 +148,7 @@ namespace VerificationStation.Tests
     }
 
     /// <summary>The application server as a scanning station reaches it (011's proxy, Basic credentials).</summary>
-    static class Server
+    public static class Server
     {
         /// <summary>The web system's address (./start.sh serves it at 127.0.0.1:80; WEB_SYSTEM_ROOT may point elsewhere).</summary>
         public static readonly string Root = Environment.GetEnvironmentVariable("WEB_SYSTEM_ROOT") ?? "http://127.0.0.1";
