@@ -105,6 +105,8 @@ http {
     location / {
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";
+      # the host the browser asked for (not server_name's first name), so pages' absolute links and redirects keep it
+      fastcgi_param SERVER_NAME \$host;
       fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
       fastcgi_pass 127.0.0.1:$FCGI_PORT;
     }

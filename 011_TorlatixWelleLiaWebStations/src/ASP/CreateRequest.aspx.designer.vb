@@ -19,7 +19,6 @@ Public Class createrequest_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/CreateRequest.aspx"
         If Not initialized Then
-            stringResource = Me.ReadStringResource()
             Dim dependencies As String() = New String(1) {}
             dependencies(0) = "~/CreateRequest.aspx"
             dependencies(1) = "~/CreateRequest.aspx.cs"
@@ -60,7 +59,7 @@ Public Class createrequest_aspx
         parser.AddParsedSubObject(title)
         Dim link As HtmlLink = BuildIconLink()
         parser.AddParsedSubObject(link)
-        parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 682, True))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
         Return head
     End Function
 
@@ -409,7 +408,6 @@ Public Class createrequest_aspx
     <DebuggerNonUserCode>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(stringResource, 0)
         BuildControlTree(Me)
         AddWrappedFileDependencies(fileDependencies)
         Request.ValidateInput()

@@ -23,17 +23,14 @@ Partial Public Class personalpage_aspx
 	Public Sub New()
 		Me.AppRelativeVirtualPath = "~/PersonalPage.aspx"
 		If Not __initialized Then
-			' The shared string resource block is read once here; FrameworkInitialize points each
-			' instance at offset 0 of it.
-			__stringResource = Me.ReadStringResource()
 			Dim dependencies(1) As String
 			dependencies(0) = "~/PersonalPage.aspx"
 			dependencies(1) = "~/PersonalPage.aspx.cs"
 			' Wrapped once and shared; FrameworkInitialize attaches the same list to every
 			' instance.
 			__fileDependencies = GetWrappedFileDependencies(dependencies)
-			' Set only after both shared values are filled, so an exception in ReadStringResource
-			' or GetWrappedFileDependencies leaves the flag False and the next instance tries
+			' Set only after the shared value is filled, so an exception in
+			' GetWrappedFileDependencies leaves the flag False and the next instance tries
 			' again.
 			__initialized = True
 		End If
@@ -631,9 +628,6 @@ Partial Public Class personalpage_aspx
 	<DebuggerNonUserCode()>
 	Protected Overrides Sub FrameworkInitialize()
 		MyBase.FrameworkInitialize()
-		' Must come before the tree is built so literal text can be served from the shared
-		' resource block.
-		Me.SetStringResourcePointer(__stringResource, 0)
 		__BuildControlTree(Me)
 		' Every instance registers the same file dependency list that was built once in the
 		' constructor.

@@ -10,8 +10,8 @@ Public Class processedrequests_aspx
     Implements System.Web.IHttpHandler
 
     ''' <summary>
-    ''' Filled by the first instance only. Later instances of the page reuse the same string
-    ''' resource and dependency list instead of reading them again.
+    ''' Filled by the first instance only. Later instances of the page reuse the same dependency list
+    ''' instead of building it again.
     ''' </summary>
     Private Shared initialized As Boolean
     Private Shared stringResource As Object
@@ -24,7 +24,6 @@ Public Class processedrequests_aspx
         ' resource set.
         Me.AppRelativeVirtualPath = "~/ProcessedRequests.aspx"
         If Not initialized Then
-            stringResource = Me.ReadStringResource()
             Dim dependencies(1) As String
             dependencies(0) = "~/ProcessedRequests.aspx"
             dependencies(1) = "~/ProcessedRequests.aspx.cs"
@@ -466,7 +465,6 @@ Public Class processedrequests_aspx
     <DebuggerNonUserCode>
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
-        Me.SetStringResourcePointer(stringResource, 0)
         BuildControlTree(Me)
         Me.AddWrappedFileDependencies(fileDependencies)
         ' Turns on request validation. Form, query string and cookie values are checked when first

@@ -20,10 +20,9 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/RegistrationPage.aspx"
-            ' The Shared flag means the resource read and dependency list are built by the first
+            ' The Shared flag means the dependency list is built by the first
             ' instance only. Every later instance reuses them.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 ' An upper bound of 1 gives two slots, indices 0 and 1.
                 Dim dependencies(1) As String
                 dependencies(0) = "~/RegistrationPage.aspx"
@@ -474,8 +473,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            ' Every instance points at the same Shared resource read once in the constructor.
-            Me.SetStringResourcePointer(__stringResource, 0)
             __BuildControlTree(Me)
             ' Ties the response to the listed files, so a cached copy is dropped when either file
             ' changes.

@@ -18,7 +18,6 @@ Namespace Global.ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/EditProfilePage.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 Dim dependencies As String() = New String(1) {}
                 dependencies(0) = "~/EditProfilePage.aspx"
                 dependencies(1) = "~/EditProfilePage.aspx.cs"
@@ -573,7 +572,6 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(__stringResource, 0)
             Me.__BuildControlTree(Me)
             Me.AddWrappedFileDependencies(__fileDependencies)
             Me.Request.ValidateInput()

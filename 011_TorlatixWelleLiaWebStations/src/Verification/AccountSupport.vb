@@ -8,78 +8,77 @@ Imports Torlatix.WelleLia.WebStations.AuthServiceApi
 Namespace Verification
 
     Partial Public Module WebServiceWrapper
-        ''' <summary>The account service; its URL comes from the appSetting of the proxy, and it takes no credentials.</summary>
-        Private Function createAuthService() As WelleLiaAuthService
-            Return New WelleLiaAuthService()
+        ''' <summary>
+        ''' Calls the account service (its URL comes from the appSetting of its proxy, on the application server) with
+        ''' the credentials and cookies that WebServiceInitializer gives the application server's service: the signed-in
+        ''' user's Basic credentials or ticket, and the client's address.
+        ''' </summary>
+        Private Function callAuthService(Of T)(ByVal operation As Func(Of WelleLiaAuthService, T)) As T
+            Dim webServiceInit As WebServiceInitializer = Nothing
+            Try
+                webServiceInit = WebServiceInitializer.CreateInitializer()
+                Using service As New WelleLiaAuthService()
+                    service.CookieContainer = webServiceInit.Service.CookieContainer
+                    service.Credentials = webServiceInit.Service.Credentials
+                    service.PreAuthenticate = webServiceInit.Service.PreAuthenticate
+                    Return operation(service)
+                End Using
+            Finally
+                WebServiceInitializer.Deinitialize(webServiceInit)
+            End Try
         End Function
 
         Public Function IsDatabaseConnected() As Boolean
-            Using service = createAuthService()
-                Return service.IsDatabaseConnected()
-            End Using
+            Return callAuthService(Function(service) service.IsDatabaseConnected())
         End Function
 
         ''' <summary>The user's id, 0 or less when no such user exists.</summary>
         Public Function FindUser(ByVal userName As String) As Integer
-            Using service = createAuthService()
-                Return service.FindUser(userName)
-            End Using
+            Return callAuthService(Function(service) service.FindUser(userName))
         End Function
 
         Public Function GetUser(ByVal userName As String) As UserInfo
-            Using service = createAuthService()
-                Return service.GetUser(userName)
-            End Using
+            Return callAuthService(Function(service) service.GetUser(userName))
         End Function
 
         Public Function CreateUser(ByVal userName As String, ByVal fullName As String, ByVal password As String, ByVal email As String) As Integer
-            Using service = createAuthService()
-                Return service.CreateUser(userName, fullName, password, email)
-            End Using
+            Return callAuthService(Function(service) service.CreateUser(userName, fullName, password, email))
         End Function
 
         Public Sub UpdateUser(ByVal userId As Integer, ByVal userName As String, ByVal fullName As String, ByVal email As String)
-            Using service = createAuthService()
-                service.UpdateUser(userId, userName, fullName, email)
-            End Using
+            callAuthService(Function(service)
+                                service.UpdateUser(userId, userName, fullName, email)
+                                Return True
+                            End Function)
         End Sub
 
         ''' <summary>Checks the password; the service takes its hash (hex SHA-1 of the UTF-16 text, as the server keeps it).</summary>
         Public Function ValidateUser(ByVal userName As String, ByVal password As String) As Boolean
-            Using service = createAuthService(), sha As New SHA1CryptoServiceProvider()
-                Dim hash As String = BitConverter.ToString(sha.ComputeHash(Encoding.Unicode.GetBytes(If(password, "")))).Replace("-", "")
-                Return service.ValidateUser(userName, hash)
+            Dim hash As String
+            Using sha As New SHA1CryptoServiceProvider()
+                hash = BitConverter.ToString(sha.ComputeHash(Encoding.Unicode.GetBytes(If(password, "")))).Replace("-", "")
             End Using
+            Return callAuthService(Function(service) service.ValidateUser(userName, hash))
         End Function
 
         Public Function ChangePassword(ByVal userName As String, ByVal oldPassword As String, ByVal newPassword As String) As Boolean
-            Using service = createAuthService()
-                Return service.ChangePassword(userName, oldPassword, newPassword)
-            End Using
+            Return callAuthService(Function(service) service.ChangePassword(userName, oldPassword, newPassword))
         End Function
 
         Public Function GetUserRequests(ByVal userName As String) As PermissionRequestInfo()
-            Using service = createAuthService()
-                Return service.GetUserRequests(userName)
-            End Using
+            Return callAuthService(Function(service) service.GetUserRequests(userName))
         End Function
 
         Public Function GetUserPermissions(ByVal userName As String) As RolePermissionInfo()
-            Using service = createAuthService()
-                Return service.GetUserPermissions(userName)
-            End Using
+            Return callAuthService(Function(service) service.GetUserPermissions(userName))
         End Function
 
         Public Function CreatePermissionRequest(ByVal userName As String, ByVal requestText As String) As Boolean
-            Using service = createAuthService()
-                Return service.CreatePermissionRequest(userName, requestText)
-            End Using
+            Return callAuthService(Function(service) service.CreatePermissionRequest(userName, requestText))
         End Function
 
         Public Function UserNeedToResetPassword(ByVal userName As String) As Boolean
-            Using service = createAuthService()
-                Return service.UserNeedToResetPassword(userName)
-            End Using
+            Return callAuthService(Function(service) service.UserNeedToResetPassword(userName))
         End Function
     End Module
 
