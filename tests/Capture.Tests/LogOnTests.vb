@@ -10,11 +10,35 @@ Public Class LogOnTests
     <Theory>
     <InlineData("", "", "Enter the login.")>
     <InlineData("scanner", "wrong", "Invalid login or password.")>
-    <InlineData("verifier", "verifier", "No projects are available to you.")>
+    <InlineData(Nothing, "secret", "No projects are available to you.")>
     Public Sub FailedLogOnStaysOnLoginPageWithMessage(ByVal login As String, ByVal password As String, ByVal message As String)
+        If login Is Nothing Then                                                 ' a new user without any role
+            login = "nobody" & Guid.NewGuid().ToString("N").Substring(0, 8)
+            Using accounts As New Torlatix.WelleLia.WebStations.AuthServiceApi.WelleLiaAuthService() With {
+                    .Url = "http://127.0.0.1/WelleLia10/Server/AuthService.dll?Handler=AuthService"}
+                Assert.True(accounts.CreateUser(login, "Nobody", password, "nobody@localhost") > 0)
+            End Using
+        End If
         Dim b = TryLogOn(login, password)
         Assert.Equal("Login.aspx", b.Page)
         Assert.Contains(message, b.Text)
+    End Sub
+
+    <Fact>
+    Public Sub LogOnWithTicketOfTheApplicationServer()
+        Dim server = Station.Server()
+        server.CookieContainer = New Net.CookieContainer()
+        server.AddUserIfNotExist()                                               ' the server answers with a log-on ticket
+        Dim ticket = server.CookieContainer.GetCookies(New Uri(server.Url))("WelleLiaTmpPrn").Value
+
+        Dim b As New Browser()
+        b.Get("Login.aspx?customAuthTicket=" & ticket)
+        Assert.NotEqual("Login.aspx", b.Page)
+
+        b = New Browser()
+        b.Get("Login.aspx?customAuthTicket=" & Guid.NewGuid().ToString("N"))
+        Assert.Equal("Login.aspx", b.Page)
+        Assert.Contains("Invalid login or password.", b.Text)
     End Sub
 
     <Fact>
