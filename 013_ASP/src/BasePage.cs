@@ -66,7 +66,9 @@ public class BasePage : Page
             SqlDataSource source = child as SqlDataSource;
             if (source != null && _dbNullSources.Add(source))
                 source.Selecting += delegate(object sender, SqlDataSourceSelectingEventArgs e) { sendDbNullParameters(source, e); };
-            hookDataSources(child);
+            // the children of data-bound and composite controls would be made (and bound) by asking for them
+            if (!(child is BaseDataBoundControl) && !(child is CompositeControl))
+                hookDataSources(child);
         }
     }
 

@@ -32,9 +32,12 @@ namespace Microsoft.Reporting.WebForms
 
         protected override void RenderContents(HtmlTextWriter writer)
         {
-            string title = ReportTitle(LocalReport.Definition);
+            string title = TextboxValue(LocalReport.Definition, "reportTitle");
             if (!string.IsNullOrEmpty(title))
                 writer.Write("<h2 class=\"ReportTitle\">{0}</h2>", HttpUtility.HtmlEncode(title));
+            string filter = TextboxValue(LocalReport.Definition, "txtFilter");
+            if (!string.IsNullOrEmpty(filter))
+                writer.Write("<p class=\"ReportFilter\">{0}</p>", HttpUtility.HtmlEncode(filter));
 
             if (LocalReport.Parameters.Count > 0)
             {
@@ -56,11 +59,13 @@ namespace Microsoft.Reporting.WebForms
                     RenderDataSource(writer, new ReportDataSource(name, ds.Value));
         }
 
-        private static string ReportTitle(XDocument definition)
+        /// <summary>The value of the first text box whose name starts with the given one (any case).</summary>
+        private static string TextboxValue(XDocument definition, string name)
         {
             if (definition == null || definition.Root == null)
                 return null;
-            XElement textbox = definition.Descendants().FirstOrDefault(e => e.Name.LocalName == "Textbox" && (string)e.Attribute("Name") == "ReportTitle");
+            XElement textbox = definition.Descendants().FirstOrDefault(e => e.Name.LocalName == "Textbox"
+                && ((string)e.Attribute("Name") ?? "").StartsWith(name, System.StringComparison.OrdinalIgnoreCase));
             if (textbox == null)
                 return null;
             XElement value = textbox.Descendants().FirstOrDefault(e => e.Name.LocalName == "Value");
