@@ -59,7 +59,12 @@ Public Class createrequest_aspx
         parser.AddParsedSubObject(title)
         Dim link As HtmlLink = BuildIconLink()
         parser.AddParsedSubObject(link)
-        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf))
+        parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <script type=""text/javascript"" src=""GlobalScripts.js""></script>" & vbCrLf &
+            "    <script type=""text/javascript"">" & vbCrLf &
+            "        // the send button (disabled by the page) is enabled while the request box holds text" & vbCrLf &
+            "        function requestTextChanged() { document.getElementById('SendButton').disabled = !/\S/.test(document.getElementById('RequestTextBox').value); }" & vbCrLf &
+            "        window.onload = function () { pageLoaded(); var box = document.getElementById('RequestTextBox'); box.onkeyup = box.oninput = box.onchange = requestTextChanged; requestTextChanged(); };" & vbCrLf &
+            "    </script>" & vbCrLf))
         Return head
     End Function
 
