@@ -96,9 +96,9 @@ Public Class ScanningTests
     Public Sub RuleCheckWithoutCurrentTaskReportsFailure(ByVal action As String)
         Dim b = Station.OpenProject("Default")
         Dim form = ServerAction(b, action, "1")
-        Assert.Contains("RequestId=""0""", form)
-        Assert.Contains("RequestStatus=""3""", form)                  ' CheckRulesRequestStatus.Failed
-        Assert.DoesNotContain("RequestId", ServerAction(b, If(action = "CheckRulesForDocument", "FinishRuleCheck", "FinishBatchErrorCheck"), "0 0"))
+        Assert.Contains("requestId=""0""", form)
+        Assert.Contains("requestStatus=""3""", form)                  ' CheckRulesRequestStatus.Failed
+        Assert.DoesNotContain("requestId", ServerAction(b, If(action = "CheckRulesForDocument", "FinishRuleCheck", "FinishBatchErrorCheck"), "0 0"))
     End Sub
 
     Private Shared Function ServerAction(ByVal b As Browser, ByVal action As String, ByVal argument As String) As String
