@@ -78,7 +78,7 @@ public partial class FilterSettingsPage : BasePage, IFilterSettingsPage
 				Utility.Assert(currFilteredPage != null, "MSG_ERR_INVALID_PREVIOUS_PAGE_FOR_FILTER_SETTINGS");
 				currentFilterType = currFilteredPage.FilterType;
 				FilterId = currFilteredPage.EditingFilterId;
-				filteredPageUrl = Page.PreviousPage.Request.Url.ToString();
+				filteredPageUrl = Page.PreviousPage.Request.RawUrl;
 			}
 			initControls();
 		}
