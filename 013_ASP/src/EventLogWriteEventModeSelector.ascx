@@ -1,11 +1,3 @@
-<%@ Assembly Name="System.Core, Version=3.5.0.0, Culture=neutral, PublicKeyToken=B77A5C561934E089"%>
-<%@ Assembly Name="Microsoft.ReportViewer.WebForms, Version=9.0.0.0, Culture=neutral, PublicKeyToken=B03F5F7F11D50A3A"%>
-<%@ Assembly Name="System.DirectoryServices, Version=2.0.0.0, Culture=neutral, PublicKeyToken=B03F5F7F11D50A3A"%>
-<%@ Assembly Name="System.Web, Version=2.0.0.0, Culture=neutral, PublicKeyToken=B03F5F7F11D50A3A"%>
-<%@ Assembly Name="System.Xml, Version=2.0.0.0, Culture=neutral, PublicKeyToken=B03F5F7F11D50A3A"%>
-<%@ Assembly Name="System.Data.OracleClient, Version=2.0.0.0, Culture=neutral, PublicKeyToken=B03F5F7F11D50A3A"%>
-<%@ Assembly name="System.Data.DataSetExtensions, Version=3.5.0.0, Culture=neutral, PublicKeyToken=B77A5C561934E089"%>
-<%@ Assembly Name="Domain_Administration" %>
 
 <%@ Control Language="C#" AutoEventWireup="false" CodeBehind="EventLogWriteEventModeSelector.ascx.cs" Inherits="ASP.eventlogwriteeventmodeselector_ascx" ClassName="eventlogwriteeventmodeselector_ascx_view" %>
 

@@ -8,8 +8,8 @@ using System.Web.UI.WebControls;
 
 namespace AjaxControlToolkit
 {
-    [ParseChildren(true)]
-    [PersistChildren(false)]
+    [ParseChildren(typeof(TabPanel))]
+    [PersistChildren(true)]
     public class TabContainer : WebControl
     {
         public TabContainer() : base(HtmlTextWriterTag.Div)

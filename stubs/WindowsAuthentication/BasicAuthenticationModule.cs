@@ -43,7 +43,8 @@ namespace WindowsAuthenticationStandIn
                 app.CompleteRequest();
                 return;
             }
-            app.Context.User = new GenericPrincipal(new GenericIdentity(user, "Basic"), new string[0]);
+            // a Windows identity, as IIS Windows authentication gives (the console's DB-connection page asks for one)
+            app.Context.User = new GenericPrincipal(new BasicWindowsIdentity(user), new string[0]);
         }
 
         private static void onEndRequest(object sender, EventArgs e)
@@ -118,6 +119,27 @@ namespace WindowsAuthenticationStandIn
             catch (WebException)
             {
                 return false;
+            }
+        }
+
+        /// <summary>The Windows identity of a Basic-authenticated user: the user's name over the process's account.</summary>
+        private sealed class BasicWindowsIdentity : WindowsIdentity
+        {
+            private readonly string _name;
+
+            public BasicWindowsIdentity(string name) : base(WindowsIdentity.GetCurrent().Token)
+            {
+                _name = name;
+            }
+
+            public override string Name
+            {
+                get { return _name; }
+            }
+
+            public override bool IsAuthenticated
+            {
+                get { return true; }
             }
         }
 
