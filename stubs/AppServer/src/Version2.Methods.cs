@@ -107,7 +107,7 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public string GetSettingValue(int userId, int projectId, int batchTypeId, string settingName)
         {
-            return Store.Scalar<string>("SELECT Value FROM Settings WHERE UserId=@p0 AND ProjectId=@p1 AND BatchTypeId=@p2 AND Name=@p3", userId, projectId, batchTypeId, settingName);
+            return Store.Scalar<string>("SELECT Value FROM Settings WHERE UserId=@p0 AND ProjectId=@p1 AND BatchTypeId=@p2 AND Name=@p3", userId, projectId, batchTypeId, settingName) ?? "";
         }
 
         [WebMethod]
