@@ -116,7 +116,7 @@ namespace Torlatix.WelleLia.WebStations.Verification.DbCache {
 
     [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
     public class SimpleSelectResponseBody {
-        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        [System.Runtime.Serialization.DataMemberAttribute(Name="return", Order=0)]
         public return1 return1;
 
         public SimpleSelectResponseBody() {
