@@ -6179,7 +6179,7 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         public User user {
             get {
                 base.RaiseExceptionIfNecessary();
-                return ((User)(this.results[1]));
+                return ((User)(this.results[0]));
             }
         }
     }
