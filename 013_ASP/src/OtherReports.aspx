@@ -16,7 +16,7 @@
             <asp:Repeater ID="reportsList" runat="server">
                 <HeaderTemplate><br /></HeaderTemplate>
                 <ItemTemplate>
-                    <a href='<%# Eval("NavigateUrl") %>'><%#: Eval("Text") %></a>
+                    <a href='<%# Eval("NavigateUrl") %>'><%# HttpUtility.HtmlEncode(Eval("Text")) %></a>
                 </ItemTemplate>
                 <SeparatorTemplate><br /><br /></SeparatorTemplate>
                 <FooterTemplate><br /></FooterTemplate>

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="Monitoring.master" AutoEventWireup="true" CodeBehind="WorkstationsReport.aspx.cs" Inherits="WorkstationsReport" Title="<%$ Resources:Resource, MSG_WORKSTATIONS_REPORT_TITLE %>" Theme="DefaultTheme" ViewStateEncryptionMode="Never"  ScriptTimeOut="30000000" EnableEventValidation="false" MaintainScrollPositionOnPostBack="true"%>
+<%@ Page Language="C#" MasterPageFile="Monitoring.master" AutoEventWireup="true" CodeBehind="WorkstationsReport.aspx.cs" Inherits="WorkstationsReport" Title="<%$ Resources:Resource, MSG_WORKSTATIONS_REPORT_TITLE %>" Theme="DefaultTheme" ViewStateEncryptionMode="Never"  EnableEventValidation="false" MaintainScrollPositionOnPostBack="true"%>
 <%@ Register Src="WorkstationsReportParametersUI.ascx" TagName="WorkstationsReportParametersUI" TagPrefix="uc2" %>
 
 <asp:Content ID="MonitoringContent" ContentPlaceHolderID="MonitoringContent" runat="Server">

@@ -33,6 +33,9 @@ FIT = {'Resource': {
     'MSG_BATCHES_TABLE_HEADER': 'Batches: {0}',
     'MSG_BATCH_DOCUMENTS_HEADER': 'Documents of batch {0}',
     'PERMISSIONSREQUEST_MSG_FORMAT': 'Permission requests: {0}',
+    # the report filter descriptions pass the date
+    'MSG_REPORT_FILTER_START_DATE': 'Start Date {0}',
+    'MSG_REPORT_FILTER_FINISH_DATE': 'Finish Date {0}',
 }}
 HEAD = '''<?xml version="1.0" encoding="utf-8"?>
 <root>

@@ -56,6 +56,13 @@ namespace Microsoft.Reporting.WebForms
             get { return _subreports.Keys; }
         }
 
+        /// <summary>The definition loaded for a subreport name, or null.</summary>
+        public XDocument GetSubreportDefinition(string reportName)
+        {
+            XDocument definition;
+            return reportName != null && _subreports.TryGetValue(reportName, out definition) ? definition : null;
+        }
+
         public void SetParameters(ReportParameter parameter)
         {
             SetParameters(new[] { parameter });

@@ -616,8 +616,12 @@ SELECT w.TaskId AS "TaskId:int", w.UserId AS "UserId:int", u.Name AS UserName, b
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = w.BatchId) AS "PageCount:int",
   0 AS "UncertainSymbolCount:int", w.Seconds AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
-  ft2date(w.Time) AS "Date:datetime"
+  ft2date(w.Time) AS "Date:datetime", s.Name AS StageName, COALESCE(s.Type, 0) AS "StageType:int",
+  0 AS "RuleErrorDocCount:int", 0 AS "RuleWarningDocCount:int", 0 AS "AssemblingErrorDocCount:int"
 FROM Work w JOIN Users u ON u.Id = w.UserId LEFT JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
+  LEFT JOIN Tasks t ON t.Id = w.TaskId
+  LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = t.StageExternalId
+                                AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
 ORDER BY u.Name, w.Time;
 
 -- per user
@@ -628,9 +632,11 @@ WITH Work AS (
   FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int",
+  (SELECT COUNT(*) FROM Documents d WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "DocumentCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId
      WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "PageCount:int",
-  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar"
+  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
+  0 AS "RuleErrorDocCount:int", 0 AS "RuleWarningDocCount:int", 0 AS "AssemblingErrorDocCount:int"
 FROM Work w JOIN Users u ON u.Id = w.UserId
 GROUP BY w.UserId ORDER BY u.Name;
 
