@@ -106,6 +106,17 @@ Public Module Station
             .Credentials = New NetworkCredential(login, login), .PreAuthenticate = True}
     End Function
 
+    ''' <summary>A batch of one one-page document, created by the scanning operator and sent to processing: it waits in data verification.</summary>
+    Public Sub NewBatch()
+        Dim scanner = Server("scanner")
+        Dim sessionId = scanner.OpenSessionEx(1, 11)
+        Dim batchId = scanner.AddNewBatchExt(sessionId, 1, New Batch() With {.Name = "DV test", .BatchTypeId = 1, .Description = "test"}, 0)
+        scanner.AddNewDocumentEx(sessionId, batchId, New DocumentEx(), New File() With {.Name = "page.png",
+            .Bytes = Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAAAAAA6fptVAAAACklEQVR4nGNgAAAAAgABSK+kcQAAAABJRU5ErkJggg==")}, False)
+        scanner.ProcessBatch(sessionId, batchId)
+        scanner.CloseSession(sessionId)
+    End Sub
+
     ''' <summary>Opens the station and logs on through the log-on page.</summary>
     Public Function LogOn(Optional ByVal login As String = Verifier, Optional ByVal password As String = Nothing) As Browser
         Dim b As New Browser()
