@@ -53,7 +53,7 @@
 			<asp:Button ID="getTaskButton" runat="server" CssClass="task_ButtonClass" OnCommand="getTaskButton_Command" />
 		</div>
 		<div id="footerDiv" runat="server" class="task_LinkDivClass">
-			<asp:HyperLink runat="server" NavigateUrl="StatisticsPage.aspx" Text="<%$ Resources:StatisticsLinkKey.Text %>" />
+			<asp:HyperLink runat="server" Target="_blank" NavigateUrl="<%$ Resources:HelpLinkKey.NavigateUrl %>" Text="<%$ Resources:HelpLinkKey.Text %>" />
 		</div>
 	</div>
 </form>
