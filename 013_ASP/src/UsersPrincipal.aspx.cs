@@ -131,7 +131,8 @@ public partial class UsersPrincipal : BasePage, System.Web.SessionState.IRequire
             {
                 // The current user's own row gets no visible delete checkbox, so an administrator
                 // cannot select their own account for deletion.
-                int userId = SqlDBManager.ColumnToInt(usersView.DataKeys[e.Row.RowIndex].Values["Id"]);
+                // While binding, Mono's GridView adds the row's data key only after RowCreated: the data item has the id.
+                int userId = SqlDBManager.ColumnToInt(e.Row.DataItem != null ? DataBinder.Eval(e.Row.DataItem, "Id") : usersView.DataKeys[e.Row.RowIndex].Values["Id"]);
                 if (Configuration.CurrentUserId != userId)
                 {
                     // The client script receives the delete button's ClientID, which is only known

@@ -24,7 +24,16 @@ def english(v):
 
 # texts of a few keys whose words alone read badly
 TEXTS = {'MSG_USER_DOESNT_HAVE_ADMIN_PERMISSION.Text': 'You have no permission to use this page. Ask an administrator for access.',
-         'SELECT_PROJECT_ITEM.Text': '<Select a project>'}
+         'SELECT_PROJECT_ITEM.Text': '<Select a project>',
+         # read by code only (Notifications, UsersPrincipal)
+         'UNSUBSCRIBE_CONFIRM_MSG': 'Switch this notification off and remove its recipients?',
+         'PAGE_LIM_NOTIF_SUBJ_TEMPLATE': 'Licence pages are running low',
+         'PAGE_LIM_NOTIF_BODY_TEMPLATE': 'The pages left under the licence have fallen below the set share of its page limit.',
+         'DAY_LIM_NOTIF_SUBJ_TEMPLATE': 'The licence expires soon',
+         'DAY_LIM_NOTIF_BODY_TEMPLATE': 'The licence expires within the set number of days.',
+         'NEW_PERM_REQUEST_NOTIF_SUBJ_TEMPLATE': 'New permission request',
+         'NEW_PERM_REQUEST_NOTIF_BODY_TEMPLATE': 'A user has asked for permissions in the monitoring console.',
+         'MSG_NO_USERS_FOUND': 'No users found.'}
 res = {}   # file name -> {key: value}
 def put(fname, key, value):
     d = res.setdefault(fname, {})
@@ -77,7 +86,8 @@ texts = {}
 for f in cs_files:
     s = open(f, encoding='utf-8-sig').read()
     for m in re.finditer(r'class (\w+)\s*:\s*(?:global::)?([\w\.]+)', s):
-        vp = re.search(r'AppRelativeVirtualPath = "~/([^"]+)"', s[m.end():m.end() + 3000])
+        nxt = re.search(r'\bclass \w+', s[m.end():])
+        vp = re.search(r'AppRelativeVirtualPath = "~/([^"]+)"', s[m.end():m.end() + (nxt.start() if nxt else len(s))])
         if vp and m.group(1).endswith(('_aspx', '_ascx', '_master')):
             class_files.setdefault('ASP.' + m.group(1), set()).add(os.path.basename(vp.group(1)))
             class_files.setdefault(m.group(2), set()).add(os.path.basename(vp.group(1)))

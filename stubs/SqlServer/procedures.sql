@@ -200,8 +200,9 @@ SELECT Type AS Id, Name, Type, NULL AS "ProjectId:int" FROM RoleTypes ORDER BY T
 WITH RECURSIVE G(Id) AS (
   SELECT @principalId
   UNION SELECT gm.GroupId FROM GroupMembers gm JOIN G ON gm.PrincipalId = G.Id)
-SELECT DISTINCT rt.Type AS Id, rt.Name, rt.Type, p.ProjectId AS "ProjectId:int", pr.Name AS ProjectName,
-  CASE WHEN p.PrincipalId = @principalId THEN 0 ELSE 1 END AS "IsFromGroup:bit"
+SELECT DISTINCT rt.Type AS Id, rt.Name, rt.Type, rt.Type AS "RoleType:int", p.ProjectId AS "ProjectId:int", pr.Name AS ProjectName,
+  CASE WHEN p.PrincipalId = @principalId THEN 0 ELSE 1 END AS "IsFromGroup:bit",
+  CASE WHEN EXISTS (SELECT 1 FROM Groups WHERE Id = @principalId) THEN 1 ELSE 0 END AS "PrincipalType:int"
 FROM AllPermissions p JOIN RoleTypes rt ON rt.Type = p.RoleType LEFT JOIN Projects pr ON pr.Id = p.ProjectId
 WHERE p.PrincipalId IN (SELECT Id FROM G) AND p.IsAllowed = 1
 ORDER BY rt.Type;
