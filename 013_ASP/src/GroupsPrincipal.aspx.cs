@@ -16,7 +16,7 @@ using System.Data.OracleClient;
 /// Administrator page listing user groups, with name filtering, import, creation and multi-row
 /// delete.
 /// </summary>
-public class GroupsPrincipal : BasePage, IMonitoringPage, System.Web.SessionState.IRequiresSessionState
+public partial class GroupsPrincipal : BasePage, IMonitoringPage, System.Web.SessionState.IRequiresSessionState
 {
     private const string DeleteCheckboxId = "chkDelete";
     private const string SelectAllCheckboxId = "chkSelectAll";

@@ -7,7 +7,7 @@ using System.Web.UI;
 using System.Web.UI.HtmlControls;
 using System.Web.UI.WebControls;
 
-public class OperatorsReport : NewReport , IRequiresSessionState
+public partial class OperatorsReport : NewReport , IRequiresSessionState
 {
     protected System.Web.UI.WebControls.Literal litOperatorsReport;
     protected ASP.opersatorsreportparametersui_ascx OpersatorsReportParametersUI;
