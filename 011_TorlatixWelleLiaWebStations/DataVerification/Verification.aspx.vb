@@ -35,7 +35,7 @@ Public Class Verification
             Return
         End If
         UserProfile.UserToken = Tools.GenerateUniqueUserToken()
-        If UserProfile.ProjectProperties.IsEmpty OrElse Not WebServiceWrapper.IsTaskAvailable(UserProfile.TaskId) Then
+        If UserProfile.ProjectProperties.IsEmpty OrElse UserProfile.UserRole Is Nothing OrElse Not WebServiceWrapper.IsTaskAvailable(UserProfile.TaskId) Then
             Response.Redirect(Tools.AddTokenToUrl(Resources.NonLocalizedResources.GetTaskPath))
             Return
         End If
