@@ -41,6 +41,7 @@ public class BasePage : Page
     }
 
     private readonly HashSet<SqlDataSource> _dbNullSources = new HashSet<SqlDataSource>();
+    private readonly HashSet<GridView> _grids = new HashSet<GridView>();
 
     /// <summary>
     /// A select parameter that a page sets to TypeCode.DBNull (ReportBasePage.UpdateSelectParameter,
@@ -66,6 +67,9 @@ public class BasePage : Page
             SqlDataSource source = child as SqlDataSource;
             if (source != null && _dbNullSources.Add(source))
                 source.Selecting += delegate(object sender, SqlDataSourceSelectingEventArgs e) { sendDbNullParameters(source, e); };
+            GridView grid = child as GridView;
+            if (grid != null && _grids.Add(grid))
+                grid.DataBinding += delegate(object sender, EventArgs e) { forgetBoundProperties(grid); };
             // the children of data-bound and composite controls would be made (and bound) by asking for them
             if (!(child is BaseDataBoundControl) && !(child is CompositeControl))
                 hookDataSources(child);
@@ -81,6 +85,23 @@ public class BasePage : Page
             foreach (DbParameter commandParameter in e.Command.Parameters)
                 if (commandParameter.Value == null && commandParameter.ParameterName.TrimStart('@', ':').Equals(parameter.Name, StringComparison.OrdinalIgnoreCase))
                     commandParameter.Value = DBNull.Value;
+        }
+    }
+
+    /// <summary>
+    /// A grid bound twice in one request (the CSV export binds it again to all rows) gets a new
+    /// table; Mono's ButtonField keeps the property of the first table's column and fails on the
+    /// second, so the kept property is dropped before each binding.
+    /// </summary>
+    private static void forgetBoundProperties(GridView grid)
+    {
+        foreach (DataControlField field in grid.Columns)
+        {
+            if (!(field is ButtonField))
+                continue;
+            foreach (System.Reflection.FieldInfo info in typeof(ButtonField).GetFields(System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic))
+                if (typeof(System.ComponentModel.PropertyDescriptor).IsAssignableFrom(info.FieldType))
+                    info.SetValue(field, null);
         }
     }
 
