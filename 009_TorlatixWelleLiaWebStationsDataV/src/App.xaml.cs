@@ -476,15 +476,15 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
             // The root grid handlers are registered with handledEventsToo set to true, so keys and
             // clicks already handled by child controls still count as activity and still reach the
             // log shortcut.
-            _rootGrid.AddHandler(KeyDownEvent, new KeyEventHandler(rootKeyPressed), true);
+            _rootGrid.AddHandler(UIElement.KeyDownEvent, new KeyEventHandler(rootKeyPressed), true);
             _rootGrid.GotFocus += new RoutedEventHandler(rootGridGotFocus);
             _rootGrid.MouseEnter += new MouseEventHandler(rootGridMouseEnter);
 
             this.RootVisual = _rootGrid;
 
             // Set event handlers.
-            this.RootVisual.AddHandler(MouseLeftButtonDownEvent, new MouseButtonEventHandler(this.mouseClicked), true);
-            this.RootVisual.AddHandler(KeyDownEvent, new KeyEventHandler(this.keyPressed), true);
+            this.RootVisual.AddHandler(UIElement.MouseLeftButtonDownEvent, new MouseButtonEventHandler(this.mouseClicked), true);
+            this.RootVisual.AddHandler(UIElement.KeyDownEvent, new KeyEventHandler(this.keyPressed), true);
 
             // Register JavaScript-scriptable object.
             HtmlPage.RegisterScriptableObject("activity", this);

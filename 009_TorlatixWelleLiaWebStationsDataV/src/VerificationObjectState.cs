@@ -9,6 +9,10 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 		Confirmed,
 		Postponed,
 		Corrected,
-		Deleted
+		Deleted,
+		Rejected,
+		// Not verified yet: the state of an object as the task XML first gives it.
+		None = Initial,
+		NotVerified = Initial
 	}
 }

@@ -1,0 +1,4323 @@
+// Extracted from 008's application-server proxy (Verification/ApplicationServerApi): only the operations
+// 009 calls and the types they and 009's own AppSvrApi files need, in 009's namespace.
+namespace Torlatix.WelleLia.WebStations.DataVerification.AppSvrApi {
+
+
+    public partial class OpenSessionExCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public OpenSessionExCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="ProcessingStageExt", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class ProcessingStageExt : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int ExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int ExternalId {
+            get {
+                return this.ExternalIdField;
+            }
+            set {
+                if ((this.ExternalIdField.Equals(value) != true)) {
+                    this.ExternalIdField = value;
+                    this.RaisePropertyChanged("ExternalId");
+                }
+            }
+        }
+
+        private int ProjectIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int ProjectId {
+            get {
+                return this.ProjectIdField;
+            }
+            set {
+                if ((this.ProjectIdField.Equals(value) != true)) {
+                    this.ProjectIdField = value;
+                    this.RaisePropertyChanged("ProjectId");
+                }
+            }
+        }
+
+        private int BatchTypeIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int BatchTypeId {
+            get {
+                return this.BatchTypeIdField;
+            }
+            set {
+                if ((this.BatchTypeIdField.Equals(value) != true)) {
+                    this.BatchTypeIdField = value;
+                    this.RaisePropertyChanged("BatchTypeId");
+                }
+            }
+        }
+
+        private int TypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int Type {
+            get {
+                return this.TypeField;
+            }
+            set {
+                if ((this.TypeField.Equals(value) != true)) {
+                    this.TypeField = value;
+                    this.RaisePropertyChanged("Type");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetProcessingStagesExtRequest {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetProcessingStagesExt", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetProcessingStagesExtRequestBody Body;
+
+        public GetProcessingStagesExtRequest() {
+        }
+
+        public GetProcessingStagesExtRequest(GetProcessingStagesExtRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetProcessingStagesExtRequestBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int projectId;
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int batchTypeId;
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int stageType;
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public string stageName;
+
+        public GetProcessingStagesExtRequestBody() {
+        }
+
+        public GetProcessingStagesExtRequestBody(int projectId, int batchTypeId, int stageType, string stageName) {
+            this.projectId = projectId;
+            this.batchTypeId = batchTypeId;
+            this.stageType = stageType;
+            this.stageName = stageName;
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetProcessingStagesExtResponse {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetProcessingStagesExtResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetProcessingStagesExtResponseBody Body;
+
+        public GetProcessingStagesExtResponse() {
+        }
+
+        public GetProcessingStagesExtResponse(GetProcessingStagesExtResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetProcessingStagesExtResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public stagesExt stagesExt;
+
+        public GetProcessingStagesExtResponseBody() {
+        }
+    }
+
+    public partial class GetProcessingStagesExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetProcessingStagesExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public stagesExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((stagesExt)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Template", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Template : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private int VersionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int Version {
+            get {
+                return this.VersionField;
+            }
+            set {
+                if ((this.VersionField.Equals(value) != true)) {
+                    this.VersionField = value;
+                    this.RaisePropertyChanged("Version");
+                }
+            }
+        }
+
+        private bool IsDisabledField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public bool IsDisabled {
+            get {
+                return this.IsDisabledField;
+            }
+            set {
+                if ((this.IsDisabledField.Equals(value) != true)) {
+                    this.IsDisabledField = value;
+                    this.RaisePropertyChanged("IsDisabled");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class GetTemplatesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTemplatesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public templates Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((templates)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetBatchTypeTemplatesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchTypeTemplatesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public templateIds Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((templateIds)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="RegistrationPropertyDef", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class RegistrationPropertyDef : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private bool IsRequiredField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public bool IsRequired {
+            get {
+                return this.IsRequiredField;
+            }
+            set {
+                if ((this.IsRequiredField.Equals(value) != true)) {
+                    this.IsRequiredField = value;
+                    this.RaisePropertyChanged("IsRequired");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="BatchType", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class BatchType : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private string DescriptionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public string Description {
+            get {
+                return this.DescriptionField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.DescriptionField, value) != true)) {
+                    this.DescriptionField = value;
+                    this.RaisePropertyChanged("Description");
+                }
+            }
+        }
+
+        private PropertyDefsType PropertyDefsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public PropertyDefsType PropertyDefs {
+            get {
+                return this.PropertyDefsField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PropertyDefsField, value) != true)) {
+                    this.PropertyDefsField = value;
+                    this.RaisePropertyChanged("PropertyDefs");
+                }
+            }
+        }
+
+        private int PropertyDefsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int PropertyDefsCount {
+            get {
+                return this.PropertyDefsCountField;
+            }
+            set {
+                if ((this.PropertyDefsCountField.Equals(value) != true)) {
+                    this.PropertyDefsCountField = value;
+                    this.RaisePropertyChanged("PropertyDefsCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="BatchType.PropertyDefsType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="RegistrationPropertyDef")]
+        public class PropertyDefsType : System.Collections.ObjectModel.ObservableCollection<RegistrationPropertyDef> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class GetBatchTypesCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchTypesCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public batchTypes Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((batchTypes)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="RegistrationProperty", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class RegistrationProperty : object, System.ComponentModel.INotifyPropertyChanged {
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private string ValueField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Value {
+            get {
+                return this.ValueField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ValueField, value) != true)) {
+                    this.ValueField = value;
+                    this.RaisePropertyChanged("Value");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Batch", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Batch : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private int BatchTypeIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int BatchTypeId {
+            get {
+                return this.BatchTypeIdField;
+            }
+            set {
+                if ((this.BatchTypeIdField.Equals(value) != true)) {
+                    this.BatchTypeIdField = value;
+                    this.RaisePropertyChanged("BatchTypeId");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private string DescriptionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public string Description {
+            get {
+                return this.DescriptionField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.DescriptionField, value) != true)) {
+                    this.DescriptionField = value;
+                    this.RaisePropertyChanged("Description");
+                }
+            }
+        }
+
+        private PropertiesType PropertiesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public PropertiesType Properties {
+            get {
+                return this.PropertiesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PropertiesField, value) != true)) {
+                    this.PropertiesField = value;
+                    this.RaisePropertyChanged("Properties");
+                }
+            }
+        }
+
+        private int PropertiesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public int PropertiesCount {
+            get {
+                return this.PropertiesCountField;
+            }
+            set {
+                if ((this.PropertiesCountField.Equals(value) != true)) {
+                    this.PropertiesCountField = value;
+                    this.RaisePropertyChanged("PropertiesCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="Batch.PropertiesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="RegistrationProperty")]
+        public class PropertiesType : System.Collections.ObjectModel.ObservableCollection<RegistrationProperty> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class DeleteBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public DeleteBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="File", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class File : object, System.ComponentModel.INotifyPropertyChanged {
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private byte[] BytesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public byte[] Bytes {
+            get {
+                return this.BytesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.BytesField, value) != true)) {
+                    this.BytesField = value;
+                    this.RaisePropertyChanged("Bytes");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Page", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Page : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string SourceFileNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string SourceFileName {
+            get {
+                return this.SourceFileNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SourceFileNameField, value) != true)) {
+                    this.SourceFileNameField = value;
+                    this.RaisePropertyChanged("SourceFileName");
+                }
+            }
+        }
+
+        private int SourcePageNumberField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int SourcePageNumber {
+            get {
+                return this.SourcePageNumberField;
+            }
+            set {
+                if ((this.SourcePageNumberField.Equals(value) != true)) {
+                    this.SourcePageNumberField = value;
+                    this.RaisePropertyChanged("SourcePageNumber");
+                }
+            }
+        }
+
+        private string ErrorTextField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public string ErrorText {
+            get {
+                return this.ErrorTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ErrorTextField, value) != true)) {
+                    this.ErrorTextField = value;
+                    this.RaisePropertyChanged("ErrorText");
+                }
+            }
+        }
+
+        private int FileVersionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int FileVersion {
+            get {
+                return this.FileVersionField;
+            }
+            set {
+                if ((this.FileVersionField.Equals(value) != true)) {
+                    this.FileVersionField = value;
+                    this.RaisePropertyChanged("FileVersion");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Page2", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Page2 : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int PageIndexField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int PageIndex {
+            get {
+                return this.PageIndexField;
+            }
+            set {
+                if ((this.PageIndexField.Equals(value) != true)) {
+                    this.PageIndexField = value;
+                    this.RaisePropertyChanged("PageIndex");
+                }
+            }
+        }
+
+        private string SourceFileNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public string SourceFileName {
+            get {
+                return this.SourceFileNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SourceFileNameField, value) != true)) {
+                    this.SourceFileNameField = value;
+                    this.RaisePropertyChanged("SourceFileName");
+                }
+            }
+        }
+
+        private int SourcePageNumberField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int SourcePageNumber {
+            get {
+                return this.SourcePageNumberField;
+            }
+            set {
+                if ((this.SourcePageNumberField.Equals(value) != true)) {
+                    this.SourcePageNumberField = value;
+                    this.RaisePropertyChanged("SourcePageNumber");
+                }
+            }
+        }
+
+        private int SourceTypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int SourceType {
+            get {
+                return this.SourceTypeField;
+            }
+            set {
+                if ((this.SourceTypeField.Equals(value) != true)) {
+                    this.SourceTypeField = value;
+                    this.RaisePropertyChanged("SourceType");
+                }
+            }
+        }
+
+        private string SourceDetailsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public string SourceDetails {
+            get {
+                return this.SourceDetailsField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SourceDetailsField, value) != true)) {
+                    this.SourceDetailsField = value;
+                    this.RaisePropertyChanged("SourceDetails");
+                }
+            }
+        }
+
+        private string CommentField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public string Comment {
+            get {
+                return this.CommentField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.CommentField, value) != true)) {
+                    this.CommentField = value;
+                    this.RaisePropertyChanged("Comment");
+                }
+            }
+        }
+
+        private string ErrorTextField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public string ErrorText {
+            get {
+                return this.ErrorTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ErrorTextField, value) != true)) {
+                    this.ErrorTextField = value;
+                    this.RaisePropertyChanged("ErrorText");
+                }
+            }
+        }
+
+        private string ExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public string ExternalId {
+            get {
+                return this.ExternalIdField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ExternalIdField, value) != true)) {
+                    this.ExternalIdField = value;
+                    this.RaisePropertyChanged("ExternalId");
+                }
+            }
+        }
+
+        private bool HasAttachmentsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public bool HasAttachments {
+            get {
+                return this.HasAttachmentsField;
+            }
+            set {
+                if ((this.HasAttachmentsField.Equals(value) != true)) {
+                    this.HasAttachmentsField = value;
+                    this.RaisePropertyChanged("HasAttachments");
+                }
+            }
+        }
+
+        private int UncertainSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int UncertainSymbols {
+            get {
+                return this.UncertainSymbolsField;
+            }
+            set {
+                if ((this.UncertainSymbolsField.Equals(value) != true)) {
+                    this.UncertainSymbolsField = value;
+                    this.RaisePropertyChanged("UncertainSymbols");
+                }
+            }
+        }
+
+        private int VerificationSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int VerificationSymbols {
+            get {
+                return this.VerificationSymbolsField;
+            }
+            set {
+                if ((this.VerificationSymbolsField.Equals(value) != true)) {
+                    this.VerificationSymbolsField = value;
+                    this.RaisePropertyChanged("VerificationSymbols");
+                }
+            }
+        }
+
+        private int TotalSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public int TotalSymbols {
+            get {
+                return this.TotalSymbolsField;
+            }
+            set {
+                if ((this.TotalSymbolsField.Equals(value) != true)) {
+                    this.TotalSymbolsField = value;
+                    this.RaisePropertyChanged("TotalSymbols");
+                }
+            }
+        }
+
+        private int FileVersionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=13)]
+        public int FileVersion {
+            get {
+                return this.FileVersionField;
+            }
+            set {
+                if ((this.FileVersionField.Equals(value) != true)) {
+                    this.FileVersionField = value;
+                    this.RaisePropertyChanged("FileVersion");
+                }
+            }
+        }
+
+        private int FlagsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=14)]
+        public int Flags {
+            get {
+                return this.FlagsField;
+            }
+            set {
+                if ((this.FlagsField.Equals(value) != true)) {
+                    this.FlagsField = value;
+                    this.RaisePropertyChanged("Flags");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Document2", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Document2 : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int BatchIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int BatchId {
+            get {
+                return this.BatchIdField;
+            }
+            set {
+                if ((this.BatchIdField.Equals(value) != true)) {
+                    this.BatchIdField = value;
+                    this.RaisePropertyChanged("BatchId");
+                }
+            }
+        }
+
+        private int DocIndexField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int DocIndex {
+            get {
+                return this.DocIndexField;
+            }
+            set {
+                if ((this.DocIndexField.Equals(value) != true)) {
+                    this.DocIndexField = value;
+                    this.RaisePropertyChanged("DocIndex");
+                }
+            }
+        }
+
+        private PagesType PagesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public PagesType Pages {
+            get {
+                return this.PagesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PagesField, value) != true)) {
+                    this.PagesField = value;
+                    this.RaisePropertyChanged("Pages");
+                }
+            }
+        }
+
+        private int PageCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int PageCount {
+            get {
+                return this.PageCountField;
+            }
+            set {
+                if ((this.PageCountField.Equals(value) != true)) {
+                    this.PageCountField = value;
+                    this.RaisePropertyChanged("PageCount");
+                }
+            }
+        }
+
+        private bool IsProcessedField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public bool IsProcessed {
+            get {
+                return this.IsProcessedField;
+            }
+            set {
+                if ((this.IsProcessedField.Equals(value) != true)) {
+                    this.IsProcessedField = value;
+                    this.RaisePropertyChanged("IsProcessed");
+                }
+            }
+        }
+
+        private bool HasProcessingErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public bool HasProcessingErrors {
+            get {
+                return this.HasProcessingErrorsField;
+            }
+            set {
+                if ((this.HasProcessingErrorsField.Equals(value) != true)) {
+                    this.HasProcessingErrorsField = value;
+                    this.RaisePropertyChanged("HasProcessingErrors");
+                }
+            }
+        }
+
+        private bool HasDocumentErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public bool HasDocumentErrors {
+            get {
+                return this.HasDocumentErrorsField;
+            }
+            set {
+                if ((this.HasDocumentErrorsField.Equals(value) != true)) {
+                    this.HasDocumentErrorsField = value;
+                    this.RaisePropertyChanged("HasDocumentErrors");
+                }
+            }
+        }
+
+        private string ErrorTextField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public string ErrorText {
+            get {
+                return this.ErrorTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ErrorTextField, value) != true)) {
+                    this.ErrorTextField = value;
+                    this.RaisePropertyChanged("ErrorText");
+                }
+            }
+        }
+
+        private string ExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public string ExternalId {
+            get {
+                return this.ExternalIdField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ExternalIdField, value) != true)) {
+                    this.ExternalIdField = value;
+                    this.RaisePropertyChanged("ExternalId");
+                }
+            }
+        }
+
+        private PropertiesType PropertiesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public PropertiesType Properties {
+            get {
+                return this.PropertiesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PropertiesField, value) != true)) {
+                    this.PropertiesField = value;
+                    this.RaisePropertyChanged("Properties");
+                }
+            }
+        }
+
+        private int PropertiesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int PropertiesCount {
+            get {
+                return this.PropertiesCountField;
+            }
+            set {
+                if ((this.PropertiesCountField.Equals(value) != true)) {
+                    this.PropertiesCountField = value;
+                    this.RaisePropertyChanged("PropertiesCount");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private int FileVersionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=13)]
+        public int FileVersion {
+            get {
+                return this.FileVersionField;
+            }
+            set {
+                if ((this.FileVersionField.Equals(value) != true)) {
+                    this.FileVersionField = value;
+                    this.RaisePropertyChanged("FileVersion");
+                }
+            }
+        }
+
+        private int OwnerIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=14)]
+        public int OwnerId {
+            get {
+                return this.OwnerIdField;
+            }
+            set {
+                if ((this.OwnerIdField.Equals(value) != true)) {
+                    this.OwnerIdField = value;
+                    this.RaisePropertyChanged("OwnerId");
+                }
+            }
+        }
+
+        private int StageExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=15)]
+        public int StageExternalId {
+            get {
+                return this.StageExternalIdField;
+            }
+            set {
+                if ((this.StageExternalIdField.Equals(value) != true)) {
+                    this.StageExternalIdField = value;
+                    this.RaisePropertyChanged("StageExternalId");
+                }
+            }
+        }
+
+        private int TaskIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=16)]
+        public int TaskId {
+            get {
+                return this.TaskIdField;
+            }
+            set {
+                if ((this.TaskIdField.Equals(value) != true)) {
+                    this.TaskIdField = value;
+                    this.RaisePropertyChanged("TaskId");
+                }
+            }
+        }
+
+        private int UncertainSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=17)]
+        public int UncertainSymbols {
+            get {
+                return this.UncertainSymbolsField;
+            }
+            set {
+                if ((this.UncertainSymbolsField.Equals(value) != true)) {
+                    this.UncertainSymbolsField = value;
+                    this.RaisePropertyChanged("UncertainSymbols");
+                }
+            }
+        }
+
+        private int VerificationSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=18)]
+        public int VerificationSymbols {
+            get {
+                return this.VerificationSymbolsField;
+            }
+            set {
+                if ((this.VerificationSymbolsField.Equals(value) != true)) {
+                    this.VerificationSymbolsField = value;
+                    this.RaisePropertyChanged("VerificationSymbols");
+                }
+            }
+        }
+
+        private int TotalSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=19)]
+        public int TotalSymbols {
+            get {
+                return this.TotalSymbolsField;
+            }
+            set {
+                if ((this.TotalSymbolsField.Equals(value) != true)) {
+                    this.TotalSymbolsField = value;
+                    this.RaisePropertyChanged("TotalSymbols");
+                }
+            }
+        }
+
+        private bool HasErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=20)]
+        public bool HasErrors {
+            get {
+                return this.HasErrorsField;
+            }
+            set {
+                if ((this.HasErrorsField.Equals(value) != true)) {
+                    this.HasErrorsField = value;
+                    this.RaisePropertyChanged("HasErrors");
+                }
+            }
+        }
+
+        private bool HasWarningsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=21)]
+        public bool HasWarnings {
+            get {
+                return this.HasWarningsField;
+            }
+            set {
+                if ((this.HasWarningsField.Equals(value) != true)) {
+                    this.HasWarningsField = value;
+                    this.RaisePropertyChanged("HasWarnings");
+                }
+            }
+        }
+
+        private bool HasAssemblingErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=22)]
+        public bool HasAssemblingErrors {
+            get {
+                return this.HasAssemblingErrorsField;
+            }
+            set {
+                if ((this.HasAssemblingErrorsField.Equals(value) != true)) {
+                    this.HasAssemblingErrorsField = value;
+                    this.RaisePropertyChanged("HasAssemblingErrors");
+                }
+            }
+        }
+
+        private bool HasAttachmentsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=23)]
+        public bool HasAttachments {
+            get {
+                return this.HasAttachmentsField;
+            }
+            set {
+                if ((this.HasAttachmentsField.Equals(value) != true)) {
+                    this.HasAttachmentsField = value;
+                    this.RaisePropertyChanged("HasAttachments");
+                }
+            }
+        }
+
+        private int FlagsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=24)]
+        public int Flags {
+            get {
+                return this.FlagsField;
+            }
+            set {
+                if ((this.FlagsField.Equals(value) != true)) {
+                    this.FlagsField = value;
+                    this.RaisePropertyChanged("Flags");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="Document2.PagesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="Page2")]
+        public class PagesType : System.Collections.ObjectModel.ObservableCollection<Page2> {
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="Document2.PropertiesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="RegistrationProperty")]
+        public class PropertiesType : System.Collections.ObjectModel.ObservableCollection<RegistrationProperty> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class IsSessionExistsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public IsSessionExistsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[0]));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetBatchResponse {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetBatchResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetBatchResponseBody Body;
+
+        public GetBatchResponse() {
+        }
+
+        public GetBatchResponse(GetBatchResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    public partial class GetBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public Batch Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((Batch)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="DetailedBatch", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class DetailedBatch : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private int BatchTypeIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int BatchTypeId {
+            get {
+                return this.BatchTypeIdField;
+            }
+            set {
+                if ((this.BatchTypeIdField.Equals(value) != true)) {
+                    this.BatchTypeIdField = value;
+                    this.RaisePropertyChanged("BatchTypeId");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private string DescriptionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public string Description {
+            get {
+                return this.DescriptionField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.DescriptionField, value) != true)) {
+                    this.DescriptionField = value;
+                    this.RaisePropertyChanged("Description");
+                }
+            }
+        }
+
+        private PropertiesType PropertiesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public PropertiesType Properties {
+            get {
+                return this.PropertiesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PropertiesField, value) != true)) {
+                    this.PropertiesField = value;
+                    this.RaisePropertyChanged("Properties");
+                }
+            }
+        }
+
+        private int PropertiesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public int PropertiesCount {
+            get {
+                return this.PropertiesCountField;
+            }
+            set {
+                if ((this.PropertiesCountField.Equals(value) != true)) {
+                    this.PropertiesCountField = value;
+                    this.RaisePropertyChanged("PropertiesCount");
+                }
+            }
+        }
+
+        private long CreationDateField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public long CreationDate {
+            get {
+                return this.CreationDateField;
+            }
+            set {
+                if ((this.CreationDateField.Equals(value) != true)) {
+                    this.CreationDateField = value;
+                    this.RaisePropertyChanged("CreationDate");
+                }
+            }
+        }
+
+        private int DocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public int DocumentsCount {
+            get {
+                return this.DocumentsCountField;
+            }
+            set {
+                if ((this.DocumentsCountField.Equals(value) != true)) {
+                    this.DocumentsCountField = value;
+                    this.RaisePropertyChanged("DocumentsCount");
+                }
+            }
+        }
+
+        private int PagesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int PagesCount {
+            get {
+                return this.PagesCountField;
+            }
+            set {
+                if ((this.PagesCountField.Equals(value) != true)) {
+                    this.PagesCountField = value;
+                    this.RaisePropertyChanged("PagesCount");
+                }
+            }
+        }
+
+        private int RecognizedSymbolsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int RecognizedSymbolsCount {
+            get {
+                return this.RecognizedSymbolsCountField;
+            }
+            set {
+                if ((this.RecognizedSymbolsCountField.Equals(value) != true)) {
+                    this.RecognizedSymbolsCountField = value;
+                    this.RaisePropertyChanged("RecognizedSymbolsCount");
+                }
+            }
+        }
+
+        private int VerificationSymbolsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int VerificationSymbolsCount {
+            get {
+                return this.VerificationSymbolsCountField;
+            }
+            set {
+                if ((this.VerificationSymbolsCountField.Equals(value) != true)) {
+                    this.VerificationSymbolsCountField = value;
+                    this.RaisePropertyChanged("VerificationSymbolsCount");
+                }
+            }
+        }
+
+        private int UncertainSymbolsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public int UncertainSymbolsCount {
+            get {
+                return this.UncertainSymbolsCountField;
+            }
+            set {
+                if ((this.UncertainSymbolsCountField.Equals(value) != true)) {
+                    this.UncertainSymbolsCountField = value;
+                    this.RaisePropertyChanged("UncertainSymbolsCount");
+                }
+            }
+        }
+
+        private int AssembledDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=13)]
+        public int AssembledDocumentsCount {
+            get {
+                return this.AssembledDocumentsCountField;
+            }
+            set {
+                if ((this.AssembledDocumentsCountField.Equals(value) != true)) {
+                    this.AssembledDocumentsCountField = value;
+                    this.RaisePropertyChanged("AssembledDocumentsCount");
+                }
+            }
+        }
+
+        private int RecognizedDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=14)]
+        public int RecognizedDocumentsCount {
+            get {
+                return this.RecognizedDocumentsCountField;
+            }
+            set {
+                if ((this.RecognizedDocumentsCountField.Equals(value) != true)) {
+                    this.RecognizedDocumentsCountField = value;
+                    this.RaisePropertyChanged("RecognizedDocumentsCount");
+                }
+            }
+        }
+
+        private int VerifiedDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=15)]
+        public int VerifiedDocumentsCount {
+            get {
+                return this.VerifiedDocumentsCountField;
+            }
+            set {
+                if ((this.VerifiedDocumentsCountField.Equals(value) != true)) {
+                    this.VerifiedDocumentsCountField = value;
+                    this.RaisePropertyChanged("VerifiedDocumentsCount");
+                }
+            }
+        }
+
+        private int ExportedDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=16)]
+        public int ExportedDocumentsCount {
+            get {
+                return this.ExportedDocumentsCountField;
+            }
+            set {
+                if ((this.ExportedDocumentsCountField.Equals(value) != true)) {
+                    this.ExportedDocumentsCountField = value;
+                    this.RaisePropertyChanged("ExportedDocumentsCount");
+                }
+            }
+        }
+
+        private int StageExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=17)]
+        public int StageExternalId {
+            get {
+                return this.StageExternalIdField;
+            }
+            set {
+                if ((this.StageExternalIdField.Equals(value) != true)) {
+                    this.StageExternalIdField = value;
+                    this.RaisePropertyChanged("StageExternalId");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="DetailedBatch.PropertiesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="RegistrationProperty")]
+        public class PropertiesType : System.Collections.ObjectModel.ObservableCollection<RegistrationProperty> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetDetailedBatchRequest {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetDetailedBatch", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetDetailedBatchRequestBody Body;
+
+        public GetDetailedBatchRequest() {
+        }
+
+        public GetDetailedBatchRequest(GetDetailedBatchRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetDetailedBatchRequestBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int batchId;
+
+        public GetDetailedBatchRequestBody() {
+        }
+
+        public GetDetailedBatchRequestBody(int batchId) {
+            this.batchId = batchId;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetDetailedBatchResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public DetailedBatch @return;
+
+        public GetDetailedBatchResponseBody() {
+        }
+    }
+
+    public partial class GetDetailedBatchCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetDetailedBatchCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public DetailedBatch Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((DetailedBatch)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="DetailedBatch2", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class DetailedBatch2 : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private int BatchTypeIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int BatchTypeId {
+            get {
+                return this.BatchTypeIdField;
+            }
+            set {
+                if ((this.BatchTypeIdField.Equals(value) != true)) {
+                    this.BatchTypeIdField = value;
+                    this.RaisePropertyChanged("BatchTypeId");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private string DescriptionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public string Description {
+            get {
+                return this.DescriptionField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.DescriptionField, value) != true)) {
+                    this.DescriptionField = value;
+                    this.RaisePropertyChanged("Description");
+                }
+            }
+        }
+
+        private bool HasAttachmentsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public bool HasAttachments {
+            get {
+                return this.HasAttachmentsField;
+            }
+            set {
+                if ((this.HasAttachmentsField.Equals(value) != true)) {
+                    this.HasAttachmentsField = value;
+                    this.RaisePropertyChanged("HasAttachments");
+                }
+            }
+        }
+
+        private PropertiesType PropertiesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public PropertiesType Properties {
+            get {
+                return this.PropertiesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PropertiesField, value) != true)) {
+                    this.PropertiesField = value;
+                    this.RaisePropertyChanged("Properties");
+                }
+            }
+        }
+
+        private int PropertiesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public int PropertiesCount {
+            get {
+                return this.PropertiesCountField;
+            }
+            set {
+                if ((this.PropertiesCountField.Equals(value) != true)) {
+                    this.PropertiesCountField = value;
+                    this.RaisePropertyChanged("PropertiesCount");
+                }
+            }
+        }
+
+        private long CreationDateField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public long CreationDate {
+            get {
+                return this.CreationDateField;
+            }
+            set {
+                if ((this.CreationDateField.Equals(value) != true)) {
+                    this.CreationDateField = value;
+                    this.RaisePropertyChanged("CreationDate");
+                }
+            }
+        }
+
+        private int DocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int DocumentsCount {
+            get {
+                return this.DocumentsCountField;
+            }
+            set {
+                if ((this.DocumentsCountField.Equals(value) != true)) {
+                    this.DocumentsCountField = value;
+                    this.RaisePropertyChanged("DocumentsCount");
+                }
+            }
+        }
+
+        private int PagesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int PagesCount {
+            get {
+                return this.PagesCountField;
+            }
+            set {
+                if ((this.PagesCountField.Equals(value) != true)) {
+                    this.PagesCountField = value;
+                    this.RaisePropertyChanged("PagesCount");
+                }
+            }
+        }
+
+        private int RecognizedSymbolsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int RecognizedSymbolsCount {
+            get {
+                return this.RecognizedSymbolsCountField;
+            }
+            set {
+                if ((this.RecognizedSymbolsCountField.Equals(value) != true)) {
+                    this.RecognizedSymbolsCountField = value;
+                    this.RaisePropertyChanged("RecognizedSymbolsCount");
+                }
+            }
+        }
+
+        private int VerificationSymbolsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public int VerificationSymbolsCount {
+            get {
+                return this.VerificationSymbolsCountField;
+            }
+            set {
+                if ((this.VerificationSymbolsCountField.Equals(value) != true)) {
+                    this.VerificationSymbolsCountField = value;
+                    this.RaisePropertyChanged("VerificationSymbolsCount");
+                }
+            }
+        }
+
+        private int UncertainSymbolsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=13)]
+        public int UncertainSymbolsCount {
+            get {
+                return this.UncertainSymbolsCountField;
+            }
+            set {
+                if ((this.UncertainSymbolsCountField.Equals(value) != true)) {
+                    this.UncertainSymbolsCountField = value;
+                    this.RaisePropertyChanged("UncertainSymbolsCount");
+                }
+            }
+        }
+
+        private int AssembledDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=14)]
+        public int AssembledDocumentsCount {
+            get {
+                return this.AssembledDocumentsCountField;
+            }
+            set {
+                if ((this.AssembledDocumentsCountField.Equals(value) != true)) {
+                    this.AssembledDocumentsCountField = value;
+                    this.RaisePropertyChanged("AssembledDocumentsCount");
+                }
+            }
+        }
+
+        private int RecognizedDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=15)]
+        public int RecognizedDocumentsCount {
+            get {
+                return this.RecognizedDocumentsCountField;
+            }
+            set {
+                if ((this.RecognizedDocumentsCountField.Equals(value) != true)) {
+                    this.RecognizedDocumentsCountField = value;
+                    this.RaisePropertyChanged("RecognizedDocumentsCount");
+                }
+            }
+        }
+
+        private int VerifiedDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=16)]
+        public int VerifiedDocumentsCount {
+            get {
+                return this.VerifiedDocumentsCountField;
+            }
+            set {
+                if ((this.VerifiedDocumentsCountField.Equals(value) != true)) {
+                    this.VerifiedDocumentsCountField = value;
+                    this.RaisePropertyChanged("VerifiedDocumentsCount");
+                }
+            }
+        }
+
+        private int ExportedDocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=17)]
+        public int ExportedDocumentsCount {
+            get {
+                return this.ExportedDocumentsCountField;
+            }
+            set {
+                if ((this.ExportedDocumentsCountField.Equals(value) != true)) {
+                    this.ExportedDocumentsCountField = value;
+                    this.RaisePropertyChanged("ExportedDocumentsCount");
+                }
+            }
+        }
+
+        private int StageExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=18)]
+        public int StageExternalId {
+            get {
+                return this.StageExternalIdField;
+            }
+            set {
+                if ((this.StageExternalIdField.Equals(value) != true)) {
+                    this.StageExternalIdField = value;
+                    this.RaisePropertyChanged("StageExternalId");
+                }
+            }
+        }
+
+        private string ErrorTextField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=19)]
+        public string ErrorText {
+            get {
+                return this.ErrorTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ErrorTextField, value) != true)) {
+                    this.ErrorTextField = value;
+                    this.RaisePropertyChanged("ErrorText");
+                }
+            }
+        }
+
+        private int OwnerIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=20)]
+        public int OwnerId {
+            get {
+                return this.OwnerIdField;
+            }
+            set {
+                if ((this.OwnerIdField.Equals(value) != true)) {
+                    this.OwnerIdField = value;
+                    this.RaisePropertyChanged("OwnerId");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="DetailedBatch2.PropertiesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="RegistrationProperty")]
+        public class PropertiesType : System.Collections.ObjectModel.ObservableCollection<RegistrationProperty> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class UpdateBatchRequestBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int sessionId;
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public Batch batch;
+
+        public UpdateBatchRequestBody() {
+        }
+
+        public UpdateBatchRequestBody(int sessionId, Batch batch) {
+            this.sessionId = sessionId;
+            this.batch = batch;
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class UpdateBatchResponse {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="UpdateBatchResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public UpdateBatchResponseBody Body;
+
+        public UpdateBatchResponse() {
+        }
+
+        public UpdateBatchResponse(UpdateBatchResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class UpdateBatchResponseBody {
+
+        public UpdateBatchResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="DocumentEx", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class DocumentEx : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private PagesType PagesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public PagesType Pages {
+            get {
+                return this.PagesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PagesField, value) != true)) {
+                    this.PagesField = value;
+                    this.RaisePropertyChanged("Pages");
+                }
+            }
+        }
+
+        private int PageCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int PageCount {
+            get {
+                return this.PageCountField;
+            }
+            set {
+                if ((this.PageCountField.Equals(value) != true)) {
+                    this.PageCountField = value;
+                    this.RaisePropertyChanged("PageCount");
+                }
+            }
+        }
+
+        private bool IsProcessedField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public bool IsProcessed {
+            get {
+                return this.IsProcessedField;
+            }
+            set {
+                if ((this.IsProcessedField.Equals(value) != true)) {
+                    this.IsProcessedField = value;
+                    this.RaisePropertyChanged("IsProcessed");
+                }
+            }
+        }
+
+        private bool HasProcessingErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public bool HasProcessingErrors {
+            get {
+                return this.HasProcessingErrorsField;
+            }
+            set {
+                if ((this.HasProcessingErrorsField.Equals(value) != true)) {
+                    this.HasProcessingErrorsField = value;
+                    this.RaisePropertyChanged("HasProcessingErrors");
+                }
+            }
+        }
+
+        private bool HasDocumentErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public bool HasDocumentErrors {
+            get {
+                return this.HasDocumentErrorsField;
+            }
+            set {
+                if ((this.HasDocumentErrorsField.Equals(value) != true)) {
+                    this.HasDocumentErrorsField = value;
+                    this.RaisePropertyChanged("HasDocumentErrors");
+                }
+            }
+        }
+
+        private string ErrorTextField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public string ErrorText {
+            get {
+                return this.ErrorTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ErrorTextField, value) != true)) {
+                    this.ErrorTextField = value;
+                    this.RaisePropertyChanged("ErrorText");
+                }
+            }
+        }
+
+        private string ExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public string ExternalId {
+            get {
+                return this.ExternalIdField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ExternalIdField, value) != true)) {
+                    this.ExternalIdField = value;
+                    this.RaisePropertyChanged("ExternalId");
+                }
+            }
+        }
+
+        private PropertiesType PropertiesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public PropertiesType Properties {
+            get {
+                return this.PropertiesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PropertiesField, value) != true)) {
+                    this.PropertiesField = value;
+                    this.RaisePropertyChanged("Properties");
+                }
+            }
+        }
+
+        private int PropertiesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int PropertiesCount {
+            get {
+                return this.PropertiesCountField;
+            }
+            set {
+                if ((this.PropertiesCountField.Equals(value) != true)) {
+                    this.PropertiesCountField = value;
+                    this.RaisePropertyChanged("PropertiesCount");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private int FileVersionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int FileVersion {
+            get {
+                return this.FileVersionField;
+            }
+            set {
+                if ((this.FileVersionField.Equals(value) != true)) {
+                    this.FileVersionField = value;
+                    this.RaisePropertyChanged("FileVersion");
+                }
+            }
+        }
+
+        private int OwnerIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public int OwnerId {
+            get {
+                return this.OwnerIdField;
+            }
+            set {
+                if ((this.OwnerIdField.Equals(value) != true)) {
+                    this.OwnerIdField = value;
+                    this.RaisePropertyChanged("OwnerId");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="DocumentEx.PagesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="Page")]
+        public class PagesType : System.Collections.ObjectModel.ObservableCollection<Page> {
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="DocumentEx.PropertiesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="RegistrationProperty")]
+        public class PropertiesType : System.Collections.ObjectModel.ObservableCollection<RegistrationProperty> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="PageEx", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class PageEx : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string SourceFileNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string SourceFileName {
+            get {
+                return this.SourceFileNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SourceFileNameField, value) != true)) {
+                    this.SourceFileNameField = value;
+                    this.RaisePropertyChanged("SourceFileName");
+                }
+            }
+        }
+
+        private int SourcePageNumberField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int SourcePageNumber {
+            get {
+                return this.SourcePageNumberField;
+            }
+            set {
+                if ((this.SourcePageNumberField.Equals(value) != true)) {
+                    this.SourcePageNumberField = value;
+                    this.RaisePropertyChanged("SourcePageNumber");
+                }
+            }
+        }
+
+        private string ErrorTextField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public string ErrorText {
+            get {
+                return this.ErrorTextField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ErrorTextField, value) != true)) {
+                    this.ErrorTextField = value;
+                    this.RaisePropertyChanged("ErrorText");
+                }
+            }
+        }
+
+        private string ExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public string ExternalId {
+            get {
+                return this.ExternalIdField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ExternalIdField, value) != true)) {
+                    this.ExternalIdField = value;
+                    this.RaisePropertyChanged("ExternalId");
+                }
+            }
+        }
+
+        private string SourceDetailsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public string SourceDetails {
+            get {
+                return this.SourceDetailsField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SourceDetailsField, value) != true)) {
+                    this.SourceDetailsField = value;
+                    this.RaisePropertyChanged("SourceDetails");
+                }
+            }
+        }
+
+        private int PreviousPageIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public int PreviousPageId {
+            get {
+                return this.PreviousPageIdField;
+            }
+            set {
+                if ((this.PreviousPageIdField.Equals(value) != true)) {
+                    this.PreviousPageIdField = value;
+                    this.RaisePropertyChanged("PreviousPageId");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Task", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Task : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int ProjectIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int ProjectId {
+            get {
+                return this.ProjectIdField;
+            }
+            set {
+                if ((this.ProjectIdField.Equals(value) != true)) {
+                    this.ProjectIdField = value;
+                    this.RaisePropertyChanged("ProjectId");
+                }
+            }
+        }
+
+        private int BatchIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int BatchId {
+            get {
+                return this.BatchIdField;
+            }
+            set {
+                if ((this.BatchIdField.Equals(value) != true)) {
+                    this.BatchIdField = value;
+                    this.RaisePropertyChanged("BatchId");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private uint StatusField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public uint Status {
+            get {
+                return this.StatusField;
+            }
+            set {
+                if ((this.StatusField.Equals(value) != true)) {
+                    this.StatusField = value;
+                    this.RaisePropertyChanged("Status");
+                }
+            }
+        }
+
+        private long CreationTimeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public long CreationTime {
+            get {
+                return this.CreationTimeField;
+            }
+            set {
+                if ((this.CreationTimeField.Equals(value) != true)) {
+                    this.CreationTimeField = value;
+                    this.RaisePropertyChanged("CreationTime");
+                }
+            }
+        }
+
+        private long ModificationTimeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public long ModificationTime {
+            get {
+                return this.ModificationTimeField;
+            }
+            set {
+                if ((this.ModificationTimeField.Equals(value) != true)) {
+                    this.ModificationTimeField = value;
+                    this.RaisePropertyChanged("ModificationTime");
+                }
+            }
+        }
+
+        private string CommentField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public string Comment {
+            get {
+                return this.CommentField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.CommentField, value) != true)) {
+                    this.CommentField = value;
+                    this.RaisePropertyChanged("Comment");
+                }
+            }
+        }
+
+        private int StageTypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public int StageType {
+            get {
+                return this.StageTypeField;
+            }
+            set {
+                if ((this.StageTypeField.Equals(value) != true)) {
+                    this.StageTypeField = value;
+                    this.RaisePropertyChanged("StageType");
+                }
+            }
+        }
+
+        private int UserIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int UserId {
+            get {
+                return this.UserIdField;
+            }
+            set {
+                if ((this.UserIdField.Equals(value) != true)) {
+                    this.UserIdField = value;
+                    this.RaisePropertyChanged("UserId");
+                }
+            }
+        }
+
+        private int FlagsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int Flags {
+            get {
+                return this.FlagsField;
+            }
+            set {
+                if ((this.FlagsField.Equals(value) != true)) {
+                    this.FlagsField = value;
+                    this.RaisePropertyChanged("Flags");
+                }
+            }
+        }
+
+        private int CreatorIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int CreatorId {
+            get {
+                return this.CreatorIdField;
+            }
+            set {
+                if ((this.CreatorIdField.Equals(value) != true)) {
+                    this.CreatorIdField = value;
+                    this.RaisePropertyChanged("CreatorId");
+                }
+            }
+        }
+
+        private string BatchNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public string BatchName {
+            get {
+                return this.BatchNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.BatchNameField, value) != true)) {
+                    this.BatchNameField = value;
+                    this.RaisePropertyChanged("BatchName");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TaskList", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TaskList : object, System.ComponentModel.INotifyPropertyChanged {
+        private TasksType TasksField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public TasksType Tasks {
+            get {
+                return this.TasksField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.TasksField, value) != true)) {
+                    this.TasksField = value;
+                    this.RaisePropertyChanged("Tasks");
+                }
+            }
+        }
+
+        private int TasksCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int TasksCount {
+            get {
+                return this.TasksCountField;
+            }
+            set {
+                if ((this.TasksCountField.Equals(value) != true)) {
+                    this.TasksCountField = value;
+                    this.RaisePropertyChanged("TasksCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="TaskList.TasksType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="Task")]
+        public class TasksType : System.Collections.ObjectModel.ObservableCollection<Task> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TaskExt", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TaskExt : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int ProjectIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int ProjectId {
+            get {
+                return this.ProjectIdField;
+            }
+            set {
+                if ((this.ProjectIdField.Equals(value) != true)) {
+                    this.ProjectIdField = value;
+                    this.RaisePropertyChanged("ProjectId");
+                }
+            }
+        }
+
+        private int BatchIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int BatchId {
+            get {
+                return this.BatchIdField;
+            }
+            set {
+                if ((this.BatchIdField.Equals(value) != true)) {
+                    this.BatchIdField = value;
+                    this.RaisePropertyChanged("BatchId");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private uint StatusField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public uint Status {
+            get {
+                return this.StatusField;
+            }
+            set {
+                if ((this.StatusField.Equals(value) != true)) {
+                    this.StatusField = value;
+                    this.RaisePropertyChanged("Status");
+                }
+            }
+        }
+
+        private long CreationTimeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public long CreationTime {
+            get {
+                return this.CreationTimeField;
+            }
+            set {
+                if ((this.CreationTimeField.Equals(value) != true)) {
+                    this.CreationTimeField = value;
+                    this.RaisePropertyChanged("CreationTime");
+                }
+            }
+        }
+
+        private long ModificationTimeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public long ModificationTime {
+            get {
+                return this.ModificationTimeField;
+            }
+            set {
+                if ((this.ModificationTimeField.Equals(value) != true)) {
+                    this.ModificationTimeField = value;
+                    this.RaisePropertyChanged("ModificationTime");
+                }
+            }
+        }
+
+        private string CommentField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public string Comment {
+            get {
+                return this.CommentField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.CommentField, value) != true)) {
+                    this.CommentField = value;
+                    this.RaisePropertyChanged("Comment");
+                }
+            }
+        }
+
+        private int StageTypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public int StageType {
+            get {
+                return this.StageTypeField;
+            }
+            set {
+                if ((this.StageTypeField.Equals(value) != true)) {
+                    this.StageTypeField = value;
+                    this.RaisePropertyChanged("StageType");
+                }
+            }
+        }
+
+        private int UserIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int UserId {
+            get {
+                return this.UserIdField;
+            }
+            set {
+                if ((this.UserIdField.Equals(value) != true)) {
+                    this.UserIdField = value;
+                    this.RaisePropertyChanged("UserId");
+                }
+            }
+        }
+
+        private int FlagsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int Flags {
+            get {
+                return this.FlagsField;
+            }
+            set {
+                if ((this.FlagsField.Equals(value) != true)) {
+                    this.FlagsField = value;
+                    this.RaisePropertyChanged("Flags");
+                }
+            }
+        }
+
+        private int CreatorIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public int CreatorId {
+            get {
+                return this.CreatorIdField;
+            }
+            set {
+                if ((this.CreatorIdField.Equals(value) != true)) {
+                    this.CreatorIdField = value;
+                    this.RaisePropertyChanged("CreatorId");
+                }
+            }
+        }
+
+        private string BatchNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public string BatchName {
+            get {
+                return this.BatchNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.BatchNameField, value) != true)) {
+                    this.BatchNameField = value;
+                    this.RaisePropertyChanged("BatchName");
+                }
+            }
+        }
+
+        private int StageExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=13)]
+        public int StageExternalId {
+            get {
+                return this.StageExternalIdField;
+            }
+            set {
+                if ((this.StageExternalIdField.Equals(value) != true)) {
+                    this.StageExternalIdField = value;
+                    this.RaisePropertyChanged("StageExternalId");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetTaskInfoExtRequest {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetTaskInfoExt", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetTaskInfoExtRequestBody Body;
+
+        public GetTaskInfoExtRequest() {
+        }
+
+        public GetTaskInfoExtRequest(GetTaskInfoExtRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetTaskInfoExtRequestBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int taskId;
+
+        public GetTaskInfoExtRequestBody() {
+        }
+
+        public GetTaskInfoExtRequestBody(int taskId) {
+            this.taskId = taskId;
+        }
+    }
+
+    public partial class GetTaskInfoExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskInfoExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TaskExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TaskExt)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class OpenTaskCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public OpenTaskCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TaskPage", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TaskPage : object, System.ComponentModel.INotifyPropertyChanged {
+        private int PageIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int PageId {
+            get {
+                return this.PageIdField;
+            }
+            set {
+                if ((this.PageIdField.Equals(value) != true)) {
+                    this.PageIdField = value;
+                    this.RaisePropertyChanged("PageId");
+                }
+            }
+        }
+
+        private int UncertainSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int UncertainSymbols {
+            get {
+                return this.UncertainSymbolsField;
+            }
+            set {
+                if ((this.UncertainSymbolsField.Equals(value) != true)) {
+                    this.UncertainSymbolsField = value;
+                    this.RaisePropertyChanged("UncertainSymbols");
+                }
+            }
+        }
+
+        private int VerificationSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int VerificationSymbols {
+            get {
+                return this.VerificationSymbolsField;
+            }
+            set {
+                if ((this.VerificationSymbolsField.Equals(value) != true)) {
+                    this.VerificationSymbolsField = value;
+                    this.RaisePropertyChanged("VerificationSymbols");
+                }
+            }
+        }
+
+        private int TotalSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int TotalSymbols {
+            get {
+                return this.TotalSymbolsField;
+            }
+            set {
+                if ((this.TotalSymbolsField.Equals(value) != true)) {
+                    this.TotalSymbolsField = value;
+                    this.RaisePropertyChanged("TotalSymbols");
+                }
+            }
+        }
+
+        private string CommentField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public string Comment {
+            get {
+                return this.CommentField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.CommentField, value) != true)) {
+                    this.CommentField = value;
+                    this.RaisePropertyChanged("Comment");
+                }
+            }
+        }
+
+        private string ImageFileNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public string ImageFileName {
+            get {
+                return this.ImageFileNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ImageFileNameField, value) != true)) {
+                    this.ImageFileNameField = value;
+                    this.RaisePropertyChanged("ImageFileName");
+                }
+            }
+        }
+
+        private string ImageSourceDetailsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public string ImageSourceDetails {
+            get {
+                return this.ImageSourceDetailsField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ImageSourceDetailsField, value) != true)) {
+                    this.ImageSourceDetailsField = value;
+                    this.RaisePropertyChanged("ImageSourceDetails");
+                }
+            }
+        }
+
+        private int ImageSourcePageNumberField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public int ImageSourcePageNumber {
+            get {
+                return this.ImageSourcePageNumberField;
+            }
+            set {
+                if ((this.ImageSourcePageNumberField.Equals(value) != true)) {
+                    this.ImageSourcePageNumberField = value;
+                    this.RaisePropertyChanged("ImageSourcePageNumber");
+                }
+            }
+        }
+
+        private int ImageSourceTypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public int ImageSourceType {
+            get {
+                return this.ImageSourceTypeField;
+            }
+            set {
+                if ((this.ImageSourceTypeField.Equals(value) != true)) {
+                    this.ImageSourceTypeField = value;
+                    this.RaisePropertyChanged("ImageSourceType");
+                }
+            }
+        }
+
+        private int FlagsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int Flags {
+            get {
+                return this.FlagsField;
+            }
+            set {
+                if ((this.FlagsField.Equals(value) != true)) {
+                    this.FlagsField = value;
+                    this.RaisePropertyChanged("Flags");
+                }
+            }
+        }
+
+        private int VersionField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public int Version {
+            get {
+                return this.VersionField;
+            }
+            set {
+                if ((this.VersionField.Equals(value) != true)) {
+                    this.VersionField = value;
+                    this.RaisePropertyChanged("Version");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TaskDocument", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TaskDocument : object, System.ComponentModel.INotifyPropertyChanged {
+        private int BatchIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int BatchId {
+            get {
+                return this.BatchIdField;
+            }
+            set {
+                if ((this.BatchIdField.Equals(value) != true)) {
+                    this.BatchIdField = value;
+                    this.RaisePropertyChanged("BatchId");
+                }
+            }
+        }
+
+        private int DocumentIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int DocumentId {
+            get {
+                return this.DocumentIdField;
+            }
+            set {
+                if ((this.DocumentIdField.Equals(value) != true)) {
+                    this.DocumentIdField = value;
+                    this.RaisePropertyChanged("DocumentId");
+                }
+            }
+        }
+
+        private string TemplateNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public string TemplateName {
+            get {
+                return this.TemplateNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.TemplateNameField, value) != true)) {
+                    this.TemplateNameField = value;
+                    this.RaisePropertyChanged("TemplateName");
+                }
+            }
+        }
+
+        private int ProcessingStageTypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int ProcessingStageType {
+            get {
+                return this.ProcessingStageTypeField;
+            }
+            set {
+                if ((this.ProcessingStageTypeField.Equals(value) != true)) {
+                    this.ProcessingStageTypeField = value;
+                    this.RaisePropertyChanged("ProcessingStageType");
+                }
+            }
+        }
+
+        private int UncertainSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int UncertainSymbols {
+            get {
+                return this.UncertainSymbolsField;
+            }
+            set {
+                if ((this.UncertainSymbolsField.Equals(value) != true)) {
+                    this.UncertainSymbolsField = value;
+                    this.RaisePropertyChanged("UncertainSymbols");
+                }
+            }
+        }
+
+        private int VerificationSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public int VerificationSymbols {
+            get {
+                return this.VerificationSymbolsField;
+            }
+            set {
+                if ((this.VerificationSymbolsField.Equals(value) != true)) {
+                    this.VerificationSymbolsField = value;
+                    this.RaisePropertyChanged("VerificationSymbols");
+                }
+            }
+        }
+
+        private int TotalSymbolsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public int TotalSymbols {
+            get {
+                return this.TotalSymbolsField;
+            }
+            set {
+                if ((this.TotalSymbolsField.Equals(value) != true)) {
+                    this.TotalSymbolsField = value;
+                    this.RaisePropertyChanged("TotalSymbols");
+                }
+            }
+        }
+
+        private string CommentField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public string Comment {
+            get {
+                return this.CommentField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.CommentField, value) != true)) {
+                    this.CommentField = value;
+                    this.RaisePropertyChanged("Comment");
+                }
+            }
+        }
+
+        private string ExternalIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=8)]
+        public string ExternalId {
+            get {
+                return this.ExternalIdField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ExternalIdField, value) != true)) {
+                    this.ExternalIdField = value;
+                    this.RaisePropertyChanged("ExternalId");
+                }
+            }
+        }
+
+        private int PriorityField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=9)]
+        public int Priority {
+            get {
+                return this.PriorityField;
+            }
+            set {
+                if ((this.PriorityField.Equals(value) != true)) {
+                    this.PriorityField = value;
+                    this.RaisePropertyChanged("Priority");
+                }
+            }
+        }
+
+        private bool HasErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=10)]
+        public bool HasErrors {
+            get {
+                return this.HasErrorsField;
+            }
+            set {
+                if ((this.HasErrorsField.Equals(value) != true)) {
+                    this.HasErrorsField = value;
+                    this.RaisePropertyChanged("HasErrors");
+                }
+            }
+        }
+
+        private bool HasWarningsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=11)]
+        public bool HasWarnings {
+            get {
+                return this.HasWarningsField;
+            }
+            set {
+                if ((this.HasWarningsField.Equals(value) != true)) {
+                    this.HasWarningsField = value;
+                    this.RaisePropertyChanged("HasWarnings");
+                }
+            }
+        }
+
+        private bool HasAssemblingErrorsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=12)]
+        public bool HasAssemblingErrors {
+            get {
+                return this.HasAssemblingErrorsField;
+            }
+            set {
+                if ((this.HasAssemblingErrorsField.Equals(value) != true)) {
+                    this.HasAssemblingErrorsField = value;
+                    this.RaisePropertyChanged("HasAssemblingErrors");
+                }
+            }
+        }
+
+        private int FlagsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=13)]
+        public int Flags {
+            get {
+                return this.FlagsField;
+            }
+            set {
+                if ((this.FlagsField.Equals(value) != true)) {
+                    this.FlagsField = value;
+                    this.RaisePropertyChanged("Flags");
+                }
+            }
+        }
+
+        private PagesType PagesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=14)]
+        public PagesType Pages {
+            get {
+                return this.PagesField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.PagesField, value) != true)) {
+                    this.PagesField = value;
+                    this.RaisePropertyChanged("Pages");
+                }
+            }
+        }
+
+        private int PagesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=15)]
+        public int PagesCount {
+            get {
+                return this.PagesCountField;
+            }
+            set {
+                if ((this.PagesCountField.Equals(value) != true)) {
+                    this.PagesCountField = value;
+                    this.RaisePropertyChanged("PagesCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="TaskDocument.PagesType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="TaskPage")]
+        public class PagesType : System.Collections.ObjectModel.ObservableCollection<TaskPage> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TaskDocumentList", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TaskDocumentList : object, System.ComponentModel.INotifyPropertyChanged {
+        private DocumentsType DocumentsField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public DocumentsType Documents {
+            get {
+                return this.DocumentsField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.DocumentsField, value) != true)) {
+                    this.DocumentsField = value;
+                    this.RaisePropertyChanged("Documents");
+                }
+            }
+        }
+
+        private int DocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int DocumentsCount {
+            get {
+                return this.DocumentsCountField;
+            }
+            set {
+                if ((this.DocumentsCountField.Equals(value) != true)) {
+                    this.DocumentsCountField = value;
+                    this.RaisePropertyChanged("DocumentsCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="TaskDocumentList.DocumentsType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="TaskDocument")]
+        public class DocumentsType : System.Collections.ObjectModel.ObservableCollection<TaskDocument> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class GetTaskDocumentsCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskDocumentsCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TaskDocumentList Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TaskDocumentList)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class SendTaskToExceptionResponseBody {
+
+        public SendTaskToExceptionResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class SendTaskResponseBody {
+
+        public SendTaskResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TicketInfo", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TicketInfo : object, System.ComponentModel.INotifyPropertyChanged {
+        private int TicketIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int TicketId {
+            get {
+                return this.TicketIdField;
+            }
+            set {
+                if ((this.TicketIdField.Equals(value) != true)) {
+                    this.TicketIdField = value;
+                    this.RaisePropertyChanged("TicketId");
+                }
+            }
+        }
+
+        private string LicenseNumberField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string LicenseNumber {
+            get {
+                return this.LicenseNumberField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.LicenseNumberField, value) != true)) {
+                    this.LicenseNumberField = value;
+                    this.RaisePropertyChanged("LicenseNumber");
+                }
+            }
+        }
+
+        private int StationTypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int StationType {
+            get {
+                return this.StationTypeField;
+            }
+            set {
+                if ((this.StationTypeField.Equals(value) != true)) {
+                    this.StationTypeField = value;
+                    this.RaisePropertyChanged("StationType");
+                }
+            }
+        }
+
+        private long ExpirationDateField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public long ExpirationDate {
+            get {
+                return this.ExpirationDateField;
+            }
+            set {
+                if ((this.ExpirationDateField.Equals(value) != true)) {
+                    this.ExpirationDateField = value;
+                    this.RaisePropertyChanged("ExpirationDate");
+                }
+            }
+        }
+
+        private long ExpirationPeriodField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public long ExpirationPeriod {
+            get {
+                return this.ExpirationPeriodField;
+            }
+            set {
+                if ((this.ExpirationPeriodField.Equals(value) != true)) {
+                    this.ExpirationPeriodField = value;
+                    this.RaisePropertyChanged("ExpirationPeriod");
+                }
+            }
+        }
+
+        private uint AvailableModulesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=5)]
+        public uint AvailableModules {
+            get {
+                return this.AvailableModulesField;
+            }
+            set {
+                if ((this.AvailableModulesField.Equals(value) != true)) {
+                    this.AvailableModulesField = value;
+                    this.RaisePropertyChanged("AvailableModules");
+                }
+            }
+        }
+
+        private int IssuedForSessionIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=6)]
+        public int IssuedForSessionId {
+            get {
+                return this.IssuedForSessionIdField;
+            }
+            set {
+                if ((this.IssuedForSessionIdField.Equals(value) != true)) {
+                    this.IssuedForSessionIdField = value;
+                    this.RaisePropertyChanged("IssuedForSessionId");
+                }
+            }
+        }
+
+        private string SignatureField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=7)]
+        public string Signature {
+            get {
+                return this.SignatureField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SignatureField, value) != true)) {
+                    this.SignatureField = value;
+                    this.RaisePropertyChanged("Signature");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class GetNewTicketCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetNewTicketCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[1]));
+            }
+        }
+
+        public TicketInfo ticketInfo {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TicketInfo)(this.results[1]));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class UpdateTicketRequest {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="UpdateTicket", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public UpdateTicketRequestBody Body;
+
+        public UpdateTicketRequest() {
+        }
+
+        public UpdateTicketRequest(UpdateTicketRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class UpdateTicketResponse {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="UpdateTicketResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public UpdateTicketResponseBody Body;
+
+        public UpdateTicketResponse() {
+        }
+
+        public UpdateTicketResponse(UpdateTicketResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    public partial class UpdateTicketCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public UpdateTicketCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public bool Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((bool)(this.results[1]));
+            }
+        }
+
+        public TicketInfo ticketInfo {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TicketInfo)(this.results[1]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetSettingValueResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public string @return;
+
+        public GetSettingValueResponseBody() {
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class SetSettingValueRequest {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="SetSettingValue", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public SetSettingValueRequestBody Body;
+
+        public SetSettingValueRequest() {
+        }
+
+        public SetSettingValueRequest(SetSettingValueRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class SetSettingValueResponseBody {
+
+        public SetSettingValueResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="User", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class User : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private string FullNameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public string FullName {
+            get {
+                return this.FullNameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.FullNameField, value) != true)) {
+                    this.FullNameField = value;
+                    this.RaisePropertyChanged("FullName");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetUserRequestBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int userId;
+
+        public GetUserRequestBody() {
+        }
+
+        public GetUserRequestBody(int userId) {
+            this.userId = userId;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="UserList", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class UserList : object, System.ComponentModel.INotifyPropertyChanged {
+        private UsersType UsersField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public UsersType Users {
+            get {
+                return this.UsersField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.UsersField, value) != true)) {
+                    this.UsersField = value;
+                    this.RaisePropertyChanged("Users");
+                }
+            }
+        }
+
+        private int UsersCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int UsersCount {
+            get {
+                return this.UsersCountField;
+            }
+            set {
+                if ((this.UsersCountField.Equals(value) != true)) {
+                    this.UsersCountField = value;
+                    this.RaisePropertyChanged("UsersCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="UserList.UsersType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="User")]
+        public class UsersType : System.Collections.ObjectModel.ObservableCollection<User> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetAvailableUsersResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public UserList @return;
+
+        public GetAvailableUsersResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="ServerRequest", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class ServerRequest : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int BatchIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int BatchId {
+            get {
+                return this.BatchIdField;
+            }
+            set {
+                if ((this.BatchIdField.Equals(value) != true)) {
+                    this.BatchIdField = value;
+                    this.RaisePropertyChanged("BatchId");
+                }
+            }
+        }
+
+        private int TaskIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int TaskId {
+            get {
+                return this.TaskIdField;
+            }
+            set {
+                if ((this.TaskIdField.Equals(value) != true)) {
+                    this.TaskIdField = value;
+                    this.RaisePropertyChanged("TaskId");
+                }
+            }
+        }
+
+        private int SessionIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int SessionId {
+            get {
+                return this.SessionIdField;
+            }
+            set {
+                if ((this.SessionIdField.Equals(value) != true)) {
+                    this.SessionIdField = value;
+                    this.RaisePropertyChanged("SessionId");
+                }
+            }
+        }
+
+        private int StatusField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int Status {
+            get {
+                return this.StatusField;
+            }
+            set {
+                if ((this.StatusField.Equals(value) != true)) {
+                    this.StatusField = value;
+                    this.RaisePropertyChanged("Status");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    public partial class GetTaskExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    public partial class GetTaskByStageIdExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetTaskByStageIdExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public int Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="TaskListExt", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class TaskListExt : object, System.ComponentModel.INotifyPropertyChanged {
+        private TasksType TasksField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public TasksType Tasks {
+            get {
+                return this.TasksField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.TasksField, value) != true)) {
+                    this.TasksField = value;
+                    this.RaisePropertyChanged("Tasks");
+                }
+            }
+        }
+
+        private int TasksCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int TasksCount {
+            get {
+                return this.TasksCountField;
+            }
+            set {
+                if ((this.TasksCountField.Equals(value) != true)) {
+                    this.TasksCountField = value;
+                    this.RaisePropertyChanged("TasksCount");
+                }
+            }
+        }
+
+        [System.Runtime.Serialization.CollectionDataContractAttribute(Name="TaskListExt.TasksType", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="TaskExt")]
+        public class TasksType : System.Collections.ObjectModel.ObservableCollection<TaskExt> {
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetAvailableTasksExtResponse {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetAvailableTasksExtResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetAvailableTasksExtResponseBody Body;
+
+        public GetAvailableTasksExtResponse() {
+        }
+
+        public GetAvailableTasksExtResponse(GetAvailableTasksExtResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetAvailableTasksExtResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public TaskListExt @return;
+
+        public GetAvailableTasksExtResponseBody() {
+        }
+    }
+
+    public partial class GetAvailableTasksExtCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        private object[] results;
+
+        public GetAvailableTasksExtCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) :
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+
+        public TaskListExt Result {
+            get {
+                base.RaiseExceptionIfNecessary();
+                return ((TaskListExt)(this.results[0]));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetAvailableTasksByStageIdExtResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public TaskListExt @return;
+
+        public GetAvailableTasksByStageIdExtResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="UserStatistics", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class UserStatistics : object, System.ComponentModel.INotifyPropertyChanged {
+        private int BatchesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int BatchesCount {
+            get {
+                return this.BatchesCountField;
+            }
+            set {
+                if ((this.BatchesCountField.Equals(value) != true)) {
+                    this.BatchesCountField = value;
+                    this.RaisePropertyChanged("BatchesCount");
+                }
+            }
+        }
+
+        private int DocumentsCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int DocumentsCount {
+            get {
+                return this.DocumentsCountField;
+            }
+            set {
+                if ((this.DocumentsCountField.Equals(value) != true)) {
+                    this.DocumentsCountField = value;
+                    this.RaisePropertyChanged("DocumentsCount");
+                }
+            }
+        }
+
+        private int PagesCountField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public int PagesCount {
+            get {
+                return this.PagesCountField;
+            }
+            set {
+                if ((this.PagesCountField.Equals(value) != true)) {
+                    this.PagesCountField = value;
+                    this.RaisePropertyChanged("PagesCount");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetUserStatisticsRequest {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetUserStatistics", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetUserStatisticsRequestBody Body;
+
+        public GetUserStatisticsRequest() {
+        }
+
+        public GetUserStatisticsRequest(GetUserStatisticsRequestBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetUserStatisticsRequestBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int userId;
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public long fromDate;
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public long toDate;
+
+        public GetUserStatisticsRequestBody() {
+        }
+
+        public GetUserStatisticsRequestBody(int userId, long fromDate, long toDate) {
+            this.userId = userId;
+            this.fromDate = fromDate;
+            this.toDate = toDate;
+        }
+    }
+
+    [System.ServiceModel.MessageContractAttribute(IsWrapped=false)]
+    public partial class GetUserStatisticsResponse {
+        [System.ServiceModel.MessageBodyMemberAttribute(Name="GetUserStatisticsResponse", Namespace="urn:http://www.torlatix.com/WelleLia", Order=0)]
+        public GetUserStatisticsResponseBody Body;
+
+        public GetUserStatisticsResponse() {
+        }
+
+        public GetUserStatisticsResponse(GetUserStatisticsResponseBody Body) {
+            this.Body = Body;
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class GetUserStatisticsResponseBody {
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public UserStatistics userStat;
+
+        public GetUserStatisticsResponseBody() {
+        }
+    }
+
+    [System.Runtime.Serialization.DataContractAttribute(Name="Role", Namespace="urn:http://www.torlatix.com/WelleLia")]
+    public partial class Role : object, System.ComponentModel.INotifyPropertyChanged {
+        private int IdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=0)]
+        public int Id {
+            get {
+                return this.IdField;
+            }
+            set {
+                if ((this.IdField.Equals(value) != true)) {
+                    this.IdField = value;
+                    this.RaisePropertyChanged("Id");
+                }
+            }
+        }
+
+        private int TypeField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=1)]
+        public int Type {
+            get {
+                return this.TypeField;
+            }
+            set {
+                if ((this.TypeField.Equals(value) != true)) {
+                    this.TypeField = value;
+                    this.RaisePropertyChanged("Type");
+                }
+            }
+        }
+
+        private string NameField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=2)]
+        public string Name {
+            get {
+                return this.NameField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.NameField, value) != true)) {
+                    this.NameField = value;
+                    this.RaisePropertyChanged("Name");
+                }
+            }
+        }
+
+        private int ProjectIdField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=3)]
+        public int ProjectId {
+            get {
+                return this.ProjectIdField;
+            }
+            set {
+                if ((this.ProjectIdField.Equals(value) != true)) {
+                    this.ProjectIdField = value;
+                    this.RaisePropertyChanged("ProjectId");
+                }
+            }
+        }
+
+        private int AttributesField;
+
+        [System.Runtime.Serialization.DataMemberAttribute(Order=4)]
+        public int Attributes {
+            get {
+                return this.AttributesField;
+            }
+            set {
+                if ((this.AttributesField.Equals(value) != true)) {
+                    this.AttributesField = value;
+                    this.RaisePropertyChanged("Attributes");
+                }
+            }
+        }
+
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName) {
+            System.ComponentModel.PropertyChangedEventHandler propertyChanged = this.PropertyChanged;
+            if ((propertyChanged != null)) {
+                propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            }
+        }
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stagesExt", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="ProcessingStageExt")]
+    public class stagesExt : System.Collections.ObjectModel.ObservableCollection<ProcessingStageExt> {
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="templates", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="Template")]
+    public class templates : System.Collections.ObjectModel.ObservableCollection<Template> {
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="templateIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    public class templateIds : System.Collections.ObjectModel.ObservableCollection<int> {
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="batchTypes", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="BatchType")]
+    public class batchTypes : System.Collections.ObjectModel.ObservableCollection<BatchType> {
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    public class stageIds : System.Collections.ObjectModel.ObservableCollection<int> {
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    public class docIds : System.Collections.ObjectModel.ObservableCollection<int> {
+    }
+
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="roles", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="Role")]
+    public class roles : System.Collections.ObjectModel.ObservableCollection<Role> {
+    }
+}
