@@ -32,7 +32,7 @@ Namespace Global.ASP
             ' looked up by this page's path. A wrong path makes every local resource key below
             ' resolve against the wrong resource file.
             Me.AppRelativeVirtualPath = "~/SelectProject.aspx"
-            ' The guard means the string resource and file dependencies are computed only on the
+            ' The guard means the file dependencies are computed only on the
             ' first construction. Later requests reuse the shared values.
             If Not __initialized Then
                 ' With an upper bound of 1, this array has two elements, indexes 0 and 1.

@@ -26,7 +26,7 @@ Namespace Global.ASP
             ' The virtual path is set on every instance. The one-time setup below relies on it for
             ' resource lookups and dependency paths.
             Me.AppRelativeVirtualPath = "~/StatisticsPage.aspx"
-            ' The string resource and the wrapped dependency list are loaded once and then shared
+            ' The wrapped dependency list is loaded once and then shared
             ' by every later instance.
             If Not __initialized Then
                 ' Dim dependencies(1) gives two elements, indexes 0 and 1: the page markup and its
