@@ -10,12 +10,12 @@ namespace Administration.Tests
     /// <summary>A browser of the running console: Basic credentials, cookies (the session), the page's text.</summary>
     public sealed class Site : IDisposable
     {
-        public const string Root = "http://127.0.0.1/Monitoring/";
+        public static readonly string Root = System.Environment.GetEnvironmentVariable("MONITORING_URL") ?? "http://127.0.0.1/Monitoring/";
         private readonly HttpClient _client;
 
         public Site(string user, string password)
         {
-            var handler = new HttpClientHandler { CookieContainer = new CookieContainer(), AllowAutoRedirect = true };
+            var handler = new HttpClientHandler { CookieContainer = new CookieContainer(), AllowAutoRedirect = false };
             _client = new HttpClient(handler) { Timeout = TimeSpan.FromMinutes(5) };
             _client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Basic",
                 Convert.ToBase64String(Encoding.UTF8.GetBytes(user + ":" + password)));
@@ -35,12 +35,20 @@ namespace Administration.Tests
             }
         }
 
+        /// <summary>Gets a page, following redirects with the same credentials.</summary>
         public Site Get(string page)
         {
-            HttpResponseMessage r = _client.GetAsync(Root + page).Result;
-            Status = r.StatusCode;
-            Url = r.RequestMessage.RequestUri.ToString();
-            Html = r.Content.ReadAsStringAsync().Result;
+            Uri uri = new Uri(Root + page);
+            for (int i = 0; i < 10; i++)
+            {
+                HttpResponseMessage r = _client.GetAsync(uri).Result;
+                Status = r.StatusCode;
+                Url = uri.ToString();
+                Html = r.Content.ReadAsStringAsync().Result;
+                if ((int)r.StatusCode < 300 || (int)r.StatusCode >= 400 || r.Headers.Location == null)
+                    break;
+                uri = new Uri(uri, r.Headers.Location);
+            }
             return this;
         }
 
