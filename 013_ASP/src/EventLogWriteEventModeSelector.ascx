@@ -1,5 +1,6 @@
 
-<%@ Control Language="C#" AutoEventWireup="false" CodeBehind="EventLogWriteEventModeSelector.ascx.cs" Inherits="ASP.eventlogwriteeventmodeselector_ascx" ClassName="eventlogwriteeventmodeselector_ascx_view" %>
+<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="EventLogWriteEventModeSelector.ascx.cs" Inherits="ASP.eventlogwriteeventmodeselector_ascx" ClassName="eventlogwriteeventmodeselector_ascx_view" %>
+<%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="ajax" %>
 
 <asp:UpdatePanel ID="UP" runat="server">
 <ContentTemplate>

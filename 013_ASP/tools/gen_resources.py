@@ -36,6 +36,15 @@ FIT = {'Resource': {
     # the report filter descriptions pass the date
     'MSG_REPORT_FILTER_START_DATE': 'Start Date {0}',
     'MSG_REPORT_FILTER_FINISH_DATE': 'Finish Date {0}',
+    # DB-connection page: the success alert is a double-quoted script string and gets no values; the
+    # version texts follow the database name and the first one passes the version
+    'MSG_TESTCONNECTION_SUCCEEDED': 'Test Connection Succeeded.',
+    'MSG_DATABASE_VERSION': ' - database version {0}',
+    'MSG_DATABASE_VERSION_UNKNOWN': ' - database version unknown. Please upgrade database to the required version.',
+    'MSG_DATABASE_VERSION_CURRENT_AND_REQUIRED': ' - current version: {0}. Required version: {1}. Please upgrade database to the required version and retry.',
+    # batches with free documents: the count found, and the end of the run (no values)
+    'SERVICE_MSG_BATCHWITHFREEDOC': 'Batches with free documents: {0}.',
+    'SERVICE_MSG_BATCHS_PROCESSING_COMPLETE': 'Processing of the batches is completed.',
 }}
 HEAD = '''<?xml version="1.0" encoding="utf-8"?>
 <root>

@@ -448,10 +448,11 @@ SELECT b.Id, b.Name FROM Batches b WHERE b.ProjectId = @projectId AND b.Name LIK
 ORDER BY b.Name LIMIT 20;
 
 -- batches with documents that no task holds
+-- documents in no task and not processed (as the application server's CreateTasksForFreeDocuments takes them)
 -- PROCEDURE Batch_GetBatchesWithFreeDocuments Batch_GetBatchesWithFreeDocs
 SELECT b.Id, b.Id AS BatchId, b.Name, b.ProjectId AS "ProjectId:int", COUNT(d.Id) AS "DocCount:int"
 FROM Batches b JOIN Documents d ON d.BatchId = b.Id
-WHERE NOT EXISTS (SELECT 1 FROM TaskDocuments td WHERE td.DocumentId = d.Id)
+WHERE NOT EXISTS (SELECT 1 FROM TaskDocuments td WHERE td.DocumentId = d.Id) AND d.StageExternalId <> 900
 GROUP BY b.Id ORDER BY b.Id;
 
 -- documents and pages at each stage of a project: waiting (no task in process) or in process
