@@ -18,8 +18,9 @@ public abstract class BaseFilter : UserControl
         if (settingsPage != null)
         {
             settingsPage.SaveFilter += new SaveFilterEventHandler(saveFilter);
+            // shown once the selectors of the editor have filled their lists (in their own Load)
             if (!IsPostBack)
-                ShowFilterParameters(settingsPage.FilterId);
+                Page.LoadComplete += delegate(object sender, EventArgs args) { ShowFilterParameters(settingsPage.FilterId); };
         }
         base.OnLoad(e);
     }
