@@ -42,6 +42,21 @@ public class BasePage : Page
 
     private readonly HashSet<SqlDataSource> _dbNullSources = new HashSet<SqlDataSource>();
     private readonly HashSet<GridView> _grids = new HashSet<GridView>();
+    private readonly HashSet<ObjectDataSource> _objectSources = new HashSet<ObjectDataSource>();
+
+    /// <summary>
+    /// Mono converts the default value of a DBNull parameter to DBNull and fails when there is one
+    /// (a filter value set before); the value counts for nothing then, so it is dropped.
+    /// </summary>
+    private static void forgetDbNullDefaults(ParameterCollection parameters)
+    {
+        parameters.ParametersChanged += delegate(object sender, EventArgs e)
+        {
+            foreach (Parameter parameter in parameters)
+                if (parameter.Type == TypeCode.DBNull && parameter.DefaultValue != null)
+                    parameter.DefaultValue = null;
+        };
+    }
 
     /// <summary>
     /// A select parameter that a page sets to TypeCode.DBNull (ReportBasePage.UpdateSelectParameter,
@@ -66,7 +81,13 @@ public class BasePage : Page
         {
             SqlDataSource source = child as SqlDataSource;
             if (source != null && _dbNullSources.Add(source))
+            {
                 source.Selecting += delegate(object sender, SqlDataSourceSelectingEventArgs e) { sendDbNullParameters(source, e); };
+                forgetDbNullDefaults(source.SelectParameters);
+            }
+            ObjectDataSource objectSource = child as ObjectDataSource;
+            if (objectSource != null && _objectSources.Add(objectSource))
+                forgetDbNullDefaults(objectSource.SelectParameters);
             GridView grid = child as GridView;
             if (grid != null && _grids.Add(grid))
                 grid.DataBinding += delegate(object sender, EventArgs e) { forgetBoundProperties(grid); };
