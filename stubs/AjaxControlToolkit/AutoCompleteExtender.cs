@@ -16,9 +16,10 @@ namespace AjaxControlToolkit
 
         public string TargetControlID { get; set; }
         public string ServicePath { get; set; }
-        public string ServiceMethod { get; set; }
+        // kept in view state, as the toolkit keeps its extender properties: the page sets them on its first load
+        public string ServiceMethod { get { return (string)ViewState["ServiceMethod"]; } set { ViewState["ServiceMethod"] = value; } }
         public bool UseContextKey { get; set; }
-        public string ContextKey { get; set; }
+        public string ContextKey { get { return (string)ViewState["ContextKey"]; } set { ViewState["ContextKey"] = value; } }
         public int MinimumPrefixLength { get; set; }
         public int CompletionSetCount { get; set; }
         public bool EnableCaching { get; set; }

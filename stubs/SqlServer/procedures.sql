@@ -270,8 +270,9 @@ DELETE FROM FilterSettings WHERE FilterId = @filterId AND Type = @type;
 
 -- ===== catalog =====
 
+-- Flags: bit 256 marks a test project
 -- PROCEDURE Project_Get
-SELECT Id, Name FROM Projects WHERE @projectId IS NULL OR Id = @projectId ORDER BY Name;
+SELECT Id, Name, IsTestProject * 256 AS "Flags:int" FROM Projects WHERE @projectId IS NULL OR Id = @projectId ORDER BY Name;
 
 -- PROCEDURE BatchType_Get ReportGetAllBatchTypes
 SELECT Id, Name, Description, Description AS BatchTypeDescription, ProjectId FROM BatchTypes
@@ -763,13 +764,13 @@ ORDER BY b.Id, d.DocIndex;
 -- PROCEDURE ReportGetAllSourceImagePaths
 SELECT DISTINCT SourceFileName AS Name, SourceFileName AS SourceImagePath FROM Pages WHERE SourceFileName <> '' ORDER BY 1;
 
--- registration properties used by the batches of a project
+-- registration properties used by the batches of a project (-1: of every project)
 -- PROCEDURE ReportGetAllBatchParameters
 SELECT DISTINCT bp.Name FROM BatchProperties bp JOIN Batches b ON b.Id = bp.BatchId
-WHERE b.ProjectId = @projectId AND (@prefix IS NULL OR bp.Name LIKE @prefix || '%')
+WHERE (@projectId = -1 OR b.ProjectId = @projectId) AND (@prefix IS NULL OR bp.Name LIKE @prefix || '%')
 ORDER BY bp.Name;
 
 -- PROCEDURE ReportGetAllBatchParameterValues ReportGetAllBatchParamValues
 SELECT DISTINCT bp.Value AS Name FROM BatchProperties bp JOIN Batches b ON b.Id = bp.BatchId
-WHERE b.ProjectId = @projectId AND bp.Name = @batchParameterName AND (@prefix IS NULL OR bp.Value LIKE @prefix || '%')
+WHERE (@projectId = -1 OR b.ProjectId = @projectId) AND bp.Name = @batchParameterName AND (@prefix IS NULL OR bp.Value LIKE @prefix || '%')
 ORDER BY bp.Value;
