@@ -101,7 +101,7 @@ DELETE FROM GroupMembers WHERE GroupId = @groupId AND PrincipalId = @userId;
 RETURN WITH RECURSIVE G(Id) AS (
   SELECT @userId
   UNION SELECT gm.GroupId FROM GroupMembers gm JOIN G ON gm.PrincipalId = G.Id)
-SELECT EXISTS (SELECT 1 FROM AllPermissions p WHERE p.PrincipalId IN (SELECT Id FROM G)
+SELECT EXISTS (SELECT 1 FROM SystemAdministrators WHERE UserId = @userId) OR EXISTS (SELECT 1 FROM AllPermissions p WHERE p.PrincipalId IN (SELECT Id FROM G)
   AND p.RoleType = @roleType AND p.IsAllowed = 1
   AND (@projectId IS NULL OR p.ProjectId IS NULL OR p.ProjectId = @projectId)
   AND (@batchTypeId IS NULL OR p.BatchTypeId IS NULL OR p.BatchTypeId = @batchTypeId));
@@ -324,9 +324,9 @@ FROM (
     x.DocumentId, NULLIF(e.TaskId, 0) AS TaskId, NULLIF(e.SessionId, 0) AS SessionId, NULLIF(e.ProjectId, 0) AS ProjectId
   FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
     LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
-  WHERE ((COALESCE(@projectAssociate, '0') = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
-      OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
-      OR (@projectAssociate = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId)))
+  WHERE ((CAST(COALESCE(@projectAssociate, '0') AS TEXT) = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = CAST(@projectId AS INTEGER))
+      OR (CAST(@projectAssociate AS TEXT) = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+      OR (CAST(@projectAssociate AS TEXT) = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, CAST(@projectId AS INTEGER))))
     AND (@eventType IS NULL OR e.Type = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
     AND (@roleType IS NULL OR x.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom))
     AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo)) AND (@batchId IS NULL OR e.BatchId = @batchId)
@@ -336,9 +336,9 @@ LIMIT COALESCE(@rowCount, -1) OFFSET COALESCE(@startRowIndex, 1) - 1;
 
 -- PROCEDURE EventLog_GetEventsCount
 RETURN SELECT COUNT(*) FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Batches b ON b.Id = e.BatchId
-  WHERE ((COALESCE(@projectAssociate, '0') = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
-      OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
-      OR (@projectAssociate = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId)))
+  WHERE ((CAST(COALESCE(@projectAssociate, '0') AS TEXT) = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = CAST(@projectId AS INTEGER))
+      OR (CAST(@projectAssociate AS TEXT) = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+      OR (CAST(@projectAssociate AS TEXT) = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, CAST(@projectId AS INTEGER))))
     AND (@eventType IS NULL OR e.Type = @eventType) AND (@userId IS NULL OR e.UserId = @userId)
     AND (@roleType IS NULL OR x.RoleId = @roleType) AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom))
     AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo)) AND (@batchId IS NULL OR e.BatchId = @batchId)
@@ -350,9 +350,9 @@ SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Me
   u.Name AS UserName, x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName
 FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
   LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
-WHERE ((COALESCE(@projectAssociate, '0') = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
-    OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
-    OR (@projectAssociate = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId)))
+WHERE ((CAST(COALESCE(@projectAssociate, '0') AS TEXT) = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = CAST(@projectId AS INTEGER))
+    OR (CAST(@projectAssociate AS TEXT) = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+    OR (CAST(@projectAssociate AS TEXT) = '2' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, CAST(@projectId AS INTEGER))))
   AND (@eventType IS NULL OR ',' || REPLACE(@eventType, ' ', '') || ',' LIKE '%,' || e.Type || ',%')
   AND (@userId IS NULL OR e.UserId = @userId) AND (@roleType IS NULL OR x.RoleId = @roleType)
   AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo))
@@ -367,9 +367,9 @@ SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Ty
 FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
   LEFT JOIN RoleTypes rt ON rt.Type = x.RoleId LEFT JOIN Batches b ON b.Id = e.BatchId
 WHERE e.Type = 10
-  AND ((@projectAssociate = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = @projectId)
-    OR (@projectAssociate = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
-    OR (COALESCE(@projectAssociate, '2') = '2' AND (@projectId IS NULL OR COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, @projectId))))
+  AND ((@projectAssociate = '0' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = CAST(@projectId AS INTEGER))
+    OR (CAST(@projectAssociate AS TEXT) = '1' AND COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) = 0)
+    OR (COALESCE(@projectAssociate, '2') = '2' AND (@projectId IS NULL OR COALESCE(NULLIF(e.ProjectId, 0), b.ProjectId, 0) IN (0, CAST(@projectId AS INTEGER)))))
   AND (@roleType IS NULL OR x.RoleId = @roleType)
   AND (@dateFrom IS NULL OR e.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR e.Time <= date2ft(@dateTo))
   AND (@errorDescription IS NULL OR e.Message LIKE '%' || @errorDescription || '%')
@@ -475,6 +475,7 @@ SELECT d.Id, d.Id AS "DocId:int", (SELECT COUNT(*) FROM Pages p WHERE p.Document
   s.Name AS StageName, COALESCE(s.Type, 0) AS "StageType:int",
   (SELECT MIN(td.TaskId) FROM TaskDocuments td WHERE td.DocumentId = d.Id) AS "TaskId:int",
   0 AS "SymbolCount:int", 0 AS "UncertainSymbolCount:int",
+  0 AS "TotalSymbols:int", 0 AS "RecognizedSymbols:int", 0 AS "UncertainSymbols:int", 0 AS "VerificationSymbols:int",
   0 AS "HasAssemblingError:bit", d.ErrorText <> '' AS "HasProcessingError:bit", 0 AS "HasRuleError:bit", 0 AS "HasRuleWarning:bit",
   d.ErrorText
 FROM Documents d JOIN Batches b ON b.Id = d.BatchId
@@ -774,3 +775,14 @@ ORDER BY bp.Name;
 SELECT DISTINCT bp.Value AS Name FROM BatchProperties bp JOIN Batches b ON b.Id = bp.BatchId
 WHERE (@projectId = -1 OR b.ProjectId = @projectId) AND bp.Name = @batchParameterName AND (@prefix IS NULL OR bp.Value LIKE @prefix || '%')
 ORDER BY bp.Value;
+
+-- the productivity box of the console's summary: what was made in the current and the previous day
+-- PROCEDURE Productivity_Get
+WITH P(Period, S, F) AS (SELECT 1, date2ft(@currentDateStart), date2ft(@currentDateFinish)
+                        UNION ALL SELECT 2, date2ft(@prevDateStart), date2ft(@prevDateFinish))
+SELECT P.Period AS "Period:int",
+  (SELECT COUNT(*) FROM Batches b WHERE b.CreationDate BETWEEN P.S AND P.F) AS "BatchCount:int",
+  (SELECT COUNT(*) FROM Documents d JOIN Batches b ON b.Id = d.BatchId WHERE b.CreationDate BETWEEN P.S AND P.F) AS "DocCount:int",
+  (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId JOIN Batches b ON b.Id = d.BatchId
+     WHERE b.CreationDate BETWEEN P.S AND P.F) AS "PageCount:int"
+FROM P ORDER BY P.Period;
