@@ -91,8 +91,9 @@ public class BasePage : Page
             GridView grid = child as GridView;
             if (grid != null && _grids.Add(grid))
                 grid.DataBinding += delegate(object sender, EventArgs e) { forgetBoundProperties(grid); };
-            // the children of data-bound and composite controls would be made (and bound) by asking for them
-            if (!(child is BaseDataBoundControl) && !(child is CompositeControl))
+            // the children of data-bound and composite controls (repeaters and data lists too) would be made
+            // (and bound) by asking for them: before view state is loaded, a repeater would come back empty
+            if (!(child is BaseDataBoundControl) && !(child is CompositeControl) && !(child is Repeater) && !(child is BaseDataList))
                 hookDataSources(child);
         }
     }

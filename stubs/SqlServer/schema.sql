@@ -50,6 +50,9 @@ INSERT OR IGNORE INTO RoleTypes (Type, Name) VALUES
   (1, 'Scanning Operator'), (2, 'Verifier'), (3, 'Corrector'), (4, 'Assembly Corrector'), (5, 'Batch Corrector'),
   (6, 'Senior Corrector'), (7, 'Server Processor'), (8, 'Settings Editor'), (9, 'Monitoring Operator'),
   (10, 'Administrator');
+-- 11: a role the console never offers (its role lists drop the role with Id 11); 13: the application
+-- server's front-office operator
+INSERT OR IGNORE INTO RoleTypes (Type, Name) VALUES (11, 'Internal'), (13, 'Front Office Operator');
 -- default names of the stage types
 CREATE TABLE IF NOT EXISTS StageTypes (Type INTEGER PRIMARY KEY, Name TEXT NOT NULL);
 INSERT OR IGNORE INTO StageTypes (Type, Name) VALUES
