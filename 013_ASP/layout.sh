@@ -24,3 +24,6 @@ cp -r "$here/site/." "$dst/"
 out="$here/bin/Debug"
 cp "$out"/Administration.dll "$out"/AjaxControlToolkit.dll "$out"/Microsoft.ReportViewer.WebForms.dll "$dst/bin/"
 cp "$root"/stubs/WindowsAuthentication/bin/Debug/net48/WindowsAuthenticationStandIn.dll "$dst/bin/"
+# Downloads page: the scanning station's install folder (007's launcher with its ClickOnce stand-in and
+# stubs/ScanStationFC), beside the deployment manifest of site/ScanStationInstall
+cp "$root"/007_ScanStationFCLaunch/bin/Debug/net48/{ScanStationFCLauncher.exe,ScanStationFCLauncher.exe.config,Stubs.ClickOnce.dll,ScanStationFC.exe,ScanStationFC.exe.config} "$dst/ScanStationInstall/"
