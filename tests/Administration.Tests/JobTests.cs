@@ -14,6 +14,9 @@ namespace Administration.Tests
                 site.Get("DefaultPage.aspx");
                 Assert.Equal(HttpStatusCode.OK, site.Status);
                 Assert.EndsWith("Summary.aspx", site.Url);
+                // the dashboard shows once a project is chosen
+                site.PostBack("projectsList", "projectsList", "1");
+                Assert.Equal(HttpStatusCode.OK, site.Status);
                 Assert.Contains("Productivity", site.Text);
                 // no licence is held: the licence box says so
                 Assert.Contains("Inaccessible data", site.Text);

@@ -52,6 +52,35 @@ namespace Administration.Tests
             return this;
         }
 
+        /// <summary>
+        /// Posts the page's form back as the browser does when a control named like
+        /// <paramref name="target"/> (the end of its name) raises a post-back, with the given field values.
+        /// </summary>
+        public Site PostBack(string target, params string[] nameValues)
+        {
+            var fields = new System.Collections.Generic.Dictionary<string, string>();
+            foreach (Match m in Regex.Matches(Html, "<input[^>]*type=\"hidden\"[^>]*>"))
+            {
+                Match n = Regex.Match(m.Value, "name=\"([^\"]+)\"");
+                Match v = Regex.Match(m.Value, "value=\"([^\"]*)\"");
+                if (n.Success)
+                    fields[WebUtility.HtmlDecode(n.Groups[1].Value)] = v.Success ? WebUtility.HtmlDecode(v.Groups[1].Value) : "";
+            }
+            fields["__EVENTTARGET"] = FullName(target);
+            for (int i = 0; i + 1 < nameValues.Length; i += 2)
+                fields[FullName(nameValues[i])] = nameValues[i + 1];
+            HttpResponseMessage r = _client.PostAsync(Url, new FormUrlEncodedContent(fields)).Result;
+            Status = r.StatusCode;
+            Html = r.Content.ReadAsStringAsync().Result;
+            return this;
+        }
+
+        private string FullName(string end)
+        {
+            Match m = Regex.Match(Html, "name=\"([^\"]*\\$" + Regex.Escape(end) + ")\"");
+            return m.Success ? WebUtility.HtmlDecode(m.Groups[1].Value) : end;
+        }
+
         public void Dispose()
         {
             _client.Dispose();
