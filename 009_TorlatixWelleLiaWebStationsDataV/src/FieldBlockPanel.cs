@@ -8,7 +8,7 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 {
 	/// <summary>
 	/// Shows the current field of the context verification stage as one FieldBlockTextEditor per text block, and
-	/// writes the operator's edits back into the field. The blocks of a field text are separated by U+E019; block i
+	/// writes the operator's edits back into the field when the field is left or saved. The blocks of a field text are separated by U+E019; block i
 	/// is drawn with paragraph rectangle i and context rectangle i (the last one where the field has fewer).
 	/// </summary>
 	public class FieldBlockPanel
@@ -52,18 +52,23 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 		/// </summary>
 		public void Redraw()
 		{
-			clearEditors();
-
 			ContextVerificationObject field = currentFieldOrNull();
+			// A redraw of the field being edited keeps the operator's edits that are not saved yet.
+			string text = field != null ? field.Text : null;
+			List<SymbolProperties> flags = field != null ? field.SymbolFlags : null;
+			if (field != null && ReferenceEquals(field, _shownField))
+				collectText(false, out text, out flags);
+
+			clearEditors();
 			if (field == null)
 				return;
 
 			_shownField = field;
-			string[] blocks = field.Text.Split(BlockSeparator);
+			string[] blocks = text.Split(BlockSeparator);
 			int start = 0;
 			for (int i = 0; i < blocks.Length; i++)
 			{
-				List<SymbolProperties> blockFlags = field.SymbolFlags.GetRange(start, blocks[i].Length);
+				List<SymbolProperties> blockFlags = flags.GetRange(start, blocks[i].Length);
 				ObjectRectangle imageRect = field.ParagraphRects[Math.Min(i, field.ParagraphRects.Count - 1)];
 				ObjectRectangle contextRect = field.ContextRects[Math.Min(i, field.ContextRects.Count - 1)];
 				FieldBlockTextEditor editor = new FieldBlockTextEditor(blocks[i], blockFlags, imageRect, contextRect, i);

@@ -79,7 +79,7 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
             // Decode ticket from Base64 string.
             byte[] bytesTicket = Convert.FromBase64String(cookie);
 
-            string sInitVectorBase64 = "AAAAAAAAAAAAAAAAAAAAAA==";
+            string sInitVectorBase64 = NonLocalizedStrings.SessionTag;
                       
             byte[] bytesIV = Convert.FromBase64String(sInitVectorBase64);
 
