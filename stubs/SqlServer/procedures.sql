@@ -637,6 +637,7 @@ WITH Work AS (
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int",
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "DocumentCount:int",
+  (SELECT COUNT(*) FROM Documents d WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "DocCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId
      WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "PageCount:int",
   SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
@@ -675,7 +676,9 @@ ORDER BY u.Name, b.Id;
 -- PROCEDURE EventLog_GetBatchesReport
 SELECT s.Name AS StageName, s.Type AS "StageType:int", COUNT(*) AS "BatchsCount:int",
   SUM((SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id)) AS "DocCount:int",
-  SUM((SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id)) AS "PageCount:int"
+  SUM((SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id)) AS "PageCount:int",
+  SUM((SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id)) AS "Docs:int",
+  SUM((SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id)) AS "Pages:int"
 FROM Batches b
   JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
                            AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
