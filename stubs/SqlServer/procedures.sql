@@ -313,7 +313,7 @@ WHERE COALESCE(@details, @workstation, @roleId, @documentId) IS NOT NULL;
 
 -- @projectAssociate: '0' events of the project, '1' events of no project, '2' both
 -- PROCEDURE EventLog_GetEventsSorted
-SELECT Id, Date AS "Date:datetime", EventType AS "EventType:int", EventType AS "EventName:nvarchar", Comment, Details,
+SELECT Id, Date AS "Date:datetime", EventType AS "EventType:int", Comment, Details,
   UserId AS "UserId:int", UserName, Workstation, COALESCE(RoleType, 0) AS "RoleType:int", RoleName,
   BatchId AS "BatchId:int", BatchName, DocumentId AS "DocumentId:int", COALESCE(DocumentId, 0) AS "DocId:int",
   COALESCE(TaskId, 0) AS "TaskId:int", COALESCE(SessionId, 0) AS "SessionId:int", ProjectId AS "ProjectId:int",
@@ -361,7 +361,7 @@ ORDER BY e.Time DESC, e.Id DESC;
 
 -- errors (event type 10)
 -- PROCEDURE EventLog_GetErrors EventLog_GetAllErrors
-SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int", e.Type AS "EventName:nvarchar",
+SELECT e.Id, ft2date(e.Time) AS "Date:datetime", e.Type AS "EventType:int",
   e.Message AS Comment, e.Message AS Description, x.Details, u.Name AS UserName, COALESCE(x.RoleId, 0) AS "RoleType:int", x.Workstation, rt.Name AS RoleName, NULLIF(e.BatchId, 0) AS "BatchId:int", b.Name AS BatchName,
   x.DocumentId AS "DocumentId:int"
 FROM EventLog e LEFT JOIN EventLogDetails x ON x.EventId = e.Id LEFT JOIN Users u ON u.Id = e.UserId
@@ -390,7 +390,7 @@ DELETE FROM EventLog;
 -- PROCEDURE Batch_GetSortedBatches
 SELECT Id, BatchId AS "BatchId:int", Name, BatchName, CreationDate AS "CreationDate:datetime", Priority AS "Priority:int",
   ProjectId AS "ProjectId:int", BatchTypeId AS "BatchTypeId:int", BatchTypeName, StageName, COALESCE(StageType, 0) AS "StageType:int",
-  UserName, NULL AS "PriorityName:nvarchar", DocCount AS "DocCount:int", PageCount AS "PageCount:int",
+  UserName, DocCount AS "DocCount:int", PageCount AS "PageCount:int",
   0 AS "AssemblingErrorDocs:int", 0 AS "AssemblingErrorPages:int",
   ProcErrorDocs AS "ProcErrorDocs:int", ProcErrorPages AS "ProcErrorPages:int",
   0 AS "RuleErrorDocs:int", 0 AS "RuleErrorPages:int", 0 AS "RuleWarningDocs:int", 0 AS "RuleWarningPages:int"
@@ -488,8 +488,8 @@ WHERE d.BatchId = @batchId ORDER BY d.DocIndex, d.Id;
 SELECT t.Id, t.BatchId AS "BatchId:int", b.Name AS BatchName,
   (SELECT COUNT(*) FROM TaskDocuments td WHERE td.TaskId = t.Id) AS "DocCount:int",
   (SELECT COUNT(*) FROM TaskDocuments td JOIN Pages p ON p.DocumentId = td.DocumentId WHERE td.TaskId = t.Id) AS "PageCount:int",
-  t.Priority AS "Priority:int", NULL AS "PriorityName:nvarchar", su.Name AS SessionUserName, s.Name AS StageName,
-  COALESCE(s.Type, 0) AS "StageType:int", t.Status AS "State:int", NULL AS "StateName:nvarchar", u.Name AS UserName,
+  t.Priority AS "Priority:int", su.Name AS SessionUserName, s.Name AS StageName,
+  COALESCE(s.Type, 0) AS "StageType:int", t.Status AS "State:int", u.Name AS UserName,
   ft2date(t.CreationTime) AS "CreationDate:datetime"
 FROM Tasks t JOIN Batches b ON b.Id = t.BatchId
   LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = t.StageExternalId
