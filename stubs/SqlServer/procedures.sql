@@ -619,7 +619,7 @@ WITH Work AS (
 SELECT w.TaskId AS "TaskId:int", w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchTypeName,
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = w.BatchId) AS "PageCount:int",
-  0 AS "UncertainSymbolCount:int", w.Seconds AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
+  0 AS "UncertainSymbolCount:int", w.Seconds AS "TotalTime:int",
   ft2date(w.Time) AS "Date:datetime", s.Name AS StageName, COALESCE(s.Type, 0) AS "StageType:int",
   0 AS "RuleErrorDocCount:int", 0 AS "RuleWarningDocCount:int", 0 AS "AssemblingErrorDocCount:int"
 FROM Work w JOIN Users u ON u.Id = w.UserId LEFT JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
@@ -640,8 +640,9 @@ SELECT w.UserId AS "UserId:int", u.Name AS UserName, COUNT(*) AS "TaskCount:int"
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "DocCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId
      WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "PageCount:int",
-  SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar", NULL AS "Speed:nvarchar",
-  0 AS "RuleErrorDocCount:int", 0 AS "RuleWarningDocCount:int", 0 AS "AssemblingErrorDocCount:int"
+  SUM(w.Seconds) AS "TotalTime:int",
+  0 AS "RuleErrorDocCount:int", 0 AS "RuleWarningDocCount:int", 0 AS "AssemblingErrorDocCount:int",
+  0 AS "RuleErrors:int", 0 AS "RuleWarnings:int", 0 AS "AssemblingErrors:int", 0 AS "UncertainSymbolCount:int"
 FROM Work w JOIN Users u ON u.Id = w.UserId
 GROUP BY w.UserId ORDER BY u.Name;
 
@@ -655,7 +656,7 @@ WITH Work AS (
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchType, bt.Name AS BatchTypeName,
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = w.BatchId) AS "PageCount:int",
-  COUNT(*) AS "TaskCount:int", SUM(w.Seconds) AS "TotalTime:int", NULL AS "TotalTimeInHours:nvarchar"
+  COUNT(*) AS "TaskCount:int", SUM(w.Seconds) AS "TotalTime:int"
 FROM Work w JOIN Users u ON u.Id = w.UserId JOIN Batches b ON b.Id = w.BatchId LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
 WHERE @batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId
 GROUP BY w.UserId, w.BatchId ORDER BY u.Name, b.Name;
