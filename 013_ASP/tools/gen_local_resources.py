@@ -23,7 +23,8 @@ def english(v):
     return v is not None and v.strip() != '' and all(ord(c) < 128 for c in v) and '<%' not in v
 
 # texts of a few keys whose words alone read badly
-TEXTS = {'MSG_USER_DOESNT_HAVE_ADMIN_PERMISSION.Text': 'You have no permission to use this page. Ask an administrator for access.',
+TEXTS = {'MSG_NO_SLABATCHS': 'No batches with a processing deadline',
+         'MSG_USER_DOESNT_HAVE_ADMIN_PERMISSION.Text': 'You have no permission to use this page. Ask an administrator for access.',
          'SELECT_PROJECT_ITEM.Text': '<Select a project>',
          # read by code only (Notifications, UsersPrincipal)
          'UNSUBSCRIBE_CONFIRM_MSG': 'Switch this notification off and remove its recipients?',
@@ -60,6 +61,9 @@ for f in views:
             put(fn, rk.group(1) + '.Title', t.group(1) if t else None)
     # local resource expressions: <%$ Resources:KEY %> (no class name)
     for lm in re.finditer(r'<%\$\s*Resources\s*:\s*([^,%\s]+)\s*%>', s):
+        put(fn, lm.group(1), None)
+    # keys that the view's binding expressions read: <%# GetLocalResourceString("KEY") %>
+    for lm in re.finditer(r'GetLocalResource(?:Object|String)\("([^"]+)"\)', s):
         put(fn, lm.group(1), None)
     body = re.sub(r'<%@[^%]*%>', '', s)
     for em in re.finditer(r'<([\w:]+)((?:[^>"\']|"[^"]*"|\'[^\']*\')*?)(/?)>', body):
