@@ -105,7 +105,7 @@ namespace Torlatix.WelleLia.WebStations.DataVerification {
                     initKeysAndPrompt(Key.Enter, ModifierKeys.Control, Resources.StringRes.CtrlEnterHotKey); break;
                 // Shift+Enter shows the same prompt text as Ctrl+Enter.
                 case Shortcut.ShiftEnter:
-                    initKeysAndPrompt(Key.Enter, ModifierKeys.Shift, Resources.StringRes.CtrlEnterHotKey); break;
+                    initKeysAndPrompt(Key.Enter, ModifierKeys.Shift, Resources.StringRes.ShiftEnterHotKey); break;
                 case Shortcut.CtrlAltF:
                     initKeysAndPrompt(Key.F, ModifierKeys.Control | ModifierKeys.Alt, Resources.StringRes.CtrlAltFHotKey); break;
                 case Shortcut.F2:
