@@ -24,6 +24,23 @@ namespace Administration.Tests
         }
 
         [Fact]
+        public void SavedTaskFilterIsCreatedAppliedAndDeleted()
+        {
+            string name = "Urgent " + System.Guid.NewGuid().ToString("N").Substring(0, 6);
+            using (var site = new Site("Administrator", "admin"))
+            {
+                site.Get("Summary.aspx").PostBack("projectsList", "projectsList", "1");
+                site.Get("Tasks.aspx").PostBack("btnNew");
+                Assert.Contains("New Filter Creation", site.Text);
+                site.PostBack("btnSave", "txtFilterName", name);
+                Assert.EndsWith("Tasks.aspx", site.Url);
+                Assert.Contains(name, site.Text);
+                site.PostBack("btnDelete");
+                Assert.DoesNotContain(name, site.Text);
+            }
+        }
+
+        [Fact]
         public void UserWithoutMonitoringPermissionIsDenied()
         {
             using (var site = new Site("scanner", "scanner"))

@@ -54,9 +54,9 @@ namespace Administration.Tests
 
         /// <summary>
         /// Posts the page's form back as the browser does when a control named like
-        /// <paramref name="target"/> (the end of its name) raises a post-back, with the given field values.
+        /// <paramref name="eventTarget"/> (the end of its name) raises a post-back, with the given field values.
         /// </summary>
-        public Site PostBack(string target, params string[] nameValues)
+        public Site PostBack(string eventTarget, params string[] nameValues)
         {
             var fields = new System.Collections.Generic.Dictionary<string, string>();
             foreach (Match m in Regex.Matches(Html, "<input[^>]*type=\"hidden\"[^>]*>"))
@@ -66,12 +66,18 @@ namespace Administration.Tests
                 if (n.Success)
                     fields[WebUtility.HtmlDecode(n.Groups[1].Value)] = v.Success ? WebUtility.HtmlDecode(v.Groups[1].Value) : "";
             }
-            fields["__EVENTTARGET"] = FullName(target);
+            fields["__EVENTTARGET"] = FullName(eventTarget);
             for (int i = 0; i + 1 < nameValues.Length; i += 2)
                 fields[FullName(nameValues[i])] = nameValues[i + 1];
-            HttpResponseMessage r = _client.PostAsync(Url, new FormUrlEncodedContent(fields)).Result;
+            // the form posts to its action (another page after a server-side transfer)
+            Match action = Regex.Match(Html, "<form[^>]*action=\"([^\"]*)\"");
+            Uri postUri = action.Success ? new Uri(new Uri(Url), WebUtility.HtmlDecode(action.Groups[1].Value)) : new Uri(Url);
+            HttpResponseMessage r = _client.PostAsync(postUri, new FormUrlEncodedContent(fields)).Result;
             Status = r.StatusCode;
+            Url = postUri.ToString();
             Html = r.Content.ReadAsStringAsync().Result;
+            if ((int)r.StatusCode >= 300 && (int)r.StatusCode < 400 && r.Headers.Location != null)
+                return Get(new Uri(postUri, r.Headers.Location).ToString().Substring(Root.Length));
             return this;
         }
 
