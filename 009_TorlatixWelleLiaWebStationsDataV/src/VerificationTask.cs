@@ -611,12 +611,13 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 		}
 
 		/// <summary>
-		/// The parent checkmark group reference is the part before the last backslash; the match
-		/// inside the group ignores case. Returns null if there is no backslash or no match.
+		/// The parent checkmark group reference is the part before the last id-parts separator (the
+		/// one a checkmark's reference is built with); the match inside the group ignores case.
+		/// Returns null if there is no separator or no match.
 		/// </summary>
 		CheckmarkObject findCheckmark(string referenceString)
 		{
-			int separatorIndex = referenceString.LastIndexOf('\\');
+			int separatorIndex = referenceString.LastIndexOf(TaskXmlSchema.IdPartsSeparator);
 			if (separatorIndex == -1)
 			{
 				return null;
