@@ -43,6 +43,7 @@ stop_pid() {  # stop_pid <pidfile>: ends the process recorded there (started by 
 stop_all() {
   # >>> extra services: stop (add a line per service, e.g. stop_pid "$RUN/sqlserver.pid")
   stop_pid "$RUN/sqlserver.pid"
+  stop_pid "$RUN/slapd.pid"
   # <<< extra services: stop
   stop_pid "$RUN/fastcgi.pid"
   stop_pid "$RUN/nginx/nginx.pid"
@@ -147,6 +148,9 @@ echo $! > "$RUN/sqlserver.pid"
 for _ in $(seq 100); do (exec 3<>"/dev/tcp/127.0.0.1/$SQLSERVER_PORT") 2>/dev/null && break; sleep 0.1; done
 (exec 3<>"/dev/tcp/127.0.0.1/$SQLSERVER_PORT") 2>/dev/null || { echo "the database stand-in does not answer; see .run/sqlserver.log" >&2; exit 1; }
 # <<< database stand-in
+# >>> directory (stubs/Ldap): Debian's slapd on 127.0.0.1:$LDAP_PORT, seeded with the users and groups the console imports
+bash stubs/Ldap/start.sh "$RUN" "${LDAP_PORT:-389}" >"$RUN/slapd.log" 2>&1 || echo "the directory does not start; see .run/slapd.log" >&2
+# <<< directory
 # <<< extra services: start
 
 echo "web system started (nginx 127.0.0.1:80, fastcgi-mono-server4 127.0.0.1:$FCGI_PORT; logs in .run/)"
