@@ -1,9 +1,15 @@
 using System;
+using System.Xml.Serialization;
 
 /// <summary>
-/// A parameter of a custom report, whatever its value type (CustomReportParameter&lt;T&gt;).
+/// A parameter of a custom report, whatever its value type (CustomReportParameter&lt;T&gt;). The
+/// report travels to CustomReportShow.aspx as XML (Utility.ObjectToXmlString), so the serializer is
+/// told the parameter types CustomReportHelper makes.
 /// </summary>
 [Serializable]
+[XmlInclude(typeof(CustomReportParameter<int?>))]
+[XmlInclude(typeof(CustomReportParameter<string>))]
+[XmlInclude(typeof(CustomReportParameter<DateTime?>))]
 public abstract class CustomReportParameterBase
 {
     public abstract string Name { get; set; }
