@@ -24,6 +24,7 @@ def english(v):
 
 # texts of a few keys whose words alone read badly
 TEXTS = {'MSG_NO_SLABATCHS': 'No batches with a processing deadline',
+         'CUSTOM_PARAMETERS_LIST_PROMPT.Text': 'Parameters:',
          'MSG_USER_DOESNT_HAVE_ADMIN_PERMISSION.Text': 'You have no permission to use this page. Ask an administrator for access.',
          'SELECT_PROJECT_ITEM.Text': '<Select a project>',
          # read by code only (Notifications, UsersPrincipal)
