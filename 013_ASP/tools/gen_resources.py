@@ -43,6 +43,7 @@ FIT = {'Resource': {
     # DB-connection page: the success alert is a double-quoted script string and gets no values; the
     # version texts follow the database name and the first one passes the version
     'MSG_TESTCONNECTION_SUCCEEDED': 'Test Connection Succeeded.',
+    'MSG_DELETE_PROJECT_CONFIRM': 'Do you want to delete the selected project?',
     'MSG_DATABASE_VERSION': ' - database version {0}',
     'MSG_DATABASE_VERSION_UNKNOWN': ' - database version unknown. Please upgrade database to the required version.',
     'MSG_DATABASE_VERSION_CURRENT_AND_REQUIRED': ' - current version: {0}. Required version: {1}. Please upgrade database to the required version and retry.',
