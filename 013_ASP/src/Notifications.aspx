@@ -80,7 +80,8 @@
             <td><asp:TextBox ID="txtSMTPPassword" runat="server" TextMode="Password" Width="250px"></asp:TextBox></td></tr>
         <tr><td><asp:Label ID="lblSmtpPasswordRepeat" runat="server" Text="Repeat password:" meta:resourcekey="SMTP_PASSWORD_REPEAT_LABEL"></asp:Label></td>
             <td><asp:TextBox ID="txtSMTPPasswordRepeat" runat="server" TextMode="Password" Width="250px"></asp:TextBox>
-                <asp:CustomValidator ID="cvPassword" runat="server" Display="Dynamic" ErrorMessage="The passwords differ" ValidationGroup="MailSettings" meta:resourcekey="PASSWORD_VALIDATOR"></asp:CustomValidator></td></tr>
+                <asp:CustomValidator ID="cvPassword" runat="server" Display="Dynamic" ErrorMessage="The passwords differ" ValidationGroup="MailSettings" meta:resourcekey="PASSWORD_VALIDATOR"></asp:CustomValidator>
+                <asp:CompareValidator ID="cmpPassword" runat="server" ControlToValidate="txtSMTPPasswordRepeat" ControlToCompare="txtSMTPPassword" Display="Dynamic" ErrorMessage="The passwords differ" ValidationGroup="MailSettings" meta:resourcekey="PASSWORD_VALIDATOR"></asp:CompareValidator></td></tr>
         <tr><td colspan="2">
             <asp:Button ID="btnStoreMailSettings" runat="server" Text="Save" OnClick="btnStoreMailSettings_Click" ValidationGroup="MailSettings" SkinID="LeftButton" meta:resourcekey="STORE_BUTTON" />
             <asp:Button ID="btnCancelMailSettings" runat="server" Text="Cancel" OnClick="btnCancelMailSettings_Click" CausesValidation="false" SkinID="RightButton" meta:resourcekey="CANCEL_BUTTON" />

@@ -109,6 +109,9 @@ namespace Administration.Service.Tests
         {
             using (var b = new Browser())
             {
+                // a repeated password that differs is refused
+                b.Get("Notifications.aspx").Post("txtSmtpServer=127.0.0.1", "txtSMTPLogin=nobody", "txtSMTPPassword=secret", "txtSMTPPasswordRepeat=other", "btnStoreMailSettings=Store");
+                Assert.Contains("The passwords differ", b.Errors);
                 b.Get("Notifications.aspx").Post("txtSmtpServer=127.0.0.1", "txtSMTPPort=25", "txtSMTPLogin=mailer", "txtSMTPPassword=secret", "txtSMTPPasswordRepeat=secret", "btnStoreMailSettings=Store");
                 string login = (string)Browser.Scalar("SELECT Value FROM Settings WHERE Name = 'SMTPLogin'");
                 Assert.NotEqual("mailer", login);

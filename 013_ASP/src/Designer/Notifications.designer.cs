@@ -14,6 +14,7 @@ public partial class Notifications
     protected global::System.Web.UI.WebControls.Button btnCancelMailSettings;
     protected global::System.Web.UI.WebControls.Button btnStore;
     protected global::System.Web.UI.WebControls.Button btnStoreMailSettings;
+    protected global::System.Web.UI.WebControls.CompareValidator cmpPassword;
     protected global::System.Web.UI.WebControls.Content dataContent;
     protected global::System.Web.UI.WebControls.Label lblHeader;
     protected global::System.Web.UI.WebControls.Label lblLicenseDaysAdditional;
