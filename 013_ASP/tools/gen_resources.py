@@ -38,6 +38,8 @@ FIT = {'Resource': {
     'MSG_REPORT_FILTER_FINISH_DATE': 'Finish Date {0}',
     # the failed assertion's message follows
     'MSG_INTERNAL_PROGRAM_ERROR': 'Internal programm error.<br/>{0}',
+    # the print version of a batch's documents names the batch
+    'MSG_BATCH_DOCUMENTS_REPORT_TITLE': 'Documents Report of batch {0}',
     # the exceptions report's filter text puts the name after it
     'MSG_EXCEPTIONS_REPORT_LBL_SENIOR_OPERATOR': 'Senior Operator',
     # DB-connection page: the success alert is a double-quoted script string and gets no values; the
