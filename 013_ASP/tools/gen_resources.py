@@ -35,6 +35,20 @@ FIT = {'Resource': {
     'PERMISSIONSREQUEST_MSG_FORMAT': 'Permission requests: {0}',
     # the report filter descriptions pass the date
     'MSG_REPORT_FILTER_START_DATE': 'Start Date {0}',
+    # the other parts of a filter's description pass their value too, and the custom report page its name
+    'MSG_REPORT_FILTER_BATCH_TYPE': 'Batch Type {0}',
+    'MSG_REPORT_FILTER_OPERATOR': 'Operator {0}',
+    'MSG_REPORT_FILTER_STAGE': 'Stage {0}',
+    'MSG_REPORT_FILTER_ROLE': 'Role {0}',
+    'MSG_REPORT_FILTER_WORKSTATION': 'Workstation {0}',
+    'MSG_REPORT_FILTER_PRIORITY': 'Priority {0}',
+    'MSG_REPORT_FILTER_TASK_STATE': 'Task State {0}',
+    'MSG_REPORT_FILTER_EVENT_TYPE': 'Event Type {0}',
+    'MSG_REPORT_FILTER_BATCH': 'Batch {0}',
+    'MSG_REPORT_FILTER_ERROR_DESCRIPTION': 'Error Description {0}',
+    'MSG_REPORT_FILTER_DOCUMENTID': 'Document ID {0}',
+    'MSG_REPORT_FILTER_STAGE_IDS': 'Stages {0}',
+    'MSG_CUSTOMREPORT_TITLE': 'Custom Report: {0}',
     'MSG_REPORT_FILTER_FINISH_DATE': 'Finish Date {0}',
     # the failed assertion's message follows
     'MSG_INTERNAL_PROGRAM_ERROR': 'Internal programm error.<br/>{0}',
