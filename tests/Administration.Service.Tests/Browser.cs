@@ -118,12 +118,12 @@ namespace Administration.Service.Tests
             return this;
         }
 
-        /// <summary>The validators that show their message on the last page.</summary>
+        /// <summary>The validators (red, shown) that show their message on the last page.</summary>
         public string[] Errors
         {
             get
             {
-                return Regex.Matches(Html, "<span[^>]*id=\"[^\"]*(?:Validator|validator)[^\"]*\"([^>]*)>([^<]*)<").Cast<Match>()
+                return Regex.Matches(Html, "<span([^>]*style=\"color:Red;[^\"]*\"[^>]*)>([^<]+)<").Cast<Match>()
                     .Where(m => !m.Groups[1].Value.Contains("display:none") && !m.Groups[1].Value.Contains("visibility:hidden"))
                     .Select(m => WebUtility.HtmlDecode(m.Groups[2].Value)).ToArray();
             }

@@ -9,9 +9,43 @@ namespace Administration.Service.Tests
     /// <summary>The Service menu's jobs, as an administrator does them in the running console.</summary>
     public class ServiceJobTests
     {
+        /// <summary>The server's open sessions, closed through the console's own client of the application server
+        /// (as the sessions page closes them): the database can be changed only while none is open.</summary>
+        static void CloseAllSessions()
+        {
+            var server = new WelleLiaWebServices.WelleLiaWebServices
+            {
+                Url = "http://127.0.0.1/WelleLia11/Server/WebServices.dll?Handler=Default",
+                Credentials = new NetworkCredential("Administrator", "admin"), PreAuthenticate = true
+            };
+            object id;
+            while ((id = Browser.Scalar("SELECT Id FROM Sessions ORDER BY Id LIMIT 1")) != null)
+                server.CloseSession(Convert.ToInt32(id));
+        }
+
+        [Fact]
+        public void DatabaseIsNotChangedWhileASessionIsOpen()
+        {
+            int session = Stations.OpenSession();
+            try
+            {
+                using (var b = new Browser())
+                {
+                    b.Get("DBConnection.aspx").Post("bntConnect=Connect");
+                    b.Post("txtSQLServer=127.0.0.1", "txtDBName=WelleLia", "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
+                    Assert.Contains("You cannot change DB while session exists!", b.Errors);
+                }
+            }
+            finally
+            {
+                Stations.CloseSession(session);
+            }
+        }
+
         [Fact]
         public void DatabaseConnectionIsTestedAndConnected()
         {
+            CloseAllSessions();
             using (var b = new Browser())
             {
                 // a wrong server: the test connection of the creation view reports that it does not answer
@@ -29,14 +63,8 @@ namespace Administration.Service.Tests
                 Assert.Contains("WelleLia - database version 76", b.Text);
                 b.Post("btnRefreshProjects=Refresh");
                 Assert.Contains(">Invoices</option>", b.Html);
-            }
-        }
 
-        [Fact]
-        public void OracleIsRefusedByTheServer()
-        {
-            using (var b = new Browser())
-            {
+                // Oracle: the server has none
                 b.Get("DBConnection.aspx").Post("btnCreate=Create");
                 b.PostBack("rbtnOracle", "sqlType=rbtnOracle");
                 b.Post("txtSQLServer=127.0.0.1", "loginTypesList=2", "txtUserName=system", "txtPassword=x", "btnTestConnection=Test");

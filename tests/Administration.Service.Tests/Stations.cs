@@ -10,12 +10,29 @@ namespace Administration.Service.Tests
     {
         const string Root = "http://127.0.0.1";
 
-        /// <summary>A batch a scanning operator made and never sent on: its one document is in no task.</summary>
-        public static int BatchWithFreeDocument()
+        static WelleLiaWebServiceApiVersion2 Api()
         {
             var api = new WelleLiaWebServiceApiVersion2 { Url = Root + "/WelleLia11/Server/WebServices.dll?Handler=Version2", CookieContainer = new CookieContainer(), PreAuthenticate = true };
             api.CookieContainer.SetCookies(new Uri(Root), "WelleLiaTmpClip=127.0.0.1");
             api.Credentials = new NetworkCredential("scanner", "scanner");
+            return api;
+        }
+
+        /// <summary>A scanning station's session.</summary>
+        public static int OpenSession()
+        {
+            return Api().OpenSessionEx(13, 11);
+        }
+
+        public static void CloseSession(int session)
+        {
+            Api().CloseSession(session);
+        }
+
+        /// <summary>A batch a scanning operator made and never sent on: its one document is in no task.</summary>
+        public static int BatchWithFreeDocument()
+        {
+            var api = Api();
             int session = api.OpenSessionEx(13, 11);
             try
             {
