@@ -62,7 +62,26 @@ namespace Administration.Service.Tests
                     fields.Add(new KeyValuePair<string, string>(name, value));
             }
             string action = WebUtility.HtmlDecode(Regex.Match(Html, "<form[^>]*action=\"([^\"]*)\"").Groups[1].Value);
-            var request = new HttpRequestMessage(HttpMethod.Post, new Uri(new Uri(Url), action)) { Content = new FormUrlEncodedContent(fields) };
+            HttpContent content = new FormUrlEncodedContent(fields);
+            // a value "@name:text" is a file of that name and text (the form is then sent as multipart data)
+            if (fields.Any(f => f.Value != null && f.Value.StartsWith("@")))
+            {
+                var multipart = new MultipartFormDataContent();
+                foreach (var f in fields)
+                {
+                    if (f.Value != null && f.Value.StartsWith("@"))
+                    {
+                        int colon = f.Value.IndexOf(':');
+                        var file = new ByteArrayContent(Encoding.UTF8.GetBytes(f.Value.Substring(colon + 1)));
+                        file.Headers.ContentType = new MediaTypeHeaderValue("application/octet-stream");
+                        multipart.Add(file, f.Key, f.Value.Substring(1, colon - 1));
+                    }
+                    else
+                        multipart.Add(new StringContent(f.Value), f.Key);
+                }
+                content = multipart;
+            }
+            var request = new HttpRequestMessage(HttpMethod.Post, new Uri(new Uri(Url), action)) { Content = content };
             return send(request);
         }
 

@@ -64,6 +64,11 @@ namespace Administration.Service.Tests
                 b.Post("btnRefreshProjects=Refresh");
                 Assert.Contains(">Invoices</option>", b.Html);
 
+                // an upgrade script goes to the server
+                string script = "Upgrade76to77-" + Guid.NewGuid().ToString("N").Substring(0, 6) + ".sql";
+                b.Post("btnUpgrade=Upgrade").Post("fileUpload=@" + script + ":-- upgrade", "btnSave=Save");
+                Assert.EndsWith(script, (string)Browser.Scalar("SELECT Value FROM ServerSettings WHERE Name = 'LastUpgradeScriptPath'"));
+
                 // Oracle: the server has none
                 b.Get("DBConnection.aspx").Post("btnCreate=Create");
                 b.PostBack("rbtnOracle", "sqlType=rbtnOracle");
