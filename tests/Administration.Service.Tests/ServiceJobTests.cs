@@ -57,9 +57,11 @@ namespace Administration.Service.Tests
                 Assert.Contains("Invalid character in database name", b.Text);
 
                 // connecting the stand-in's database: the server keeps it, and the console shows it with its version
+                // the database stand-in, as start.sh starts it
+                string server = "127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433");
                 b.Get("DBConnection.aspx").Post("bntConnect=Connect");
-                b.Post("txtSQLServer=127.0.0.1", "txtDBName=WelleLia", "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
-                Assert.Contains("127.0.0.1", b.Text);
+                b.Post("txtSQLServer=" + server, "txtDBName=WelleLia", "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
+                Assert.Contains(server, b.Text);
                 Assert.Contains("WelleLia - database version 76", b.Text);
                 b.Post("btnRefreshProjects=Refresh");
                 Assert.Contains(">Invoices</option>", b.Html);
