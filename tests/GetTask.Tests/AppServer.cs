@@ -60,7 +60,7 @@ namespace GetTask.Tests
             var batch = new Batch { Name = name, BatchTypeId = BatchTypeId, Priority = 0, Description = "", Properties = new Batch.PropertiesType() };
             batch.Properties.Add(new RegistrationProperty { Name = "Supplier", Value = supplier });
             int sessionId = OpenSession();
-            int id = Call<AddNewBatchExtCompletedEventArgs>((c, h) => c.AddNewBatchExtCompleted += h, c => c.AddNewBatchExtAsync(sessionId, ProjectId, batch, 0)).Result;
+            int id = Call<AddNewBatchExtCompletedEventArgs>((c, h) => c.AddNewBatchExtCompleted += h, c => c.AddNewBatchExtAsync(sessionId, ProjectId, batch, UserId)).Result;
             CloseSession(sessionId);
             return id;
         }

@@ -57,14 +57,16 @@ namespace VerificationStation.Tests
         }
 
         [Fact]
-        public void BatchListAndDocumentsNeedTheBatchListPermission()
+        public void BatchListAndDocumentsShowTheSharedBatches()
         {
-            int batchId = Server.NewBatch("Refused " + Guid.NewGuid().ToString("N").Substring(0, 8), 1);
+            string name = "Listed " + Guid.NewGuid().ToString("N").Substring(0, 8);
+            int batchId = Server.NewBatch(name, 1);
             var b = new Browser().LogOn("verifier", "Verifier");
             b.Get("Batches.aspx");
-            Assert.Contains("SelectProjectAndRole.aspx", b.Url);
+            Assert.Contains("Batches.aspx", b.Url);
+            Assert.Contains(name, b.Text);
             b.Get("Documents.aspx");
-            Assert.Contains("SelectProjectAndRole.aspx", b.Url);
+            Assert.Contains("Documents.aspx", b.Url);
         }
 
         [Fact]

@@ -2,14 +2,15 @@
 // data-verification apps use for document XML, page images and other streams. URL:
 // /WelleLia11/Server/FileService.dll (nginx rewrites it to FileService.ashx); authenticated as the SOAP services.
 // Requests are POSTed forms with the fields
-//   sessionId, projectId, batchId, objectType, streamName, objectId, objectVersion
-// a load sends them url-encoded (application/x-www-form-urlencoded) and gets the stream's bytes (404 when absent);
-// a save sends multipart/form-data with action=save, streamName Base64-encoded (UTF-8) and the content as the
-// file part "blob", and gets 200. Object types: 0 document, 1 page image, 2 template, 3 invoice settings,
-// 4 batch type, 5 page thumbnail, 8 task. Page images (1, 5) come from the pages added through API v2; a
-// page's text and every other stream is what was saved before; a batch type (4) that has no saved stream gets the
-// definition that API v2's GetBatchTypeXml gives.
+//   sessionId, projectId, batchId, objectType, streamName, objectId, objectVersion (or version)
+// a load sends them url-encoded (whatever content type it names) and gets the stream's bytes (404 when absent);
+// a save sends multipart/form-data (the boundary after ';' or ',') with action=save, streamName Base64-encoded
+// (UTF-16) and the content as the file part "blob", and gets 200. Object types: 0 document, 1 page image,
+// 2 template, 3 invoice settings, 4 batch type, 5 page thumbnail, 8 task. Page images (1 but *.xml, 5) come from
+// the pages added through API v2; a page's text and every other stream is what was saved before; a batch type (4)
+// that has no saved stream gets the definition that API v2's GetBatchTypeXml gives.
 using System;
+using System.Collections.Specialized;
 using System.IO;
 using System.Text;
 using System.Web;
@@ -27,17 +28,19 @@ namespace AppServer
             HttpRequest req = context.Request;
             HttpResponse resp = context.Response;
             if (req.HttpMethod != "POST") { Fail(resp, 405, "POST only."); return; }
+            if (req.ContentType.StartsWith("multipart/form-data,")) req.ContentType = "multipart/form-data;" + req.ContentType.Substring(20);
+            NameValueCollection form = req.Form["sessionId"] != null ? req.Form : HttpUtility.ParseQueryString(new StreamReader(req.InputStream).ReadToEnd());
             int sessionId, objectType, objectId, version;
-            if (!int.TryParse(req.Form["sessionId"], out sessionId) || !int.TryParse(req.Form["objectType"], out objectType) || !int.TryParse(req.Form["objectId"], out objectId))
+            if (!int.TryParse(form["sessionId"], out sessionId) || !int.TryParse(form["objectType"], out objectType) || !int.TryParse(form["objectId"], out objectId))
             { Fail(resp, 400, "sessionId, objectType and objectId are required."); return; }
-            int.TryParse(req.Form["objectVersion"], out version);
+            int.TryParse(form["objectVersion"] ?? form["version"], out version);
             if (Workflow.FindSession(sessionId) == null) { Fail(resp, 403, "Session " + sessionId + " does not exist."); return; }
-            string stream = req.Form["streamName"] ?? "";
-            bool save = "save".Equals(req.Form["action"], StringComparison.OrdinalIgnoreCase);
+            string stream = form["streamName"] ?? "";
+            bool save = "save".Equals(form["action"], StringComparison.OrdinalIgnoreCase);
 
             if (save)
             {
-                try { stream = Encoding.UTF8.GetString(Convert.FromBase64String(stream)); }
+                try { stream = Encoding.Unicode.GetString(Convert.FromBase64String(stream)); }
                 catch (FormatException) { Fail(resp, 400, "streamName is not Base64."); return; }
                 HttpPostedFile blob = req.Files["blob"];
                 if (blob == null) { Fail(resp, 400, "No blob part."); return; }
@@ -53,7 +56,7 @@ namespace AppServer
             }
 
             byte[] data = Store.Scalar<byte[]>("SELECT Bytes FROM FileObjects WHERE ObjectType=@p0 AND ObjectId=@p1 AND StreamName=@p2", objectType, objectId, stream);
-            if (data == null && (objectType == PageImage || objectType == PageThumbnail))
+            if (data == null && (objectType == PageImage && !stream.EndsWith(".xml") || objectType == PageThumbnail))
                 data = Store.Scalar<byte[]>("SELECT Image FROM Pages WHERE Id=@p0", objectId);
             if (data == null && objectType == BatchType)
                 data = Encoding.UTF8.GetBytes(Version2.BatchTypeXml(objectId)?.ToString() ?? "");

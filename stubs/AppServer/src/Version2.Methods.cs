@@ -299,7 +299,7 @@ namespace AppServer
             lock (Store.Sync)
             {
                 int id = Store.Insert("INSERT INTO Batches (ProjectId, BatchTypeId, Name, Priority, Description, CreationDate, OwnerId, StageExternalId) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7)",
-                    projectId, batch.BatchTypeId, batch.Name ?? "", batch.Priority, batch.Description ?? "", Store.Now, ownerId > 0 ? ownerId : s.UserId, Workflow.Import);
+                    projectId, batch.BatchTypeId, batch.Name ?? "", batch.Priority, batch.Description ?? "", Store.Now, Math.Max(ownerId, 0), Workflow.Import);
                 SetProps("BatchProperties", "BatchId", id, batch.Properties);
                 Store.Log(12, s.UserId, sessionId, projectId, id, 0, "Batch created");
                 return id;
