@@ -152,16 +152,20 @@ SELECT g.Id, g.Name, g.FullName FROM Groups g WHERE g.Id IN (SELECT Id FROM C);
 
 -- a user's role in one project goes to the application server's UserRoles (with the project's role of that
 -- type, made when missing); a role for every project to Permissions
+-- (the group page grants a group's roles through it too: a group's role is a row of Permissions)
 -- PROCEDURE UserPermission_Add
 INSERT INTO Permissions (PrincipalId, ProjectId, BatchTypeId, RoleType, IsAllowed)
-SELECT @userId, NULL, @batchTypeId, @roleType, 1
-WHERE @projectId IS NULL AND NOT EXISTS (SELECT 1 FROM Permissions WHERE PrincipalId = @userId AND RoleType = @roleType
-  AND ProjectId IS NULL AND BatchTypeId IS @batchTypeId);
+SELECT @userId, @projectId, @batchTypeId, @roleType, 1
+WHERE (@projectId IS NULL OR EXISTS (SELECT 1 FROM Groups WHERE Id = @userId))
+  AND NOT EXISTS (SELECT 1 FROM Permissions WHERE PrincipalId = @userId AND RoleType = @roleType
+  AND ProjectId IS @projectId AND BatchTypeId IS @batchTypeId);
 INSERT INTO Roles (ProjectId, Type, Name)
 SELECT @projectId, @roleType, COALESCE((SELECT Name FROM RoleTypes WHERE Type = @roleType), 'Role ' || @roleType)
-WHERE @projectId IS NOT NULL AND NOT EXISTS (SELECT 1 FROM Roles WHERE ProjectId = @projectId AND Type = @roleType);
+WHERE @projectId IS NOT NULL AND NOT EXISTS (SELECT 1 FROM Groups WHERE Id = @userId)
+  AND NOT EXISTS (SELECT 1 FROM Roles WHERE ProjectId = @projectId AND Type = @roleType);
 INSERT OR IGNORE INTO UserRoles (UserId, RoleId, BatchTypeId)
-SELECT @userId, Id, COALESCE(@batchTypeId, 0) FROM Roles WHERE ProjectId = @projectId AND Type = @roleType;
+SELECT @userId, Id, COALESCE(@batchTypeId, 0) FROM Roles WHERE ProjectId = @projectId AND Type = @roleType
+  AND NOT EXISTS (SELECT 1 FROM Groups WHERE Id = @userId);
 
 -- PROCEDURE GroupPermission_Add
 INSERT INTO Permissions (PrincipalId, ProjectId, BatchTypeId, RoleType, IsAllowed)

@@ -85,9 +85,11 @@ namespace Administration.Service.Tests
 
                 string scanner = Regex.Match(b.Html, "name=\"([^\"]*Users\\$selectedUsersView\\$ctl\\d+\\$chkSelected)\"(?:(?!chkSelected).)*?>scanner<", RegexOptions.Singleline).Groups[1].Value;
                 b.Post("txtUserName=" + name, "txtFullName=Clerk group", scanner + "=on", "Users$btnPanelOk=Ok");
-                b.PostBack("btnSave");
+                // with the scanning role for the first batch type of the project
+                b.PostBack("btnSave", "ctl00_MonitoringContent_Roles_tvProjects_cs_0_0=on");
                 Assert.EndsWith("GroupsPrincipal.aspx", b.Url);
                 int id = Convert.ToInt32(Browser.Scalar("SELECT Id FROM Groups WHERE Name = @p0", name));
+                Assert.Equal(1, Convert.ToInt32(Browser.Scalar("SELECT COUNT(*) FROM Permissions WHERE PrincipalId = @p0 AND RoleType = 1 AND ProjectId IS NOT NULL", id)));
                 Assert.Equal("scanner", Browser.Scalar("SELECT u.Name FROM GroupMembers gm JOIN Users u ON u.Id = gm.PrincipalId WHERE gm.GroupId = @p0", id));
 
                 b.Get("GroupPrincipal.aspx").PostBack("btnSave", "txtUserName=" + name.ToLowerInvariant());
