@@ -144,15 +144,21 @@ namespace AppServer.Tests
         }
 
         [Fact]
-        public void FileServiceKeepsTheTaskXmlAndServesPageImagesAsTheStationsAskForThem()
+        public void FileServiceMakesAndKeepsTheTaskXmlAndServesPageImagesAsTheStationsAskForThem()
         {
             var scanner = Server.Api("scanner", "scanner");
             int session = scanner.OpenSessionEx(FrontOffice, FrontOfficeStation);
-            int batchId = NewBatch(scanner, session, out _);
+            int batchId = NewBatch(scanner, session, out int docId);
             scanner.ProcessBatch(session, batchId);
             int taskId = scanner.GetAvailableTasksExt(session, 1, 0, true).Tasks.Single(t => t.BatchId == batchId).Id;
             int pageId = scanner.GetTaskDocuments(taskId).Documents.Single().Pages.Single().PageId;
             string ids = "&sessionId=" + session + "&projectId=1&batchId=" + batchId;
+
+            // until a station saves them, the task's and the document's XML are made from the store
+            Assert.Equal(200, File("application/x-www-form-urlencoded", "Action=Load&objectType=8&objectId=" + taskId + "&version=1&streamName=Verification" + ids, out byte[] made));
+            Assert.Contains("<page id=\"" + pageId + "\"", System.Text.Encoding.UTF8.GetString(made));
+            Assert.Equal(200, File("application/x-www-form-urlencoded", "objectType=0&streamName=Document.xml&objectId=" + docId + "&objectVersion=1" + ids, out made));
+            Assert.Contains("<Page id=\"" + pageId + "\"", System.Text.Encoding.UTF8.GetString(made));
 
             // 009's save: a comma before the boundary, "version", the stream name as Base64 of UTF-16
             Func<string, string, string> part = (name, value) => "\r\n--634\r\ncontent-disposition: form-data; name=\"" + name + "\"\r\n\r\n" + value;

@@ -8,18 +8,21 @@
 // (UTF-16) and the content as the file part "blob", and gets 200. Object types: 0 document, 1 page image,
 // 2 template, 3 invoice settings, 4 batch type, 5 page thumbnail, 8 task. Page images (1 but *.xml, 5) come from
 // the pages added through API v2; a page's text and every other stream is what was saved before; a batch type (4)
-// that has no saved stream gets the definition that API v2's GetBatchTypeXml gives.
+// that has no saved stream gets the definition that API v2's GetBatchTypeXml gives, a document's Document.xml (0) and
+// a task's Verification stream (8) are made from the store's documents and pages until one is saved.
 using System;
 using System.Collections.Specialized;
 using System.IO;
+using System.Linq;
 using System.Text;
 using System.Web;
+using System.Xml.Linq;
 
 namespace AppServer
 {
     public class FileService : IHttpHandler
     {
-        const int PageImage = 1, BatchType = 4, PageThumbnail = 5;
+        const int Document = 0, PageImage = 1, BatchType = 4, PageThumbnail = 5, Task = 8;
 
         public bool IsReusable { get { return true; } }
 
@@ -60,10 +63,40 @@ namespace AppServer
                 data = Store.Scalar<byte[]>("SELECT Image FROM Pages WHERE Id=@p0", objectId);
             if (data == null && objectType == BatchType)
                 data = Encoding.UTF8.GetBytes(Version2.BatchTypeXml(objectId)?.ToString() ?? "");
+            if (data == null && objectType == Document && stream == "Document.xml")
+                data = Encoding.UTF8.GetBytes(DocumentXml(objectId)?.ToString() ?? "");
+            if (data == null && objectType == Task && stream == "Verification")
+                data = Encoding.UTF8.GetBytes(TaskXml(objectId)?.ToString() ?? "");
             if (data != null && data.Length == 0) data = null;
             if (data == null) { Fail(resp, 404, "No stream '" + stream + "' of object " + objectType + "/" + objectId + "."); return; }
             resp.ContentType = objectType == PageImage || objectType == PageThumbnail ? "application/octet-stream" : "text/xml";
             resp.BinaryWrite(data);
+        }
+
+        /// <summary>A document as the verification editor reads it (its DocumentXmlSchema): header, pages and registration
+        /// properties, with no template, as no recognition ran; 96 dpi is the editor's own value for an unknown resolution.</summary>
+        static XElement DocumentXml(int documentId)
+        {
+            XNamespace ns = "http://www.torlatix.com/WelleLia/Document";
+            return Store.One("SELECT Id, DocIndex, ExternalId, Comment FROM Documents WHERE Id=@p0", r => new XElement(ns + "Document",
+                new XAttribute("id", r.I("Id")), new XAttribute("index", r.I("DocIndex")), new XAttribute("externalId", r.S("ExternalId")), new XAttribute("comment", r.S("Comment")),
+                new XElement(ns + "Pages", Store.Query("SELECT Id, Version, Comment FROM Pages WHERE DocumentId=@p0 ORDER BY PageIndex", p => new XElement(ns + "Page",
+                    new XAttribute("id", p.I("Id")), new XAttribute("modification", p.I("Version")), new XAttribute("pageImageResolution", 96),
+                    new XAttribute("hasColorImage", false), new XAttribute("comment", p.S("Comment"))), documentId)),
+                new XElement(ns + "Properties", Store.Query("SELECT Name, Value FROM DocumentProperties WHERE DocumentId=@p0 ORDER BY rowid",
+                    p => new XElement(ns + "Property", new XAttribute("name", p.S("Name")), new XAttribute("value", p.S("Value"))), documentId))), documentId);
+        }
+
+        /// <summary>A task as the data-verification app reads it (its TaskXmlSchema): one work set of the task's documents
+        /// and their pages, with nothing to verify, as no recognition ran.</summary>
+        static XElement TaskXml(int taskId)
+        {
+            XNamespace ns = "urn:http://www.torlatix.com/WelleLia/VerificationTask";
+            return Store.One("SELECT b.Name FROM Tasks t JOIN Batches b ON b.Id=t.BatchId WHERE t.Id=@p0", r => new XElement(ns + "session",
+                new XElement(ns + "workSet", new XAttribute("batchName", r.S("Name")),
+                    Workflow.TaskDocIds(taskId).Select(d => new XElement(ns + "document", new XAttribute("id", d),
+                        Store.Query("SELECT Id, Version FROM Pages WHERE DocumentId=@p0 ORDER BY PageIndex", p => new XElement(ns + "page",
+                            new XAttribute("id", p.I("Id")), new XAttribute("version", p.I("Version")), new XAttribute("hasColorImage", false)), d))))), taskId);
         }
 
         static void Fail(HttpResponse resp, int status, string message)
