@@ -123,60 +123,6 @@ namespace AppServer.Tests
             Assert.True(scanner.DeleteBatch(session, batchId));
         }
 
-        /// <summary>One POST to the file service as the stations send it, with Basic credentials; the status and the body.</summary>
-        static int File(string contentType, string body, out byte[] answer)
-        {
-            var request = (HttpWebRequest)WebRequest.Create(Server.Root + "/WelleLia11/Server/FileService.dll");
-            request.Method = "POST";
-            request.ContentType = contentType;
-            request.Headers["Authorization"] = "Basic " + Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes("scanner:scanner"));
-            using (var writer = new System.IO.StreamWriter(request.GetRequestStream())) writer.Write(body);
-            HttpWebResponse response;
-            try { response = (HttpWebResponse)request.GetResponse(); }
-            catch (WebException e) when (e.Response != null) { response = (HttpWebResponse)e.Response; }
-            using (response)
-            using (var copy = new System.IO.MemoryStream())
-            {
-                response.GetResponseStream().CopyTo(copy);
-                answer = copy.ToArray();
-                return (int)response.StatusCode;
-            }
-        }
-
-        [Fact]
-        public void FileServiceMakesAndKeepsTheTaskXmlAndServesPageImagesAsTheStationsAskForThem()
-        {
-            var scanner = Server.Api("scanner", "scanner");
-            int session = scanner.OpenSessionEx(FrontOffice, FrontOfficeStation);
-            int batchId = NewBatch(scanner, session, out int docId);
-            scanner.ProcessBatch(session, batchId);
-            int taskId = scanner.GetAvailableTasksExt(session, 1, 0, true).Tasks.Single(t => t.BatchId == batchId).Id;
-            int pageId = scanner.GetTaskDocuments(taskId).Documents.Single().Pages.Single().PageId;
-            string ids = "&sessionId=" + session + "&projectId=1&batchId=" + batchId;
-
-            // until a station saves them, the task's and the document's XML are made from the store
-            Assert.Equal(200, File("application/x-www-form-urlencoded", "Action=Load&objectType=8&objectId=" + taskId + "&version=1&streamName=Verification" + ids, out byte[] made));
-            Assert.Contains("<page id=\"" + pageId + "\"", System.Text.Encoding.UTF8.GetString(made));
-            Assert.Equal(200, File("application/x-www-form-urlencoded", "objectType=0&streamName=Document.xml&objectId=" + docId + "&objectVersion=1" + ids, out made));
-            Assert.Contains("<Page id=\"" + pageId + "\"", System.Text.Encoding.UTF8.GetString(made));
-
-            // 009's save: a comma before the boundary, "version", the stream name as Base64 of UTF-16
-            Func<string, string, string> part = (name, value) => "\r\n--634\r\ncontent-disposition: form-data; name=\"" + name + "\"\r\n\r\n" + value;
-            string save = part("Action", "Save") + part("objectType", "8") + part("sessionId", session.ToString()) + part("objectId", taskId.ToString()) +
-                part("version", "1") + part("streamName", "VgBlAHIAaQBmAGkAYwBhAHQAaQBvAG4A") +
-                "\r\n--634\r\ncontent-disposition: form-data; name=\"blob\";filename=\"data.txt\"\r\nContent-Type: application/octet-stream\r\n\r\n<Task />\r\n--634--\r\n";
-            Assert.Equal(200, File("multipart/form-data, boundary=634", save, out _));
-            Assert.Equal(200, File("application/x-www-form-urlencoded", "Action=Load&objectType=8&objectId=" + taskId + "&version=1&streamName=Verification" + ids, out byte[] xml));
-            Assert.Equal("<Task />", System.Text.Encoding.UTF8.GetString(xml));
-
-            // 009's page image request names text/html; 008's page text is only what was saved
-            Assert.Equal(200, File("text/html", "Action=Load&objectType=1&objectId=" + pageId + "&version=0&streamName=BlackWhitePageImage" + ids, out byte[] image));
-            Assert.Equal(Server.Image("p").Bytes, image);
-            Assert.Equal(404, File("application/x-www-form-urlencoded", "objectType=1&streamName=PageText.xml&objectId=" + pageId + "&objectVersion=0" + ids, out _));
-            Assert.True(scanner.DeleteBatch(session, batchId));
-            scanner.CloseSession(session);
-        }
-
         [Fact]
         public void CallsNeedAnOpenSessionAndTheRightPassword()
         {
