@@ -51,7 +51,7 @@ namespace AdministrationReports.Tests
             int batchId = int.Parse(Call("scanner", "AddNewBatchExt", "sessionId", session, "projectId", 1,
                 "batch", E("batch", E("Id", 0), E("Name", name), E("BatchTypeId", 1), E("Priority", 0), E("Description", "report test"),
                     E("Properties", E("RegistrationProperty", E("Name", "Supplier"), E("Value", supplier))), E("PropertiesCount", 1)),
-                "ownerId", 0));
+                "ownerId", 2)); // the scanning operator (user 2 of the seed) owns it, as the stations pass their user
             for (int i = 0; i < documents; i++)
                 Call("scanner", "AddNewDocumentEx", "sessionId", session, "batchId", batchId, "document", E("document"),
                     "file", E("file", E("Name", "page" + i + ".png"), E("Bytes", Png)), "excludeFromAutomaticAssembling", false);
