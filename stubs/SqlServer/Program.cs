@@ -84,9 +84,10 @@ namespace SqlServerStandIn
         {
             try
             {
+                Store store = null;
                 using (client)
                 using (var stream = client.GetStream())
-                using (var store = new Store(dbPath, procedures))
+                try
                 {
                     client.NoDelay = true;
                     var reader = new TdsReader(stream);
@@ -102,6 +103,7 @@ namespace SqlServerStandIn
                                 break;
                             case PacketType.Login7:
                                 var login = Login.Parse(payload);
+                                store = new Store(DatabasePath(dbPath, login.Database), procedures);
                                 if (login.PacketSize >= 512 && login.PacketSize <= 32767) w.PacketSize = login.PacketSize;
                                 w.EnvChange(1, string.IsNullOrEmpty(login.Database) ? "master" : login.Database, "master");
                                 w.EnvChangeCollation();
@@ -131,9 +133,27 @@ namespace SqlServerStandIn
                         }
                     }
                 }
+                finally
+                {
+                    if (store != null) store.Dispose();
+                }
             }
             catch (IOException) { }
             catch (Exception ex) { Console.Error.WriteLine(ex); }
+        }
+
+        static readonly HashSet<string> created = new HashSet<string>();
+
+        /// <summary>The store of a database: the file of its name beside the store (a database the application
+        /// server created, given this stand-in's tables on first use), else the store itself.</summary>
+        static string DatabasePath(string dbPath, string database)
+        {
+            string file = string.IsNullOrEmpty(database) ? dbPath : Path.Combine(Path.GetDirectoryName(Path.GetFullPath(dbPath)), database + ".db");
+            if (!File.Exists(file)) return dbPath;
+            lock (created)
+                if (created.Add(Path.GetFullPath(file)) && Path.GetFullPath(file) != Path.GetFullPath(dbPath))
+                    Store.ApplySchema(file, Path.Combine(Path.GetDirectoryName(new Uri(typeof(Program).Assembly.CodeBase).LocalPath), "schema.sql"));
+            return file;
         }
 
         /// <summary>Runs a request; a failure becomes an ERROR token (severity 16) in place of any partial result.</summary>

@@ -1,8 +1,12 @@
 using System;
 using System.Linq;
+using System.Data.SqlClient;
 using System.Net;
 using System.Text.RegularExpressions;
 using Xunit;
+
+// one console: creating a database points every new session at it for a while
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace Administration.Service.Tests
 {
@@ -77,6 +81,43 @@ namespace Administration.Service.Tests
                 b.Post("txtSQLServer=127.0.0.1", "loginTypesList=2", "txtUserName=system", "txtPassword=x", "btnTestConnection=Test");
                 Assert.Contains("No Oracle server is available", b.Html);
             }
+        }
+
+        [Fact]
+        public void DatabaseIsCreatedWithTheAdministratorAsItsFirstUser()
+        {
+            CloseAllSessions();
+            string server = "127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433");
+            string name = "Made" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            using (var b = new Browser())
+            {
+                try
+                {
+                    // a database that exists is not made again
+                    b.Get("DBConnection.aspx").Post("btnCreate=Create");
+                    b.Post("txtSQLServer=" + server, "txtDBName=WelleLia", "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
+                    Assert.Contains("already exists", b.Text);
+
+                    b.Get("DBConnection.aspx").Post("btnCreate=Create");
+                    b.Post("txtSQLServer=" + server, "txtDBName=" + name, "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
+                    Assert.Contains(name + " - database version 76", b.Text);
+                    // its administrator keeps the password he logged on with; the processing server's account is there too
+                    using (var c = new SqlConnection("Data Source=" + server + ";Initial Catalog=" + name + ";User ID=WelleLia;Password=WelleLia"))
+                    using (var cmd = new SqlCommand("SELECT u.PasswordHash FROM Users u JOIN SystemAdministrators a ON a.UserId = u.Id WHERE u.Name = 'Administrator'", c))
+                    {
+                        c.Open();
+                        Assert.Equal(Utility.GetPasswordHash("admin"), cmd.ExecuteScalar());
+                        cmd.CommandText = "SELECT COUNT(*) FROM Users";
+                        Assert.Equal(2, Convert.ToInt32(cmd.ExecuteScalar()));
+                    }
+                }
+                finally
+                {
+                    b.Get("DBConnection.aspx").Post("bntConnect=Connect");
+                    b.Post("txtSQLServer=" + server, "txtDBName=WelleLia", "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
+                }
+            }
+            Assert.Contains("Initial Catalog=WelleLia;", (string)Browser.Scalar("SELECT Value FROM ServerSettings WHERE Name = 'DatabaseConnectionString'"));
         }
 
         [Fact]

@@ -57,9 +57,16 @@ namespace AppServer
         [return: XmlElementAttribute("return")]
         public bool ConfigureDatabase(string databaseName, string serverName, string login, string password, bool createNew)
         {
-            // points the server at the database; only the stand-in's store exists, so createNew makes nothing new
+            // points the server at the database; createNew makes it: a store file of that name beside this server's
+            // store (schema, no data), which the database stand-in serves under that name; this server keeps its own
             string error;
             if (!CheckServerConnection(serverName, login, password, out error)) return false;
+            if (createNew)
+            {
+                string file = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Store.PathName), databaseName + ".db");
+                if (System.IO.File.Exists(file)) throw Workflow.Fault("Database '{0}' already exists.", databaseName);
+                Store.Create(file, "Store.sql");
+            }
             var cs = new System.Data.SqlClient.SqlConnectionStringBuilder { DataSource = serverName, InitialCatalog = databaseName ?? "", UserID = login ?? "", Password = password ?? "" };
             SetSetting("DatabaseConnectionString", cs.ConnectionString);
             return true;

@@ -40,18 +40,24 @@ namespace AppServer
             lock (Sync)
             {
                 if (System.IO.File.Exists(PathName)) return;
-                Directory.CreateDirectory(System.IO.Path.GetDirectoryName(PathName));
-                string tmp = PathName + ".new";
-                System.IO.File.Delete(tmp);
-                using (var c = new SqliteConnection("Data Source=" + tmp + ";Version=3;"))
-                {
-                    c.Open();
-                    foreach (string f in new[] { "Store.sql", "Seed.sql" })
-                        using (var cmd = new SqliteCommand(System.IO.File.ReadAllText(System.IO.Path.Combine(AppFolder, "App_Data", f)), c))
-                            cmd.ExecuteNonQuery();
-                }
-                System.IO.File.Move(tmp, PathName);
+                Create(PathName, "Store.sql", "Seed.sql");
             }
+        }
+
+        /// <summary>Makes a store file from the given scripts (App_Data): the store, or a new database (schema only).</summary>
+        public static void Create(string file, params string[] scripts)
+        {
+            Directory.CreateDirectory(System.IO.Path.GetDirectoryName(file));
+            string tmp = file + ".new";
+            System.IO.File.Delete(tmp);
+            using (var c = new SqliteConnection("Data Source=" + tmp + ";Version=3;"))
+            {
+                c.Open();
+                foreach (string f in scripts)
+                    using (var cmd = new SqliteCommand(System.IO.File.ReadAllText(System.IO.Path.Combine(AppFolder, "App_Data", f)), c))
+                        cmd.ExecuteNonQuery();
+            }
+            System.IO.File.Move(tmp, file);
         }
 
         public static SqliteConnection Open()

@@ -29,9 +29,13 @@ namespace AppServer
         public const int Processed = 900, Exceptions = 1000, Import = 100, Export = 800;
         public const int Waiting = 1, InProcess = 2, Delayed = 4;
 
+        /// <summary>A server fault whose detail element holds its text too (the console shows a fault's detail).</summary>
         public static SoapException Fault(string message, params object[] args)
         {
-            return new SoapException(string.Format(message, args), SoapException.ServerFaultCode);
+            string text = string.Format(message, args);
+            var detail = new System.Xml.XmlDocument().CreateElement(SoapException.DetailElementName.Name, SoapException.DetailElementName.Namespace);
+            detail.InnerText = text;
+            return new SoapException(text, SoapException.ServerFaultCode, "", detail);
         }
 
         public static SessionRow FindSession(int sessionId)
