@@ -6,7 +6,8 @@ Imports Torlatix.WelleLia.WebStations.DataVerification
 ''' <summary>
 ''' Log-on page of the DataVerification station (LoginPath): the other pages send here a user who is not logged on.
 ''' The typed credentials, a Windows log-on (?windowsAuth=true), a custom ticket (?customAuthTicket=) or a kept
-''' authentication ticket (UseAuthenticationTicket) are tried against the application server through
+''' authentication ticket (UseAuthenticationTicket) or, with ?redirect=true, the login and password that the account
+''' site left in the credentials cookie are tried against the application server through
 ''' WebServiceWrapper.TryLogin; on success the page goes on to the project selection.
 ''' </summary>
 Public Class Login
@@ -48,6 +49,8 @@ Public Class Login
         ElseIf Tools.AreNoCaseEqual(ConfigurationManager.AppSettings("UseAuthenticationTicket"), Boolean.TrueString) AndAlso
             Not String.IsNullOrEmpty(UserProfile.AuthTicket) AndAlso WebServiceWrapper.CheckAuth() Then
             logOn(UserProfile.AuthTicket, String.Empty, String.Empty)
+        ElseIf Tools.AreNoCaseEqual(Request.QueryString("redirect"), Boolean.TrueString) AndAlso Not String.IsNullOrEmpty(UserProfile.Login) Then
+            logOn(String.Empty, UserProfile.Login, UserProfile.Password)
         End If
     End Sub
 

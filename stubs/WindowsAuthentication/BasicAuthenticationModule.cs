@@ -1,7 +1,8 @@
 // Stand-in for IIS Windows authentication, which can't be had here: an HTTP module that sets the
 // request's user from HTTP Basic credentials, checked by the application-server stand-in's account
-// service (ValidateUser). A request without valid credentials gets 401 with a Basic challenge, so the
-// browser asks for the user name and password. web.config:
+// service (ValidateUser), or from the application server's log-on ticket cookie WelleLiaTmpPrn, whose user the
+// server's API names (AddUserIfNotExist, GetUser; appSetting "BasicAuthentication.ApiUrl"). A request without
+// valid credentials gets 401 with a Basic challenge, so the browser asks for the user name and password. web.config:
 //   <httpModules><add name="BasicAuthentication" type="WindowsAuthenticationStandIn.BasicAuthenticationModule, WindowsAuthenticationStandIn"/></httpModules>
 //   appSetting "BasicAuthentication.ValidateUrl": the account service (default below, on this machine).
 using System;
@@ -20,6 +21,9 @@ namespace WindowsAuthenticationStandIn
     {
         private const string DefaultValidateUrl = "http://127.0.0.1/WelleLia11/Server/AuthService.dll?Handler=AuthService";
         private static readonly ConcurrentDictionary<string, DateTime> _valid = new ConcurrentDictionary<string, DateTime>();
+        private const string DefaultApiUrl = "http://127.0.0.1/WelleLia11/Server/WebServices.dll?Handler=Version2";
+        private const string TicketCookie = "WelleLiaTmpPrn";
+        private static readonly ConcurrentDictionary<string, Tuple<string, DateTime>> _tickets = new ConcurrentDictionary<string, Tuple<string, DateTime>>();
         private static readonly TimeSpan CacheTime = TimeSpan.FromMinutes(5);
 
         public void Init(HttpApplication application)
@@ -36,7 +40,8 @@ namespace WindowsAuthenticationStandIn
         {
             HttpApplication app = (HttpApplication)sender;
             string user, password;
-            if (!ParseBasic(app.Request.Headers["Authorization"], out user, out password) || !isValid(user, password))
+            if ((!ParseBasic(app.Request.Headers["Authorization"], out user, out password) || !isValid(user, password)) &&
+                (user = userOfTicket(app.Request.Cookies[TicketCookie])) == null)
             {
                 app.Response.StatusCode = 401;
                 app.Response.Write("Unauthorized");
@@ -119,6 +124,56 @@ namespace WindowsAuthenticationStandIn
             catch (WebException)
             {
                 return false;
+            }
+        }
+
+        /// <summary>
+        /// The user of the application server's log-on ticket cookie (the stations' personal page leaves it for the
+        /// console), asked from the server's API with that cookie; null when there is none or the server refuses it.
+        /// </summary>
+        private static string userOfTicket(HttpCookie ticket)
+        {
+            if (ticket == null || string.IsNullOrEmpty(ticket.Value))
+                return null;
+            Tuple<string, DateTime> known;
+            if (_tickets.TryGetValue(ticket.Value, out known) && known.Item2 > DateTime.UtcNow)
+                return known.Item1;
+            XmlNode id = callApi(ticket.Value, "AddUserIfNotExist", "", "userId");
+            XmlNode name = id == null ? null : callApi(ticket.Value, "GetUser", "<userId>" + id.InnerText.Trim() + "</userId>", "Name");
+            if (name == null)
+                return null;
+            _tickets[ticket.Value] = Tuple.Create(name.InnerText, DateTime.UtcNow.Add(CacheTime));
+            return name.InnerText;
+        }
+
+        /// <summary>One SOAP 1.1 call of the server's API v2 with the ticket cookie; the named element of the answer, or null.</summary>
+        private static XmlNode callApi(string ticket, string operation, string arguments, string resultElement)
+        {
+            string url = ConfigurationManager.AppSettings["BasicAuthentication.ApiUrl"] ?? DefaultApiUrl;
+            string body = "<?xml version=\"1.0\" encoding=\"utf-8\"?>" +
+                "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body>" +
+                "<" + operation + " xmlns=\"urn:http://www.torlatix.com/WelleLia\">" + arguments + "</" + operation + "></soap:Body></soap:Envelope>";
+            HttpWebRequest request = (HttpWebRequest)WebRequest.Create(url);
+            request.Method = "POST";
+            request.ContentType = "text/xml; charset=utf-8";
+            request.Headers["SOAPAction"] = "\"#" + operation + "\"";
+            request.Headers[HttpRequestHeader.Cookie] = TicketCookie + "=" + ticket;
+            byte[] data = Encoding.UTF8.GetBytes(body);
+            try
+            {
+                using (Stream s = request.GetRequestStream())
+                    s.Write(data, 0, data.Length);
+                using (WebResponse response = request.GetResponse())
+                using (Stream s = response.GetResponseStream())
+                {
+                    XmlDocument doc = new XmlDocument();
+                    doc.Load(s);
+                    return doc.SelectSingleNode("//*[local-name()='" + resultElement + "']");
+                }
+            }
+            catch (WebException)
+            {
+                return null;
             }
         }
 

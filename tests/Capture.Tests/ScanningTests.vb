@@ -91,6 +91,32 @@ Public Class ScanningTests
     End Sub
 
     <Theory>
+    <InlineData("Verification.aspx", "CheckRulesForDocument", "FinishRuleCheck")>
+    <InlineData("VerifyData.aspx", "CheckErrorsForBatch", "FinishBatchErrorCheck")>
+    Public Sub VerificationHostOpensTheTaskOfTheSentBatchAndChecksItsRules(ByVal page As String, ByVal check As String, ByVal finish As String)
+        Dim b = BatchPage()
+        Dim batchId = CreateBatch(b)
+        b.Upload("ImageUploadButton", "ImageUploader", "page1.png", PageImage)
+        Dim values = b.Html.Split(""""c).Where(Function(s) s.EndsWith("regParameterValue")).Distinct().ToDictionary(Function(n) n, Function(n) "ACME Ltd")
+        b.Click("SendButton", values)
+        b.Get(page & "?batchId=" & batchId)
+        Assert.Equal(page, b.Page)
+        Dim body = b.Tag("body")
+        Assert.Equal(batchId.ToString(), body("batchId"))
+        Dim server = Station.Server()
+        Assert.Equal(batchId, server.GetTaskInfo(Integer.Parse(body("taskId"))).BatchId)
+
+        Dim session = server.OpenSessionEx(13, 11)                  ' the hosted application's session
+        Dim form = ServerAction(b, check, session.ToString())
+        Dim requestId = Integer.Parse(Regex.Match(form, "requestId=""(\d+)""").Groups(1).Value)
+        Assert.True(requestId > 0)
+        Assert.Contains("requestStatus=""2""", form)                  ' CheckRulesRequestStatus.Completed
+        ServerAction(b, finish, session & " " & requestId)
+        Assert.ThrowsAny(Of Exception)(Function() server.GetRequestStatus(requestId))   ' the request is deleted
+        server.CloseSession(session)
+    End Sub
+
+    <Theory>
     <InlineData("CheckRulesForDocument")>
     <InlineData("CheckErrorsForBatch")>
     Public Sub RuleCheckWithoutCurrentTaskReportsFailure(ByVal action As String)

@@ -14,6 +14,7 @@ Public Class Browser
 
     Public Sub New()
         _client = New HttpClient(New HttpClientHandler() With {.CookieContainer = New CookieContainer(), .AllowAutoRedirect = True}) With {.Timeout = TimeSpan.FromMinutes(3)}
+        _client.DefaultRequestHeaders.TryAddWithoutValidation("User-Agent", "Mozilla/5.0 (X11; Linux x86_64) Chrome/120.0")
     End Sub
 
     ''' <summary>The page shown, with its query.</summary>

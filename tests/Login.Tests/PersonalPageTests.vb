@@ -31,6 +31,15 @@ Public Class PersonalPageTests
         Assert.Contains(stations & " Request permissions", b.Text)              ' the stations without a web page, named
     End Sub
 
+    <Theory>
+    <InlineData("verifier", "verifier", "Data Verification Station (web)", "/DataVerification/GetTask.aspx", "Project: Invoices Operator: Verification Operator")>
+    <InlineData("Administrator", "admin", "Monitoring Console", "/Monitoring/Summary.aspx", "Monitoring Reports Services Permissions")>
+    Public Sub StationLinkSignsInAtTheStation(ByVal login As String, ByVal pass As String, ByVal station As String, ByVal path As String, ByVal shown As String)
+        Dim b = LogOn(login, pass).ClickLink(station)          ' the station takes the log-on the account site left in its cookies
+        Assert.Equal(path, b.Url.AbsolutePath)
+        Assert.Contains(shown, b.Text)
+    End Sub
+
     <Fact>
     Public Sub StationRedirectSignsInAndSaysWhy()
         Dim b = LogOn("verifier", "verifier")
