@@ -70,6 +70,30 @@ namespace VerificationStation.Tests
         }
 
         [Fact]
+        public void QueueExploreListsTheTasksAndOpensOne()
+        {
+            string name = "Queued " + Guid.NewGuid().ToString("N").Substring(0, 8);
+            int batchId = Server.NewBatch(name, 1);
+            var api = Server.Api("verifier");
+            int session = api.OpenSessionEx(2, 12);                   // data verification passes the batch on to verification
+            int dataTask = api.GetDocuments2(batchId).First().TaskId;
+            Assert.True(api.OpenTask(session, dataTask));
+            api.CloseTask(session, dataTask);
+            api.CloseSession(session);
+            var b = new Browser().LogOn("verifier", "Verifier");
+            if (!b.Text.Contains("All queues"))
+                b.Post(new Dictionary<string, string> { { "__EVENTTARGET", "ShowTableButton" } });
+            string explore = Regex.Match(b.Html, "__doPostBack\\(&#39;([^&]*)&#39;,&#39;&#39;\\)\">\\d+</a>").Groups[1].Value;
+            b.Post(new Dictionary<string, string> { { "__EVENTTARGET", explore } });
+            Assert.Contains("Tasks.aspx?postponed=False", b.Url);
+            var row = Regex.Matches(b.Html, "<tr.*?</tr>", RegexOptions.Singleline).Cast<Match>().First(r => r.Value.Contains(name)).Value;
+            var open = Regex.Match(row, "__doPostBack\\(&#39;([^&]*)&#39;,&#39;&#39;\\)\">Open task (\\d+)</a>");
+            b.Post(new Dictionary<string, string> { { "__EVENTTARGET", open.Groups[1].Value } });
+            Assert.Contains("Verify.aspx?taskId=" + open.Groups[2].Value, b.Url);
+            Assert.Equal(batchId, api.GetTaskInfoExt(int.Parse(open.Groups[2].Value)).BatchId);
+        }
+
+        [Fact]
         public void BatchAndDocumentPropertiesShowTheBatch()
         {
             string name = "Props " + Guid.NewGuid().ToString("N").Substring(0, 8);
