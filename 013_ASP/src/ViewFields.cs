@@ -2,8 +2,8 @@ using System.Web.UI;
 using System.Web.UI.HtmlControls;
 using System.Web.UI.WebControls;
 
-// Control fields of pages and controls whose view builds them in a way tools/gen_designers.py
-// does not read (helper methods in the compiled classes), and of the views written for pages
+// Control fields of pages and controls whose view builds them through helper methods of the
+// compiled classes, and of the views written for pages
 // that had none (Notifications, Project.master, EventLog.aspx, CorrectorGeneralReport).
 
 public partial class CustomReportPage
