@@ -205,11 +205,13 @@ namespace VerificationStation.Tests
             Assert.NotNull(b.Option("TemplateComboBox", "Contract"));
             b.Post(new Dictionary<string, string> { { "SelectButton", "Select" } });
             Assert.Contains("EFormTask.aspx", b.Url);
-            if (b.Html.Contains("name=\"CancelTaskButton\""))    // an e-form of an earlier run: cancel it first
-                b.Post(new Dictionary<string, string> { { "CancelTaskButton", "Cancel task" } });
-            b.Post(new Dictionary<string, string> { { "CreateTaskButton", "Create task" } });
-            Assert.Contains("EFormTask.aspx?getTask=True", b.Url);
-            Assert.Contains("Generating", b.Text);
+            if (b.Html.Contains("name=\"GetTaskButton\""))    // the e-form of an earlier run waits at verification
+                b.Post(new Dictionary<string, string> { { "GetTaskButton", "Get task" } });
+            else                                                // made from the template, its task opens at once
+                b.Post(new Dictionary<string, string> { { "CreateTaskButton", "Create task" } });
+            Assert.Contains("Verify.aspx?EForm=true&taskId=", b.Url);
+            Assert.Contains("needEForm=\"true\"", b.Html);
+            Assert.DoesNotContain("Generating", b.Text);
         }
 
         [Fact]

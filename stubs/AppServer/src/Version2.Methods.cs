@@ -337,11 +337,16 @@ namespace AppServer
             {
                 var s = Workflow.Session(sessionId);
                 var docs = Store.Query("SELECT Id FROM Documents WHERE BatchId=@p0 AND StageExternalId<=@p1 ORDER BY DocIndex", r => r.I("Id"), batchId, Workflow.Import);
+                // an e-form (an empty batch named after one of its batch type's templates): the form's empty document is
+                // made from that template and goes straight to the verification queue
+                string form = docs.Count > 0 ? null : Store.One("SELECT t.Name FROM Batches b JOIN Templates t ON t.ProjectId=b.ProjectId AND t.BatchTypeId IN (b.BatchTypeId, 0) AND t.Name=b.Name WHERE b.Id=@p0", r => r.S("Name"), batchId);
+                if (form != null)
+                    docs.Add(Store.Insert("INSERT INTO Documents (BatchId, DocIndex, OwnerId, StageExternalId, TemplateName) VALUES (@p0,0,@p1,@p2,@p3)", batchId, s.UserId, Workflow.Import, form));
                 Store.Exec("UPDATE Batches SET OpenedBySession=0 WHERE Id=@p0 AND OpenedBySession=@p1", batchId, sessionId);
                 var next = Workflow.StageOf(Workflow.BatchTypeOfBatch(batchId), Workflow.Import);
                 if (next == null) throw Fault("Batch {0} does not exist.", batchId);
                 int priority = Store.Scalar<int>("SELECT Priority FROM Batches WHERE Id=@p0", batchId);
-                Workflow.Route(batchId, docs, next.NextType, s.UserId, "", priority);
+                Workflow.Route(batchId, docs, form != null ? Workflow.Verification : next.NextType, s.UserId, "", priority);
             }
         }
 

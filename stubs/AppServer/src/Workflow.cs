@@ -26,7 +26,7 @@ namespace AppServer
 
     public static class Workflow
     {
-        public const int Processed = 900, Exceptions = 1000, Import = 100, Export = 800;
+        public const int Processed = 900, Exceptions = 1000, Import = 100, Export = 800, Verification = 500;
         public const int Waiting = 1, InProcess = 2, Delayed = 4;
 
         /// <summary>A server fault whose detail element holds its text too (the console shows a fault's detail).</summary>
