@@ -97,11 +97,18 @@ namespace Torlatix.WelleLia.Authentication
                 Console.WriteLine("Module unregistered: " + Resource.ConfigModuleName);
 
                 SectionGroup group = FindGroup(applicationHost, false);
-                if (group != null)
+                if (group != null && group.Sections[Resource.AuthenticationConfigSectionName] != null)
                 {
+                    // The values the IIS Manager wrote, at server level and in each <location>, go
+                    // first: IIS refuses a section that is no longer declared.
+                    applicationHost.GetSection(CustomAuthenticationSection.SectionName).RevertToParent();
+                    foreach (string location in applicationHost.GetLocationPaths())
+                    {
+                        applicationHost.GetSection(CustomAuthenticationSection.SectionName, location).RevertToParent();
+                    }
                     group.Sections.Remove(Resource.AuthenticationConfigSectionName);
                 }
-                Console.WriteLine("Section declaration removed: " + CustomAuthenticationSection.SectionName);
+                Console.WriteLine("Section values and declaration removed: " + CustomAuthenticationSection.SectionName);
 
                 manager.CommitChanges();
             }

@@ -91,6 +91,14 @@ namespace Microsoft.Web.Administration
             return GetSection(sectionPath, typeof(ConfigurationSection), locationPath);
         }
 
+        public string[] GetLocationPaths()
+        {
+            var paths = new List<string>();
+            foreach (XmlNode n in Document.DocumentElement.ChildNodes)
+                if (n is XmlElement && n.Name == "location") paths.Add(((XmlElement)n).GetAttribute("path"));
+            return paths.ToArray();
+        }
+
         internal ConfigurationSection GetSection(string sectionPath, Type sectionType, string locationPath)
         {
             XmlElement declaration = Declaration(sectionPath);
@@ -231,6 +239,18 @@ namespace Microsoft.Web.Administration
                 location.SetAttribute("path", LocationPath);
             }
             return location;
+        }
+
+        // Removes the section's element written at its own path (and the groups it leaves empty).
+        public void RevertToParent()
+        {
+            XmlElement e = LocationPath == null ? Walk(configuration.Document.DocumentElement, false) : Walk(Location(false), false);
+            while (e != null && e.Name != "location" && e != configuration.Document.DocumentElement)
+            {
+                XmlElement parent = (XmlElement)e.ParentNode;
+                parent.RemoveChild(e);
+                e = parent.SelectSingleNode("*") == null && !parent.HasAttributes ? parent : null;
+            }
         }
 
         // A value not set at the section's location is inherited from the server level.

@@ -1,6 +1,11 @@
 using System;
 using System.Diagnostics;
 using System.IO;
+using System.Linq;
+using Microsoft.Web.Administration;
+using Microsoft.Web.Management.Client;
+using Microsoft.Web.Management.Client.Extensions;
+using Stubs.IisManagement;
 using Xunit;
 
 // Runs InstallTool.exe as setup would, against a copy of an IIS configuration folder; its log
@@ -43,6 +48,17 @@ public class InstallToolTests : IDisposable
         return File.ReadAllText(Path.Combine(Config, "administration.config"));
     }
 
+    // Chooses the authentication method's toggle at a configuration path, as the IIS Manager would.
+    private void Toggle(string path)
+    {
+        Environment.SetEnvironmentVariable(ServerManager.ConfigFolderVariable, Config);
+        var host = new ManagerHost(path);
+        AuthenticationFeature feature = host.GetExtensions(typeof(AuthenticationFeature)).Cast<AuthenticationFeature>().Single();
+        feature.Load();
+        TaskList tasks = feature.GetTaskList();
+        Assert.True(host.Choose(tasks, tasks.GetTaskItems().OfType<MethodTaskItem>().Single()));
+    }
+
     [Fact]
     public void InstallThenUninstall()
     {
@@ -52,10 +68,15 @@ public class InstallToolTests : IDisposable
         Assert.Contains("Installation Successfully finished", log);
         Assert.Contains("CustomAuthenticationModuleProvider", Administration());
         Assert.True(File.Exists(Path.Combine(Config, "schema", "WelleLiaAuthentication_schema.xml")));
+        Toggle("");
+        Toggle("Open Site");
+        Assert.Contains("<welleLiaAuthentication", File.ReadAllText(Path.Combine(Config, "applicationHost.config")));
 
         Assert.Equal(0, Run("/UNINSTALL", out log));
         Assert.Contains("Installation mode: uninstall", log);
         Assert.DoesNotContain("CustomAuthenticationModuleProvider", Administration());
+        // no value of the section is left without its declaration, at server level or in a <location>
+        Assert.DoesNotContain("welleLiaAuthentication", File.ReadAllText(Path.Combine(Config, "applicationHost.config")));
     }
 
     [Theory]
