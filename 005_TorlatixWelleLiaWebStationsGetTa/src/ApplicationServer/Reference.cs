@@ -5279,11 +5279,11 @@ namespace Torlatix.WelleLia.WebStations.GetTask.ApplicationServer {
     public class records : System.Collections.ObjectModel.ObservableCollection<LogRecord> {
     }
 
-    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="stageId")]
     public class stageIds : System.Collections.ObjectModel.ObservableCollection<int> {
     }
 
-    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="DocId")]
     public class docIds : System.Collections.ObjectModel.ObservableCollection<int> {
     }
 

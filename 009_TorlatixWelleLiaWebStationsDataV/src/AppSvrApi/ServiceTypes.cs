@@ -4309,11 +4309,11 @@ namespace Torlatix.WelleLia.WebStations.DataVerification.AppSvrApi {
     public class batchTypes : System.Collections.ObjectModel.ObservableCollection<BatchType> {
     }
 
-    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="stageId")]
     public class stageIds : System.Collections.ObjectModel.ObservableCollection<int> {
     }
 
-    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="DocId")]
     public class docIds : System.Collections.ObjectModel.ObservableCollection<int> {
     }
 

@@ -7277,11 +7277,11 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
     public class records : System.Collections.ObjectModel.ObservableCollection<LogRecord> {
     }
 
-    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="stageIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="stageId")]
     public class stageIds : System.Collections.ObjectModel.ObservableCollection<int> {
     }
 
-    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="int")]
+    [System.Runtime.Serialization.CollectionDataContractAttribute(Name="docIds", Namespace="urn:http://www.torlatix.com/WelleLia", ItemName="DocId")]
     public class docIds : System.Collections.ObjectModel.ObservableCollection<int> {
     }
 
