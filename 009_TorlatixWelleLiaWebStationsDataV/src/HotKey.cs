@@ -103,7 +103,6 @@ namespace Torlatix.WelleLia.WebStations.DataVerification {
                     initKeyAndPrompt(Key.Enter, Resources.StringRes.EnterHotKey); break;
                 case Shortcut.CtrlEnter:
                     initKeysAndPrompt(Key.Enter, ModifierKeys.Control, Resources.StringRes.CtrlEnterHotKey); break;
-                // Shift+Enter shows the same prompt text as Ctrl+Enter.
                 case Shortcut.ShiftEnter:
                     initKeysAndPrompt(Key.Enter, ModifierKeys.Shift, Resources.StringRes.ShiftEnterHotKey); break;
                 case Shortcut.CtrlAltF:
