@@ -8,18 +8,9 @@ namespace System.Windows.Browser
     {
         public BrowserInformation()
         {
-            Name = "Netscape";
             UserAgent = "Mozilla/5.0 (X11; Linux i686) Firefox/52.0";
-            Platform = "Linux";
-            CookiesEnabled = true;
         }
 
-        public string Name { get; set; }
-
         public string UserAgent { get; set; }
-
-        public string Platform { get; set; }
-
-        public bool CookiesEnabled { get; set; }
     }
 }

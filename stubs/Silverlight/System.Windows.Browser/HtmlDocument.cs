@@ -8,12 +8,11 @@ namespace System.Windows.Browser
 {
     public sealed class HtmlDocument : ScriptObject
     {
-        private readonly Dictionary<string, HtmlElement> _elements = new Dictionary<string, HtmlElement>(StringComparer.Ordinal);
         private readonly List<KeyValuePair<string, string>> _cookies = new List<KeyValuePair<string, string>>();
 
         public HtmlDocument()
         {
-            Body = new HtmlElement("body", null);
+            Body = new HtmlElement(null);
             DocumentUri = new Uri("http://localhost/");
         }
 
@@ -38,22 +37,10 @@ namespace System.Windows.Browser
             }
         }
 
+        /// <summary>The page here holds the plug-in's own element only (the host page's markup is not here).</summary>
         public HtmlElement GetElementById(string id)
         {
-            HtmlElement element;
-            return _elements.TryGetValue(id, out element) ? element : null;
-        }
-
-        /// <summary>Adds an element to the page (the page markup, written by the host page in a browser).</summary>
-        public HtmlElement CreateElement(string tagName)
-        {
-            return new HtmlElement(tagName, null);
-        }
-
-        public void AppendElement(HtmlElement element)
-        {
-            if (!string.IsNullOrEmpty(element.Id))
-                _elements[element.Id] = element;
+            return HtmlPage.Plugin.Id == id ? HtmlPage.Plugin : null;
         }
     }
 }

@@ -15,9 +15,8 @@ namespace System.Windows.Browser
         {
             Window = new HtmlWindow();
             Document = new HtmlDocument();
-            Plugin = new HtmlElement("object", "silverlightControl");
+            Plugin = new HtmlElement("silverlightControl");
             BrowserInformation = new BrowserInformation();
-            Document.AppendElement(Plugin);
             Window.SetProperty("document", Document);
         }
 
@@ -28,17 +27,6 @@ namespace System.Windows.Browser
         public static HtmlElement Plugin { get; private set; }
 
         public static BrowserInformation BrowserInformation { get; private set; }
-
-        public static bool IsEnabled
-        {
-            get { return true; }
-        }
-
-        /// <summary>The objects registered for page script, by name.</summary>
-        public static IDictionary<string, object> ScriptableObjects
-        {
-            get { return _scriptableObjects; }
-        }
 
         public static void RegisterScriptableObject(string scriptKey, object instance)
         {

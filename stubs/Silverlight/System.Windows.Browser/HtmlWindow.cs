@@ -6,12 +6,6 @@ namespace System.Windows.Browser
 {
     public sealed class HtmlWindow : ScriptObject
     {
-        /// <summary>The address the page was last sent to by Navigate (a browser would leave the page).</summary>
-        public Uri CurrentUri { get; private set; }
-
-        /// <summary>The window (target) name of the last Navigate call.</summary>
-        public string CurrentTarget { get; private set; }
-
         public void Navigate(Uri navigateToUri)
         {
             Navigate(navigateToUri, "_self", string.Empty);
@@ -26,8 +20,6 @@ namespace System.Windows.Browser
         {
             if (navigateToUri == null)
                 throw new ArgumentNullException("navigateToUri");
-            CurrentUri = navigateToUri;
-            CurrentTarget = target;
             if (string.IsNullOrEmpty(target) || target == "_self" || target == "_top")
                 HtmlPage.Document.DocumentUri = navigateToUri;
             return this;
@@ -53,17 +45,6 @@ namespace System.Windows.Browser
                 current = scriptObject.GetProperty(part.Trim());
             }
             return current;
-        }
-
-        public void Alert(string alertText)
-        {
-            Console.Error.WriteLine(alertText);
-        }
-
-        public bool Confirm(string confirmText)
-        {
-            Console.Error.WriteLine(confirmText);
-            return false;
         }
     }
 }

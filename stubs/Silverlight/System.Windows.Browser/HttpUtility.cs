@@ -21,10 +21,5 @@ namespace System.Windows.Browser
         {
             return WebUtility.UrlDecode(url);
         }
-
-        public static string UrlEncode(string url)
-        {
-            return WebUtility.UrlEncode(url);
-        }
     }
 }

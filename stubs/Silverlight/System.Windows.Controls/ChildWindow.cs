@@ -1,18 +1,16 @@
 // Compile-level stand-in for the Silverlight SDK's System.Windows.Controls.ChildWindow (a modal dialog shown over
-// the plug-in's root visual). Nothing is drawn here: Show() puts the window into OpenWindows, Close() takes it out
-// and raises Closing/Closed as the SDK does; setting DialogResult closes the window.
+// the plug-in's root visual). Nothing is drawn here: Show() opens the window, Close() closes it and raises
+// Closing/Closed as the SDK does; setting DialogResult closes the window.
 // Other helpers (005, 008, 009 apps) may add missing members here with small edits.
 using System;
-using System.Collections.Generic;
 using System.ComponentModel;
 using System.Windows;
-using System.Windows.Media;
 
 namespace System.Windows.Controls
 {
     public class ChildWindow : ContentControl
     {
-        private static readonly List<ChildWindow> _openWindows = new List<ChildWindow>();
+        private bool _isOpen;
         private bool? _dialogResult;
 
         public static readonly DependencyProperty TitleProperty =
@@ -23,15 +21,6 @@ namespace System.Windows.Controls
 
         public static readonly DependencyProperty OverlayOpacityProperty =
             DependencyProperty.Register("OverlayOpacity", typeof(double), typeof(ChildWindow), new PropertyMetadata(1.0));
-
-        public static readonly DependencyProperty OverlayBrushProperty =
-            DependencyProperty.Register("OverlayBrush", typeof(Brush), typeof(ChildWindow), new PropertyMetadata(null));
-
-        /// <summary>The child windows now shown, the last one on top.</summary>
-        public static IList<ChildWindow> OpenWindows
-        {
-            get { return _openWindows.AsReadOnly(); }
-        }
 
         public object Title
         {
@@ -49,17 +38,6 @@ namespace System.Windows.Controls
         {
             get { return (double)GetValue(OverlayOpacityProperty); }
             set { SetValue(OverlayOpacityProperty, value); }
-        }
-
-        public Brush OverlayBrush
-        {
-            get { return (Brush)GetValue(OverlayBrushProperty); }
-            set { SetValue(OverlayBrushProperty, value); }
-        }
-
-        public bool IsOpen
-        {
-            get { return _openWindows.Contains(this); }
         }
 
         public bool? DialogResult
@@ -83,15 +61,15 @@ namespace System.Windows.Controls
 
         public void Show()
         {
-            if (IsOpen)
+            if (_isOpen)
                 return;
-            _openWindows.Add(this);
+            _isOpen = true;
             OnOpened();
         }
 
         public void Close()
         {
-            if (!IsOpen)
+            if (!_isOpen)
                 return;
             CancelEventArgs args = new CancelEventArgs();
             OnClosing(args);
@@ -100,7 +78,7 @@ namespace System.Windows.Controls
                 _dialogResult = null;
                 return;
             }
-            _openWindows.Remove(this);
+            _isOpen = false;
             OnClosed(EventArgs.Empty);
         }
 

@@ -44,17 +44,11 @@ namespace System.Windows.Interop
 
         private void OnDispatcherUnhandledException(object sender, DispatcherUnhandledExceptionEventArgs e)
         {
-            e.Handled = RaiseUnhandledException(e.Exception);
-        }
-
-        /// <summary>Raises UnhandledException and tells whether a handler marked the error handled.</summary>
-        public bool RaiseUnhandledException(Exception exception)
-        {
-            ApplicationUnhandledExceptionEventArgs args = new ApplicationUnhandledExceptionEventArgs(exception, false);
+            ApplicationUnhandledExceptionEventArgs args = new ApplicationUnhandledExceptionEventArgs(e.Exception, false);
             EventHandler<ApplicationUnhandledExceptionEventArgs> handler = UnhandledException;
             if (handler != null)
                 handler(this, args);
-            return args.Handled;
+            e.Handled = args.Handled;
         }
     }
 }
