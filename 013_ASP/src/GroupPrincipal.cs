@@ -130,8 +130,7 @@ public partial class GroupPrincipal : BasePage, IMonitoringPage
 
 		DataTable dtRoles = SqlDBManager.GetAllRoles(Configuration.CurrentConnectionString);
 		dtRoles.PrimaryKey = new DataColumn[] { dtRoles.Columns["Id"] };
-		// The Admin role is taken out of the loop, so this page never adds or removes Admin
-		// permissions.
+		// The role with Id 11 is taken out of the loop, so this page never adds or removes it.
 		dtRoles.Rows.Remove(dtRoles.Rows.Find((int)FCRoleId.Admin));
 
 		// Captures the tree state before TabItems is read; without it the loop would use older

@@ -1,7 +1,7 @@
 // Role and permission names that some callers spell otherwise, pointed at SqlDBManager.RoleType:
 // three roles that hold for all projects, one granted per project, the others per project and
-// batch type. FCRoleId names a row of the Roles table by its Id (the administrator role is
-// Id 11, as userprincipal.aspx.cs removes it).
+// batch type. FCRoleId names the row of the Roles table that both principal pages leave out
+// by its Id (11, as userprincipal.aspx.cs removes it).
 
 public enum RoleNames
 {
@@ -15,9 +15,9 @@ public enum RoleNames
 
 public enum FCRoleType
 {
-    CSW = SqlDBManager.RoleType.MonitoringOperator,
-    DefectTracking = SqlDBManager.RoleType.SettingsEditor,
-    Chart = SqlDBManager.RoleType.ServerProcessor,
+    CSW = SqlDBManager.RoleType.Administrator,
+    DefectTracking = SqlDBManager.RoleType.MonitoringOperator,
+    Chart = SqlDBManager.RoleType.SettingsEditor,
     Filter = SqlDBManager.RoleType.SeniorCorrector,
 }
 
@@ -43,9 +43,9 @@ public static partial class FCConstants
 {
     public enum SCRole
     {
-        Folder = SqlDBManager.RoleType.MonitoringOperator,
-        Report = SqlDBManager.RoleType.SettingsEditor,
-        Item = SqlDBManager.RoleType.ServerProcessor,
+        Folder = SqlDBManager.RoleType.Administrator,
+        Report = SqlDBManager.RoleType.MonitoringOperator,
+        Item = SqlDBManager.RoleType.SettingsEditor,
         DataSource = SqlDBManager.RoleType.SeniorCorrector,
     }
 }

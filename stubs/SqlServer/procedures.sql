@@ -96,13 +96,14 @@ INSERT OR IGNORE INTO GroupMembers (GroupId, PrincipalId) VALUES (@groupId, @use
 -- PROCEDURE User_DeleteFromGroup
 DELETE FROM GroupMembers WHERE GroupId = @groupId AND PrincipalId = @userId;
 
--- a role held by the user or by one of its groups (any level), for all projects or the given one
+-- a role held by the user or by one of its groups (any level), for all projects or the given one; a system
+-- administrator, and a holder of the Administrator role (10) for all projects, holds every role
 -- PROCEDURE User_HasPermission
 RETURN WITH RECURSIVE G(Id) AS (
   SELECT @userId
   UNION SELECT gm.GroupId FROM GroupMembers gm JOIN G ON gm.PrincipalId = G.Id)
 SELECT EXISTS (SELECT 1 FROM SystemAdministrators WHERE UserId = @userId) OR EXISTS (SELECT 1 FROM AllPermissions p WHERE p.PrincipalId IN (SELECT Id FROM G)
-  AND p.RoleType = @roleType AND p.IsAllowed = 1
+  AND (p.RoleType = @roleType OR (p.RoleType = 10 AND p.ProjectId IS NULL)) AND p.IsAllowed = 1
   AND (@projectId IS NULL OR p.ProjectId IS NULL OR p.ProjectId = @projectId)
   AND (@batchTypeId IS NULL OR p.BatchTypeId IS NULL OR p.BatchTypeId = @batchTypeId));
 

@@ -75,6 +75,25 @@ namespace Administration.Service.Tests
         }
 
         [Fact]
+        public void NewUserGivenTheAdministratorRoleOpensTheConsole()
+        {
+            string login = Unique("chief");
+            using (var b = new Browser())
+            {
+                b.Get("Notifications.aspx").Post("txtSmtpServer=127.0.0.1", "txtSMTPPort=25", "btnStoreMailSettings=Store");
+                b.Get("UserPrincipal.aspx");
+                string tab = Regex.Match(b.Html, "id=\"[^\"]*_(ctl\\d+)_lbtnRole\"[^>]*>Administrator<").Groups[1].Value;
+                b.PostBack("roleList$" + tab + "$lbtnRole");
+                b.PostBack("btnSave", "txtUserName=" + login, "txtFullName=Chief", "txtEmail=chief@example.org", "ctl00_MonitoringContent_Roles_tvProjects_cs_0=on");
+                int id = Convert.ToInt32(Browser.Scalar("SELECT Id FROM Users WHERE Name = @p0", login));
+                Assert.Equal(1, Convert.ToInt32(Browser.Scalar("SELECT COUNT(*) FROM AllPermissions WHERE PrincipalId = @p0 AND RoleType = 10 AND ProjectId IS NULL", id)));
+                string body = (string)Browser.Scalar("SELECT Body FROM MessageQueue WHERE PrincipalId = @p0 ORDER BY Id DESC LIMIT 1", id);
+                using (var chief = new Browser(login, WebUtility.HtmlDecode(Regex.Match(body, "New password is: (\\S+)").Groups[1].Value)))
+                    Assert.DoesNotContain("Access denied", chief.Get("UsersPrincipal.aspx").Text);
+            }
+        }
+
+        [Fact]
         public void GroupIsAddedWithAMemberAndDeleted()
         {
             string name = Unique("Clerks");
