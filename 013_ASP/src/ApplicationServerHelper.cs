@@ -103,13 +103,19 @@ public class ApplicationServerHelper
         return _service.CheckServerConnection(serverName, login, password, out errorMessage);
     }
 
+    /// <summary>
+    /// A server that refuses the database fails as a connection the page can't set.
+    /// </summary>
     public void ConfigureDataBase(string databaseName, string serverName, string login, string password, bool isNewDatabase, SqlDBManager.SupportedSQLType sqlType)
     {
+        bool configured;
         if (sqlType == SqlDBManager.SupportedSQLType.Oracle)
-            _service.ConfigureOracleDatabase(serverName, login, password, isNewDatabase);
+            configured = _service.ConfigureOracleDatabase(serverName, login, password, isNewDatabase);
         else
-            _service.ConfigureDatabase(databaseName, serverName, login, password, isNewDatabase);
+            configured = _service.ConfigureDatabase(databaseName, serverName, login, password, isNewDatabase);
         _connectionLoaded = false;
+        if (!configured)
+            throw new ApplicationException(ResourceHelper.LoadResString("MSG_ERR_CANNOT_SET_DBCONNECTION"));
     }
 
     public void UpgradeDatabase(string scriptPath)

@@ -84,6 +84,18 @@ namespace Administration.Service.Tests
         }
 
         [Fact]
+        public void DatabaseOnAServerThatDoesNotAnswerIsNotConnected()
+        {
+            CloseAllSessions();
+            using (var b = new Browser())
+            {
+                b.Get("DBConnection.aspx").Post("bntConnect=Connect");
+                b.Post("txtSQLServer=127.0.0.1,1", "txtDBName=WelleLia", "loginTypesList=2", "txtUserName=WelleLia", "txtPassword=WelleLia", "btnConfigure=Configure");
+                Assert.Contains("Cannot connect to the database.", b.Text);
+            }
+        }
+
+        [Fact]
         public void DatabaseIsCreatedWithTheAdministratorAsItsFirstUser()
         {
             CloseAllSessions();
