@@ -57,6 +57,9 @@ public class PrincipalImport : UserControl
 
     protected void Page_Load(object sender, EventArgs e)
     {
+        // Mono keys the data source's cache by the select parameters as declared, not by the values
+        // usersSource_Selecting gives them, so the first (empty) result would answer every search.
+        usersSource.EnableCaching = false;
         if (!IsPostBack)
         {
             string connString = Configuration.CurrentConnectionString;

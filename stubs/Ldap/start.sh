@@ -10,6 +10,8 @@ PATH="$PATH:/usr/sbin"
 rm -rf "$run/ldap"; mkdir -p "$run/ldap"
 sed -e "s#@HERE@#$here#g; s#@RUN@#$run#g; s#@PORT@#$port#g" "$here/slapd.conf.in" > "$run/slapd.conf"
 slapadd -q -f "$run/slapd.conf" -l "$here/seed.ldif" || exit 1
-slapd -f "$run/slapd.conf" -h "ldap://127.0.0.1:$port/" || exit 1
+# in the background, its operations (connections, binds, searches) logged to <run folder>/ldap.log
+slapd -f "$run/slapd.conf" -h "ldap://127.0.0.1:$port/" -d stats >"$run/ldap.log" 2>&1 </dev/null &
 for _ in $(seq 50); do [ -s "$run/slapd.pid" ] && break; sleep 0.1; done
+[ -s "$run/slapd.pid" ] || { cat "$run/ldap.log"; exit 1; }
 echo "directory: ldap://127.0.0.1:$port/dc=wellelia,dc=local (stubs/Ldap)"
