@@ -278,7 +278,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			int userId = UserSettings.UserId;
 			if (userId <= 0)
 				return string.Empty;
-			return UserSettings.DecodeString(call(service => service.GetSettingValue(userId, 0, 0, key)));
+			return call(service => service.GetSettingValue(userId, 0, 0, key));
 		}
 
 		public static void SetUserString(string key, string value)
@@ -286,7 +286,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			int userId = UserSettings.UserId;
 			if (userId <= 0)
 				return;
-			call(service => service.SetSettingValue(userId, 0, 0, key, UserSettings.EncodeString(value)));
+			call(service => service.SetSettingValue(userId, 0, 0, key, value));
 		}
 
 		#endregion

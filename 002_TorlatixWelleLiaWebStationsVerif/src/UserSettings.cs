@@ -107,14 +107,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				aesAlg.BlockSize = 128;
 				aesAlg.KeySize = 128;
 				aesAlg.Key = sessionTagSymmeticKey;
-				aesAlg.GenerateIV();
+				aesAlg.IV = sessionTagSymmeticKey;
 
 				using ( ICryptoTransform encryptor = aesAlg.CreateEncryptor() )
 				{
 					using ( var outStream = new MemoryStream() )
 					{
-						byte[] iv = aesAlg.IV;
-						outStream.Write( iv, 0, iv.Length );
 						using ( CryptoStream encryptStream = new CryptoStream( outStream, encryptor, CryptoStreamMode.Write ) )
 						{
 							encryptStream.Write( plainDataBuffer, 0, plainDataBuffer.Length );
@@ -161,22 +159,14 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				aesAlg.BlockSize = 128;
 				aesAlg.KeySize = 128;
 				aesAlg.Key = sessionTagSymmeticKey;
-
-				int ivLength = aesAlg.BlockSize / 8;
-				if ( encryptedBytes.Length < ivLength )
-				{
-					throw new CryptographicException();
-				}
-				byte[] iv = new byte[ ivLength ];
-				Array.Copy( encryptedBytes, 0, iv, 0, ivLength );
-				aesAlg.IV = iv;
+				aesAlg.IV = sessionTagSymmeticKey;
 
 				using ( ICryptoTransform decryptor = aesAlg.CreateDecryptor() )
 				{
 					using ( var outStream = new MemoryStream() )
 					{
 						CryptoStream decryptStream = new CryptoStream( outStream, decryptor, CryptoStreamMode.Write );
-						decryptStream.Write( encryptedBytes, ivLength, encryptedBytes.Length - ivLength );
+						decryptStream.Write( encryptedBytes, 0, encryptedBytes.Length );
 						decryptStream.Flush();
 						decryptStream.Close();
 						byte[] plainDataBuffer = outStream.ToArray();

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Net;
 using System.Text.RegularExpressions;
 using Xunit;
 
@@ -212,6 +213,59 @@ namespace VerificationStation.Tests
             Assert.Contains("Verify.aspx?EForm=true&taskId=", b.Url);
             Assert.Contains("needEForm=\"true\"", b.Html);
             Assert.DoesNotContain("Generating", b.Text);
+        }
+
+        [Fact]
+        public void ConsoleOpensForTheAdministratorAfterTheStation()
+        {
+            var b = new Browser().LogOn("Administrator", "Verifier", password: "admin");
+            Assert.Contains("QueueList.aspx", b.Url);
+            var console = new Browser { Credentials = new NetworkCredential("Administrator", "admin") };
+            console.Get("/Monitoring/Summary.aspx");     // the console reads the project the station chose from the same settings
+            Assert.Contains("Productivity", console.Text);
+            console.Get("/Monitoring/UsersPrincipal.aspx");
+            Assert.Contains("UsersPrincipal.aspx", console.Url);
+            Assert.Contains("Verification Operator", console.Text);
+        }
+
+        [Fact]
+        public void EFormTaskIsMadeAfterABatchAtTheCaptureStation()
+        {
+            var api = Server.Api("scanner");
+            api.SetSettingValue(api.AddUserIfNotExist(), 1, 0, "WebFOCreatingBatchDescs", "");     // no batch in creation yet
+            var b = new Browser();
+            b.Get("/Capture/Login.aspx");
+            b.Post(new Dictionary<string, string> { { "LoginTextBox", "scanner" }, { "PasswordTextBox", "scanner" }, { "LogOnButton", "Log On" } });
+            if (b.Url.Contains("EULAPage.aspx"))
+                b.Post(new Dictionary<string, string> { { Regex.Match(b.Html, "name=\"([^\"]*)\" value=\"Accept the EULA\"").Groups[1].Value, "Accept the EULA" } });
+            b.Get("/Capture/SelectProjectPage.aspx");
+            b.Post(new Dictionary<string, string> { { "pluginCombo", "WithoutScanning" }, { "__EVENTTARGET", "pluginCombo" } });
+            b.Post(new Dictionary<string, string> { { "__EVENTTARGET", Regex.Match(b.Html, "__doPostBack\\(&#39;([^&]*)&#39;[^>]*>Invoices</a>").Groups[1].Value } });
+            b.Get("/Capture/Scanning.aspx");
+            b.Post(new Dictionary<string, string> { { "batchTypeList", "1" }, { "__EVENTTARGET", "batchTypeList" } });
+            b.Post(new Dictionary<string, string> { { "batchTypeList", "1" }, { Regex.Match(b.Html, "name=\"([^\"]*CreateButton)\"").Groups[1].Value, "Create" } });
+            Assert.Matches("id=\"BatchIdLabel\"[^>]*>\\d+<", b.Html);
+
+            b.LogOn("scanner", null, "?EForm=True");
+            b.Get("SelectProjectAndTemplate.aspx?noRedirect=True");
+            b.Post(new Dictionary<string, string> { { "SelectButton", "Select" } });
+            Assert.Contains("EFormTask.aspx", b.Url);
+            if (b.Html.Contains("name=\"GetTaskButton\""))
+                b.Post(new Dictionary<string, string> { { "GetTaskButton", "Get task" } });
+            else
+                b.Post(new Dictionary<string, string> { { "CreateTaskButton", "Create task" } });
+            Assert.Contains("Verify.aspx?EForm=true&taskId=", b.Url);
+        }
+
+        [Fact]
+        public void PersonalPageLinkSignsInAtTheStation()
+        {
+            var b = new Browser();
+            b.Get("/Login/Login.aspx");
+            b.Post(new Dictionary<string, string> { { "LoginTextBox", "verifier" }, { "PasswordTextBox", "verifier" }, { "LogOnButton", "Log On" } });
+            b.Post(new Dictionary<string, string> { { "__EVENTTARGET", Regex.Match(b.Html, "__doPostBack\\(&#39;([^&]*)&#39;[^>]*>Verification Station \\(web\\)</a>").Groups[1].Value } });
+            Assert.Contains("/Verification/SelectProjectAndRole.aspx", b.Url);
+            Assert.NotNull(b.Option("RoleComboBox", "Verifier"));
         }
 
         [Fact]

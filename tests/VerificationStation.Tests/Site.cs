@@ -17,6 +17,8 @@ namespace VerificationStation.Tests
         public string Url { get; private set; }
         public string Html { get; private set; }
         public int Status { get; private set; }
+        /// <summary>Basic credentials sent with each request, as the console's Windows log-on takes them.</summary>
+        public NetworkCredential Credentials { get; set; }
 
         public string Get(string page)
         {
@@ -94,6 +96,8 @@ namespace VerificationStation.Tests
                 if (_cookies.Count > 0)
                     req.Headers[HttpRequestHeader.Cookie] = string.Join("; ", _cookies.Select(c => c.Key + "=" + c.Value));
                 req.AllowAutoRedirect = false;
+                if (Credentials != null)
+                    req.Headers[HttpRequestHeader.Authorization] = "Basic " + Convert.ToBase64String(Encoding.UTF8.GetBytes(Credentials.UserName + ":" + Credentials.Password));
                 req.UserAgent = "Mozilla/5.0 (X11; Linux x86_64) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/120.0 Safari/537.36";
                 req.Timeout = 300000;
                 if (body != null)
@@ -129,11 +133,11 @@ namespace VerificationStation.Tests
             return Html;
         }
 
-        /// <summary>Logs on as a user of the stand-in's seed (password = login) and, when the role page comes, chooses <paramref name="role"/>.</summary>
-        public Browser LogOn(string user, string role, string query = "")
+        /// <summary>Logs on as a user of the stand-in's seed (password = login unless given) and, when the role page comes, chooses <paramref name="role"/>.</summary>
+        public Browser LogOn(string user, string role, string query = "", string password = null)
         {
             Get("Login.aspx" + query);
-            Post(new Dictionary<string, string> { { "LoginTextBox", user }, { "PasswordTextBox", user }, { "LogOnButton", "Log on" } });
+            Post(new Dictionary<string, string> { { "LoginTextBox", user }, { "PasswordTextBox", password ?? user }, { "LogOnButton", "Log on" } });
             if (role != null)
                 ChooseRole(role);
             return this;
