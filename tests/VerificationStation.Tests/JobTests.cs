@@ -260,6 +260,8 @@ namespace VerificationStation.Tests
         [Fact]
         public void PersonalPageLinkSignsInAtTheStation()
         {
+            var api = Server.Api("verifier");
+            api.SetSettingValue(api.AddUserIfNotExist(), 0, 0, "CurrentVerificationUserRole", "");   // no role chosen before
             var b = new Browser();
             b.Get("/Login/Login.aspx");
             b.Post(new Dictionary<string, string> { { "LoginTextBox", "verifier" }, { "PasswordTextBox", "verifier" }, { "LogOnButton", "Log On" } });
