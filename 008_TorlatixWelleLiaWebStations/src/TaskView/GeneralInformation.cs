@@ -202,8 +202,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 		{
  			string cookieResult = string.Empty;
 			byte[] cookieBuffer = Convert.FromBase64String(cookie);
-			// Константный ключ
-			byte[] key = Convert.FromBase64String("AAAAAAAAAAAAAAAAAAAAAA==");
+			byte[] key = Convert.FromBase64String(NonLocalizedStrings.SessionTag);
 			using (AesManaged aes = new AesManaged())
 			{
 				aes.BlockSize = 128;
