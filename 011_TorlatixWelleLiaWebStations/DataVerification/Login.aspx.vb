@@ -8,7 +8,8 @@ Imports Torlatix.WelleLia.WebStations.DataVerification
 ''' The typed credentials, a Windows log-on (?windowsAuth=true), a custom ticket (?customAuthTicket=) or a kept
 ''' authentication ticket (UseAuthenticationTicket) or, with ?redirect=true, the login and password that the account
 ''' site left in the credentials cookie are tried against the application server through
-''' WebServiceWrapper.TryLogin; on success the page goes on to the project selection.
+''' WebServiceWrapper.TryLogin; on success the page goes on to the project selection. A plain load (as after Log Off)
+''' forgets the kept user.
 ''' </summary>
 Public Class Login
     Inherits System.Web.UI.Page
@@ -51,6 +52,8 @@ Public Class Login
             logOn(UserProfile.AuthTicket, String.Empty, String.Empty)
         ElseIf Tools.AreNoCaseEqual(Request.QueryString("redirect"), Boolean.TrueString) AndAlso Not String.IsNullOrEmpty(UserProfile.Login) Then
             logOn(String.Empty, UserProfile.Login, UserProfile.Password)
+        Else
+            UserProfile.ClearUserData()
         End If
     End Sub
 

@@ -42,9 +42,23 @@ Public Class JobTests
     <Fact>
     Public Sub WithMoreThanOneRoleTheUserChoosesOnTheSelectionPage()
         Dim b = Station.LogOn("Administrator", "admin")        ' the administrator holds every verification role
+        If b.Page = "GetTask.aspx" Then b.Raise("selectProjectButton") ' a role he chose before opens the task page at once
         Assert.Equal("SelectProject.aspx", b.Page)
         Assert.Equal({Station.ProjectName}, b.Options("ProjectComboBox"))
         Assert.Equal({"Data Verifier", "Senior Verifier"}, b.Options("RoleComboBox"))
+    End Sub
+
+    <Fact>
+    Public Sub TheAdministratorChoosesARoleAndBatchTypeAndSeesTheTaskCount()
+        Station.NewBatch()
+        Dim b = Station.LogOn("Administrator", "admin")
+        If b.Page = "GetTask.aspx" Then b.Raise("selectProjectButton")
+        b.Raise("RoleComboBox", New Dictionary(Of String, String) From {{"RoleComboBox", b.OptionValue("RoleComboBox", "Data Verifier")}})
+        Assert.Equal({"<Any batch type>", "Contracts", "Supplier invoices"}, b.Options("BatchTypeComboBox"))
+        b.Click("SelectButton", New Dictionary(Of String, String) From {{"BatchTypeComboBox", b.OptionValue("BatchTypeComboBox", "Supplier invoices")}})
+        Assert.Equal("GetTask.aspx", b.Page)
+        Assert.Contains("Operator: Administrator", b.Text)
+        Assert.InRange(Integer.Parse(Regex.Match(b.Text, "Tasks waiting for verification: (\d+)").Groups(1).Value), 1, Integer.MaxValue)
     End Sub
 
     <Fact>
@@ -69,6 +83,16 @@ Public Class JobTests
         Assert.Equal("GetTask.aspx", b.Page)
         b.Raise("logOffButton")
         Assert.Equal("Login.aspx", b.Page)
+    End Sub
+
+    <Fact>
+    Public Sub AfterLogOffThePagesOfTheStationSendToLogOn()
+        Dim b = Station.LogOn()
+        b.Raise("logOffButton")
+        For Each page In {"GetTask.aspx", "SelectProject.aspx"}
+            b.Get(page)
+            Assert.Equal("Login.aspx", b.Page)
+        Next
     End Sub
 
     <Theory>

@@ -165,10 +165,10 @@ namespace AppServer
         [return: XmlArrayItemAttribute(IsNullable = false),                  XmlArrayAttribute("batchTypeIds", IsNullable = true)]
         public BatchTypeIdentity[] GetAllowedBatchTypes(int userId, int roleType, int projectId)
         {
-            // batch types of the project (0: every project) for which the user holds the role
+            // batch types of the project (0: every project) for which the user holds the role (an administrator holds every role)
             return Store.Query("SELECT DISTINCT bt.Id, bt.ProjectId FROM BatchTypes bt JOIN Roles r ON r.ProjectId=bt.ProjectId JOIN UserRoles ur ON ur.RoleId=r.Id " +
-                "WHERE ur.UserId=@p0 AND (r.Type=@p1 OR @p1<0) AND (bt.ProjectId=@p2 OR @p2<=0) AND (ur.BatchTypeId=0 OR ur.BatchTypeId=bt.Id) ORDER BY bt.Id",
-                r => new BatchTypeIdentity { Id = r.I("Id"), ProjectId = r.I("ProjectId") }, userId, roleType, projectId).ToArray();
+                "WHERE ur.UserId=@p0 AND (r.Type=@p1 OR @p1<0 OR r.Type=@p3) AND (bt.ProjectId=@p2 OR @p2<=0) AND (ur.BatchTypeId=0 OR ur.BatchTypeId=bt.Id) ORDER BY bt.Id",
+                r => new BatchTypeIdentity { Id = r.I("Id"), ProjectId = r.I("ProjectId") }, userId, roleType, projectId, Workflow.Administrator).ToArray();
         }
 
         [WebMethod]
@@ -177,7 +177,7 @@ namespace AppServer
         public bool HasRightsForBatchType(int sessionId, int projectId, int batchTypeId, int roleType)
         {
             var s = Workflow.Session(sessionId);
-            return Workflow.UserRoleTypes(s.UserId, projectId, batchTypeId).Contains(roleType);
+            return Workflow.Holds(Workflow.UserRoleTypes(s.UserId, projectId, batchTypeId), roleType);
         }
 
         [WebMethod]

@@ -28,6 +28,7 @@ namespace AppServer
     {
         public const int Processed = 900, Exceptions = 1000, Import = 100, Export = 800, Verification = 500;
         public const int Waiting = 1, InProcess = 2, Delayed = 4;
+        public const int Administrator = 10;
 
         /// <summary>A server fault whose detail element holds its text too (the console shows a fault's detail).</summary>
         public static SoapException Fault(string message, params object[] args)
@@ -103,13 +104,19 @@ namespace AppServer
                 r => r.I("Type"), userId, projectId, batchTypeId);
         }
 
+        /// <summary>Whether the held role types give the role: an administrator holds every role of the project.</summary>
+        public static bool Holds(List<int> held, int roleType)
+        {
+            return held.Contains(roleType) || held.Contains(Administrator);
+        }
+
         /// <summary>Whether the session's user works on the queue stage: the session's role (if any) must be one of the
         /// stage's roles, and the user must hold it.</summary>
         public static bool MayWorkOn(SessionRow s, StageRow stage)
         {
             if (!stage.IsQueue) return false;
             var held = UserRoleTypes(s.UserId, stage.ProjectId, stage.BatchTypeId);
-            return stage.Roles.Any(role => held.Contains(role) && (s.RoleType <= 0 || s.RoleType == role));
+            return stage.Roles.Any(role => Holds(held, role) && (s.RoleType <= 0 || s.RoleType == role));
         }
 
         public static int BatchTypeOfBatch(int batchId)
