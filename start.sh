@@ -52,7 +52,7 @@ stop_all() {
 stop_all
 if [ "${1:-}" = "--stop" ]; then echo "web system stopped"; exit 0; fi
 
-# sites: "<url-path> <layout script>" lines; '#' starts a comment
+# sites: "<url-path> <layout script> [start page]" lines; '#' starts a comment
 mapfile -t SITES < <(grep -vE '^\s*(#|$)' sites.txt)
 
 if [ "$build" = 1 ]; then
@@ -62,8 +62,11 @@ fi
 
 mkdir -p "$RUN/www" "$RUN/nginx/logs" "$RUN/nginx/tmp" "$RUN/data"
 apps=""
+starts=""
 for line in "${SITES[@]}"; do
-  read -r vpath script _ <<<"$line"
+  read -r vpath script start _ <<<"$line"
+  # the bare address opens the site's start page (the host serves no default document)
+  [ -n "$start" ] && starts="$starts    location = $vpath { return 302 $vpath$start; }"$'\n'
   name="${vpath#/}"; name="${name%/}"
   dir="$RUN/www/$name"
   rm -rf "$dir"; mkdir -p "$dir"
@@ -103,7 +106,7 @@ http {
     location ~* ^/WelleLia1[01]/Server/AuthService\.dll\$ { rewrite ^ /AppServer/AuthService.asmx last; }
     location ~* ^/WelleLia1[01]/Server/DbCache\.dll\$ { rewrite ^ /AppServer/DbCache.asmx last; }
     location ~* ^/WelleLia1[01]/Server/FileService\.dll\$ { rewrite ^ /AppServer/FileService.ashx last; }
-    location / {
+$starts    location / {
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";
       # the host the browser asked for (not server_name's first name), so pages' absolute links and redirects keep it

@@ -24,6 +24,17 @@ namespace Administration.Tests
         }
 
         [Fact]
+        public void BareAddressOpensTheConsole()
+        {
+            using (var site = new Site("Administrator", "admin"))
+            {
+                site.Get("");
+                Assert.Equal(HttpStatusCode.OK, site.Status);
+                Assert.EndsWith("Summary.aspx", site.Url);
+            }
+        }
+
+        [Fact]
         public void SavedTaskFilterIsCreatedAppliedAndDeleted()
         {
             string name = "Urgent " + System.Guid.NewGuid().ToString("N").Substring(0, 6);
