@@ -270,9 +270,12 @@ namespace SqlServerStandIn
         public static string FormatDate(DateTime d) { return d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture); }
 
         static readonly Regex SortPlaceholder = new Regex(@"/\*SORT (@\w+)\*/");
-        static readonly Regex SortExpression = new Regex(@"^\s*(?:\w+\.)?(\w+)(?:\s+(asc|desc))?\s*$", RegexOptions.IgnoreCase);
+        static readonly Regex SortExpression = new Regex(@"^\s*((?:\w+\.)?(\w+))(?:\s+(asc|desc))?\s*$", RegexOptions.IgnoreCase);
 
-        /// <summary>Puts a checked sort expression in place of /*SORT @p*/: a quoted column name and its direction only.</summary>
+        /// <summary>
+        /// Puts a checked sort expression in place of /*SORT @p*/: a quoted column name and its direction only. The column is
+        /// the qualified name ("BatchType.Name") where the statement names a column so, else the name without its table.
+        /// </summary>
         static string Expand(string statement, Dictionary<string, object> args)
         {
             return SortPlaceholder.Replace(statement, m =>
@@ -281,7 +284,8 @@ namespace SqlServerStandIn
                 args.TryGetValue(m.Groups[1].Value, out v);
                 Match s = SortExpression.Match(Convert.ToString(v, CultureInfo.InvariantCulture) ?? "");
                 if (!s.Success) throw new ProcedureException(1038, "Invalid sort expression.");
-                return "\"" + s.Groups[1].Value + "\" " + (s.Groups[2].Success ? s.Groups[2].Value.ToUpperInvariant() : "ASC");
+                string column = statement.Contains("\"" + s.Groups[1].Value + "\"") ? s.Groups[1].Value : s.Groups[2].Value;
+                return "\"" + column + "\" " + (s.Groups[3].Success ? s.Groups[3].Value.ToUpperInvariant() : "ASC");
             });
         }
 

@@ -401,6 +401,7 @@ SELECT Id, BatchId AS "BatchId:int", Name, BatchName, CreationDate AS "CreationD
 FROM (
   SELECT b.Id, b.Id AS BatchId, b.Name, b.Name AS BatchName, ft2date(b.CreationDate) AS CreationDate, b.Priority,
     b.ProjectId, b.BatchTypeId, bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS StageType, u.Name AS UserName,
+    bt.Name AS "BatchType.Name", s.Type AS "ProcessingStage.Type",
     (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS DocCount,
     (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS PageCount,
     (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id AND d.ErrorText <> '') AS ProcErrorDocs,

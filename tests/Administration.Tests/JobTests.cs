@@ -35,6 +35,32 @@ namespace Administration.Tests
         }
 
         [Fact]
+        public void EveryBatchesHeaderSorts()
+        {
+            string tag = System.Guid.NewGuid().ToString("N").Substring(0, 6);
+            Stations.NewBatch("Sort A " + tag, 1); // Supplier invoices
+            Stations.NewBatch("Sort B " + tag, 2); // Contracts
+            using (var site = new Site("Administrator", "admin"))
+            {
+                site.Get("Summary.aspx").PostBack("projectsList", "projectsList", "1");
+                site.Get("MonitoringBatches.aspx");
+                string grid = System.Text.RegularExpressions.Regex.Match(site.Html, "__doPostBack\\(&#39;([^&]*batchesView)&#39;").Groups[1].Value;
+                foreach (string header in new[] { "vBatches.Id", "vBatches.Name", "vBatches.CreationDate", "vBatches.Priority", "ProcessingStage.Type", "BatchType.Name" })
+                {
+                    site.PostBack(grid, "__EVENTARGUMENT", "Sort$" + header);
+                    Assert.Contains("Sort A " + tag, site.Text);
+                }
+                // by batch type: Contracts before Supplier invoices
+                Assert.True(site.Text.IndexOf("Sort B " + tag) < site.Text.IndexOf("Sort A " + tag));
+                // the sort is kept for the next visit
+                site.Get("MonitoringBatches.aspx");
+                Assert.True(site.Text.IndexOf("Sort B " + tag) < site.Text.IndexOf("Sort A " + tag));
+                site.PostBack(grid, "__EVENTARGUMENT", "Sort$vBatches.Name");
+                Assert.True(site.Text.IndexOf("Sort A " + tag) < site.Text.IndexOf("Sort B " + tag));
+            }
+        }
+
+        [Fact]
         public void SavedTaskFilterIsCreatedAppliedAndDeleted()
         {
             string name = "Urgent " + System.Guid.NewGuid().ToString("N").Substring(0, 6);

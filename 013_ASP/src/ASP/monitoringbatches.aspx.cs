@@ -395,7 +395,8 @@ namespace ASP
             source.TemplateControl = this;
             source.ID = "batchesSource";
             source.SelectMethod = "GetSortedBatches";
-            source.TypeName = "SqlDBManager";
+            // SqlDBManager's methods, handed on as a list (SortedRows.cs: Mono would sort a table again)
+            source.TypeName = "SortedRows";
             // Paging is pushed into the select method: the grid passes startRow and rowCount, and
             // GetBatchesCount supplies the total for the pager. With PageSize 20, page 3 asks for
             // startRow 40, rowCount 20.
