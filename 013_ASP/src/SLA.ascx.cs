@@ -64,9 +64,11 @@ public partial class SLA : BaseTableControl {
         DataTable SLAInfo = SqlDBManager.GetSLABatchsCount(Configuration.CurrentConnectionString, Configuration.CurrentProjectId);
         int BatchCount = Convert.ToInt32(SLAInfo.Rows[0]["SLABatchesCount"]);
         // Visibility comes from configuration alone. When it is false, lblSLAInfo keeps its markup
-        // default text.
-        this.Visible = Configuration.IsShowSLAInfo();
-        if (this.Visible) {
+        // default text. The setting is tested, not Visible: during Init a container (the project
+        // master's view) is not visible yet, so Visible reads false.
+        bool showSLAInfo = Configuration.IsShowSLAInfo();
+        this.Visible = showSLAInfo;
+        if (showSLAInfo) {
             SLAInfo = SqlDBManager.GetSLAExpireBatchesInfo(Configuration.CurrentConnectionString, Configuration.CurrentProjectId);
             int ExpireBatchCount = 0;
             int ElapsedExpireBatchCount = 0;
