@@ -388,6 +388,9 @@ RETURN SELECT COUNT(*) FROM EventLog e LEFT JOIN Batches b ON b.Id = e.BatchId W
 DELETE FROM EventLog;
 
 -- ===== batches, documents, tasks, sessions =====
+-- priorities and task states go to the console under its names (PRIORITY_VALUE_n, TASK_STATE_n): the stations'
+-- priority (2 Highest, 1 High, 0 Normal, -1 Low, -2 Lowest) as 1 Very High, 2 High, 3 Average, 4 Low
+-- (MIN(3 - Priority, 4)); a task waiting or postponed (1, 4) as 0 Waiting, in process (2) as 1 Processing, completed (3) as 2
 -- a batch, document or task names its stage by ExternalId; the stage row is that of its batch type, else
 -- the project's (BatchTypeId 0)
 
@@ -399,7 +402,7 @@ SELECT Id, BatchId AS "BatchId:int", Name, BatchName, CreationDate AS "CreationD
   ProcErrorDocs AS "ProcErrorDocs:int", ProcErrorPages AS "ProcErrorPages:int",
   0 AS "RuleErrorDocs:int", 0 AS "RuleErrorPages:int", 0 AS "RuleWarningDocs:int", 0 AS "RuleWarningPages:int"
 FROM (
-  SELECT b.Id, b.Id AS BatchId, b.Name, b.Name AS BatchName, ft2date(b.CreationDate) AS CreationDate, b.Priority,
+  SELECT b.Id, b.Id AS BatchId, b.Name, b.Name AS BatchName, ft2date(b.CreationDate) AS CreationDate, MIN(3 - b.Priority, 4) AS Priority,
     b.ProjectId, b.BatchTypeId, bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS StageType, u.Name AS UserName,
     bt.Name AS "BatchType.Name", s.Type AS "ProcessingStage.Type",
     (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS DocCount,
@@ -411,7 +414,7 @@ FROM (
                                   AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
     LEFT JOIN Users u ON u.Id = b.OwnerId
   WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
-    AND (@priority IS NULL OR b.Priority = @priority) AND (@stageType IS NULL OR s.Type = @stageType)
+    AND (@priority IS NULL OR MIN(3 - b.Priority, 4) = CAST(@priority AS INTEGER)) AND (@stageType IS NULL OR s.Type = @stageType)
     AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
     AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%') AND (@operatorId IS NULL OR b.OwnerId = @operatorId))
 ORDER BY /*SORT @sortExpr*/, Id
@@ -422,26 +425,26 @@ RETURN SELECT COUNT(*) FROM Batches b
     LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
                                   AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
   WHERE (@projectId IS NULL OR b.ProjectId = @projectId) AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
-    AND (@priority IS NULL OR b.Priority = @priority) AND (@stageType IS NULL OR s.Type = @stageType)
+    AND (@priority IS NULL OR MIN(3 - b.Priority, 4) = CAST(@priority AS INTEGER)) AND (@stageType IS NULL OR s.Type = @stageType)
     AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
     AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%') AND (@operatorId IS NULL OR b.OwnerId = @operatorId);
 
 -- PROCEDURE Batch_GetProjectBatches
 SELECT b.Id, b.Id AS "BatchId:int", b.Name, b.Name AS BatchName, ft2date(b.CreationDate) AS "CreationDate:datetime",
-  b.Priority AS "Priority:int", bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS "StageType:int",
+  MIN(3 - b.Priority, 4) AS "Priority:int", bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS "StageType:int",
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = b.Id) AS "DocCount:int",
   (SELECT COUNT(*) FROM Pages p JOIN Documents d ON d.Id = p.DocumentId WHERE d.BatchId = b.Id) AS "PageCount:int"
 FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
   LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
                                 AND s2.BatchTypeId IN (0, b.BatchTypeId) ORDER BY s2.BatchTypeId DESC LIMIT 1)
 WHERE b.ProjectId = @projectId AND (@batchTypeId IS NULL OR b.BatchTypeId = @batchTypeId)
-  AND (@stageType IS NULL OR s.Type = @stageType) AND (@priority IS NULL OR b.Priority = @priority)
+  AND (@stageType IS NULL OR s.Type = @stageType) AND (@priority IS NULL OR MIN(3 - b.Priority, 4) = CAST(@priority AS INTEGER))
   AND (@dateFrom IS NULL OR b.CreationDate >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR b.CreationDate <= date2ft(@dateTo))
   AND (@batchName IS NULL OR b.Name LIKE '%' || @batchName || '%')
 ORDER BY b.Id;
 
 -- PROCEDURE Batch_GetWOParameters Batch_Get
-SELECT b.Id, b.Name, ft2date(b.CreationDate) AS "CreationDate:datetime", b.Priority AS "Priority:int", b.ProjectId AS "ProjectId:int",
+SELECT b.Id, b.Name, ft2date(b.CreationDate) AS "CreationDate:datetime", MIN(3 - b.Priority, 4) AS "Priority:int", b.ProjectId AS "ProjectId:int",
   b.BatchTypeId AS "BatchTypeId:int", bt.Name AS BatchTypeName, s.Name AS StageName, s.Type AS "StageType:int"
 FROM Batches b LEFT JOIN BatchTypes bt ON bt.Id = b.BatchTypeId
   LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = b.StageExternalId
@@ -476,7 +479,7 @@ FROM Stages s WHERE s.ProjectId = @projectId GROUP BY s.ExternalId, s.Type ORDER
 
 -- PROCEDURE Document_GetBatchDocuments
 SELECT d.Id, d.Id AS "DocId:int", (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PagesCount:int",
-  (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PageCount:int", d.Priority AS "Priority:int",
+  (SELECT COUNT(*) FROM Pages p WHERE p.DocumentId = d.Id) AS "PageCount:int", MIN(3 - d.Priority, 4) AS "Priority:int",
   s.Name AS StageName, COALESCE(s.Type, 0) AS "StageType:int",
   (SELECT MIN(td.TaskId) FROM TaskDocuments td WHERE td.DocumentId = d.Id) AS "TaskId:int",
   0 AS "SymbolCount:int", 0 AS "UncertainSymbolCount:int",
@@ -493,8 +496,8 @@ WHERE d.BatchId = @batchId ORDER BY d.DocIndex, d.Id;
 SELECT t.Id, t.BatchId AS "BatchId:int", b.Name AS BatchName,
   (SELECT COUNT(*) FROM TaskDocuments td WHERE td.TaskId = t.Id) AS "DocCount:int",
   (SELECT COUNT(*) FROM TaskDocuments td JOIN Pages p ON p.DocumentId = td.DocumentId WHERE td.TaskId = t.Id) AS "PageCount:int",
-  t.Priority AS "Priority:int", su.Name AS SessionUserName, s.Name AS StageName,
-  COALESCE(s.Type, 0) AS "StageType:int", t.Status AS "State:int", u.Name AS UserName,
+  MIN(3 - t.Priority, 4) AS "Priority:int", su.Name AS SessionUserName, s.Name AS StageName,
+  COALESCE(s.Type, 0) AS "StageType:int", CASE t.Status WHEN 2 THEN 1 WHEN 3 THEN 2 ELSE 0 END AS "State:int", u.Name AS UserName,
   ft2date(t.CreationTime) AS "CreationDate:datetime"
 FROM Tasks t JOIN Batches b ON b.Id = t.BatchId
   LEFT JOIN Stages s ON s.Id = (SELECT s2.Id FROM Stages s2 WHERE s2.ProjectId = b.ProjectId AND s2.ExternalId = t.StageExternalId
@@ -502,7 +505,8 @@ FROM Tasks t JOIN Batches b ON b.Id = t.BatchId
   LEFT JOIN Users u ON u.Id = t.UserId LEFT JOIN Sessions se ON se.Id = t.SessionId LEFT JOIN Users su ON su.Id = se.UserId
 WHERE t.ProjectId = @projectId AND (@userId IS NULL OR t.UserId = @userId)
   AND (@stageIds IS NULL OR ',' || REPLACE(@stageIds, ' ', '') || ',' LIKE '%,' || t.StageExternalId || ',%')
-  AND (@priority IS NULL OR t.Priority = @priority) AND (@state IS NULL OR t.Status = @state)
+  AND (@priority IS NULL OR MIN(3 - t.Priority, 4) = CAST(@priority AS INTEGER))
+  AND (@state IS NULL OR CASE t.Status WHEN 2 THEN 1 WHEN 3 THEN 2 ELSE 0 END = CAST(@state AS INTEGER))
   AND (@batchId IS NULL OR t.BatchId = @batchId)
 ORDER BY t.Id;
 
@@ -609,7 +613,7 @@ SELECT 0 AS "SLABatchesCount:int";
 SELECT 0 AS "ExpireBatchCount:int", 0 AS "ElapsedExpireBatchCount:int";
 
 -- PROCEDURE SLA_GetExpireBatchsList
-SELECT b.Id, b.Name AS BatchName, b.Priority AS "Priority:int", NULL AS StageName, 0 AS "StageType:int",
+SELECT b.Id, b.Name AS BatchName, MIN(3 - b.Priority, 4) AS "Priority:int", NULL AS StageName, 0 AS "StageType:int",
   NULL AS "StageTime:datetime", NULL AS "SLAEndOfProcessing:datetime", NULL AS "ElapsedEndOfProcessing:datetime",
   NULL AS "ExpireTime:datetime"
 FROM Batches b WHERE 0;
@@ -618,8 +622,8 @@ FROM Batches b WHERE 0;
 -- PROCEDURE EventLog_GetVerificatorsFullReport ELog_GetVerificatorsFullReport EventLog_GetCorrectorsFullReport ELog_GetCorrectorsFullReport
 WITH Work AS (
   SELECT c.TaskId, c.UserId, c.BatchId, c.Time,
-    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
-  FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 15 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c WHERE c.Type = 9 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.TaskId AS "TaskId:int", w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchTypeName,
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
@@ -637,8 +641,8 @@ ORDER BY u.Name, w.Time;
 -- PROCEDURE EventLog_GetVerificatorsGeneralReport ELog_GetVerificatorsGenReport EventLog_GetCorrectorsGeneralReport EL_GetCorrectorsGeneralReport
 WITH Work AS (
   SELECT c.UserId, c.BatchId,
-    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
-  FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 15 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c WHERE c.Type = 9 AND c.TaskId <> 0
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, COUNT(*) AS "TaskCount:int", COUNT(DISTINCT w.BatchId) AS "BatchCount:int",
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId IN (SELECT w2.BatchId FROM Work w2 WHERE w2.UserId = w.UserId)) AS "DocumentCount:int",
@@ -655,8 +659,8 @@ GROUP BY w.UserId ORDER BY u.Name;
 -- PROCEDURE EventLog_GetCorrectorsBatchReport EL_GetCorrectorsBatchReport
 WITH Work AS (
   SELECT c.UserId, c.BatchId,
-    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
-  FROM EventLog c WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 15 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+  FROM EventLog c WHERE c.Type = 9 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, b.Name AS BatchName, bt.Name AS BatchType, bt.Name AS BatchTypeName,
   (SELECT COUNT(*) FROM Documents d WHERE d.BatchId = w.BatchId) AS "DocumentCount:int",
@@ -698,9 +702,9 @@ GROUP BY s.Type, s.Name ORDER BY s.Type;
 -- PROCEDURE ReportOperatorReport
 WITH Work AS (
   SELECT c.UserId, c.BatchId,
-    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 15 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
   FROM EventLog c LEFT JOIN Batches b ON b.Id = c.BatchId
-  WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+  WHERE c.Type = 9 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
     AND (@projectId IS NULL OR COALESCE(NULLIF(c.ProjectId, 0), b.ProjectId) = @projectId)
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, u.FullName, @processingStageType AS "StageType:int",
@@ -712,9 +716,9 @@ GROUP BY w.UserId ORDER BY u.Name;
 -- PROCEDURE ReportOperatorsReportDetails ReportOperatorReportDetails
 WITH Work AS (
   SELECT c.UserId, c.BatchId, date(ft2date(c.Time)) AS Day,
-    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 7 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
+    (c.Time - COALESCE((SELECT MAX(o.Time) FROM EventLog o WHERE o.Type = 15 AND o.TaskId = c.TaskId AND o.Time <= c.Time), c.Time)) / 10000000 AS Seconds
   FROM EventLog c LEFT JOIN Batches b ON b.Id = c.BatchId
-  WHERE c.Type = 13 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
+  WHERE c.Type = 9 AND c.TaskId <> 0 AND (@userId IS NULL OR c.UserId = @userId)
     AND (@projectId IS NULL OR COALESCE(NULLIF(c.ProjectId, 0), b.ProjectId) = @projectId)
     AND (@dateFrom IS NULL OR c.Time >= date2ft(@dateFrom)) AND (@dateTo IS NULL OR c.Time <= date2ft(@dateTo)))
 SELECT w.UserId AS "UserId:int", u.Name AS UserName, w.Day || ' 00:00:00' AS "Date:datetime",

@@ -59,9 +59,9 @@ INSERT OR IGNORE INTO StageTypes (Type, Name) VALUES
   (100, 'Scanning'), (200, 'Recognition'), (300, 'Assembly Check'), (400, 'Verification'), (500, 'Validation'),
   (600, 'Batch Validation'), (700, 'Export Confirmation'), (800, 'Export'), (900, 'Processed'), (1000, 'Exceptions');
 CREATE TABLE IF NOT EXISTS WorkstationTypes (Id INTEGER PRIMARY KEY, Name TEXT NOT NULL);
+-- the stations' types as the console numbers them (the application-server stand-in writes these in Sessions)
 INSERT OR IGNORE INTO WorkstationTypes (Id, Name) VALUES
-  (1, 'Scanning Station'), (2, 'Verification Station'), (3, 'Data Verification Station'), (4, 'Processing Server'),
-  (5, 'Monitoring Console');
+  (2, 'Batch Creation'), (7, 'Data Verification'), (8, 'Data Corrections');
 
 -- saved filters of the console's lists
 CREATE TABLE IF NOT EXISTS Filters (

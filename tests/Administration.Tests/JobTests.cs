@@ -61,6 +61,32 @@ namespace Administration.Tests
         }
 
         [Fact]
+        public void CaptureStationWorkIsShownUnderTheConsolesNames()
+        {
+            string name = "Names " + System.Guid.NewGuid().ToString("N").Substring(0, 6);
+            Stations.NewBatch(name, 1);
+            string session = Stations.OpenSession();
+            try
+            {
+                using (var site = new Site("Administrator", "admin"))
+                {
+                    site.Get("Summary.aspx").PostBack("projectsList", "projectsList", "1");
+                    site.Get("EventLog.aspx");
+                    Assert.Contains("Batch is processing Task created at stage Data Verification scanner", site.Text);
+                    // a waiting task of Normal priority
+                    site.Get("Tasks.aspx");
+                    Assert.Contains("Average " + name + " 1(1) Data Verification Waiting", site.Text);
+                    site.Get("Sessions.aspx");
+                    Assert.Contains("scanner Batch Creation Front Office Operator", site.Text);
+                }
+            }
+            finally
+            {
+                Stations.CloseSession(session);
+            }
+        }
+
+        [Fact]
         public void SavedTaskFilterIsCreatedAppliedAndDeleted()
         {
             string name = "Urgent " + System.Guid.NewGuid().ToString("N").Substring(0, 6);

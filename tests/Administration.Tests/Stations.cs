@@ -39,17 +39,28 @@ namespace Administration.Tests
             return new XElement(XName.Get(name, Ns), content);
         }
 
+        /// <summary>A session of the Capture station (front-office role 13, station type 11).</summary>
+        public static string OpenSession()
+        {
+            return Call("OpenSessionEx", "roleType", 13, "stationType", 11);
+        }
+
+        public static void CloseSession(string session)
+        {
+            Call("CloseSession", "sessionId", session);
+        }
+
         /// <summary>A batch of type 1 ("Supplier invoices") or 2 ("Contracts") with one page, made as the Capture station makes it (Normal priority) and sent to processing.</summary>
         public static int NewBatch(string name, int batchTypeId)
         {
-            string session = Call("OpenSessionEx", "roleType", 13, "stationType", 11);
+            string session = OpenSession();
             int batchId = int.Parse(Call("AddNewBatchExt", "sessionId", session, "projectId", 1,
                 "batch", E("batch", E("Id", 0), E("Name", name), E("BatchTypeId", batchTypeId), E("Priority", 0), E("Description", ""),
                     E("PropertiesCount", 0)), "ownerId", 2));
             Call("AddNewDocumentEx", "sessionId", session, "batchId", batchId, "document", E("document"),
                 "file", E("file", E("Name", "page.png"), E("Bytes", Png)), "excludeFromAutomaticAssembling", false);
             Call("ProcessBatch", "sessionId", session, "batchId", batchId);
-            Call("CloseSession", "sessionId", session);
+            CloseSession(session);
             return batchId;
         }
     }

@@ -59,7 +59,7 @@ namespace AppServer
             {
                 if (FindUser(userName) > 0) return -1;
                 int id = Store.Insert("INSERT INTO Users (Name, FullName, Email, PasswordHash) VALUES (@p0,@p1,@p2,@p3)", userName, fullName ?? "", email ?? "", Global.PasswordHash(password ?? ""));
-                Store.Log(17, id, 0, 0, 0, 0, "User added: " + userName);
+                Store.Log(0, id, 0, 0, 0, 0, "User added: " + userName);
                 return id;
             }
         }

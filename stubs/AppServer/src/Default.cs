@@ -129,7 +129,7 @@ namespace AppServer
             {
                 Store.Exec("DELETE FROM Batches WHERE ProjectId=@p0", projectId);
                 Store.Exec("DELETE FROM Projects WHERE Id=@p0", projectId);
-                Store.Log(19, Global.CurrentUserId, 0, projectId, 0, 0, "Project deleted");
+                Store.Log(0, Global.CurrentUserId, 0, projectId, 0, 0, "Project deleted");
             }
         }
 

@@ -141,6 +141,12 @@ namespace AppServer
         /// <summary>Now as a FILETIME (the wire's time format).</summary>
         public static long Now { get { return DateTime.UtcNow.ToFileTimeUtc(); } }
 
+        /// <summary>
+        /// Writes an event. The type is the one whose name in the console (its EVENT_TYPE_n texts) says what happened:
+        /// 0 Information, 1 Batch is processing (task created), 3 Processing is postponed by user, 7 Operator ends session,
+        /// 9 Processing is completed (task closed), 15 Batch is locked (task opened), 16 Place batch back to queue (task
+        /// cancelled), 19 User starts session.
+        /// </summary>
         public static void Log(int type, int userId, int sessionId, int projectId, int batchId, int taskId, string message)
         {
             Exec("INSERT INTO EventLog (Time, Type, UserId, SessionId, ProjectId, BatchId, TaskId, Message) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7)",

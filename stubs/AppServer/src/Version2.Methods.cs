@@ -301,7 +301,7 @@ namespace AppServer
                 int id = Store.Insert("INSERT INTO Batches (ProjectId, BatchTypeId, Name, Priority, Description, CreationDate, OwnerId, StageExternalId) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7)",
                     projectId, batch.BatchTypeId, batch.Name ?? "", batch.Priority, batch.Description ?? "", Store.Now, Math.Max(ownerId, 0), Workflow.Import);
                 SetProps("BatchProperties", "BatchId", id, batch.Properties);
-                Store.Log(12, s.UserId, sessionId, projectId, id, 0, "Batch created");
+                Store.Log(0, s.UserId, sessionId, projectId, id, 0, "Batch created");
                 return id;
             }
         }
@@ -399,7 +399,7 @@ namespace AppServer
                 var page = document?.Pages?.FirstOrDefault();
                 Store.Exec("INSERT INTO Pages (DocumentId, PageIndex, SourceFileName, SourcePageNumber, Image) VALUES (@p0, 0, @p1, @p2, @p3)",
                     id, page?.SourceFileName ?? file.Name ?? "", page != null ? page.SourcePageNumber : 0, file.Bytes);
-                Store.Log(2, s.UserId, sessionId, 0, batchId, 0, "Document added");
+                Store.Log(0, s.UserId, sessionId, 0, batchId, 0, "Document added");
                 return id;
             }
         }
@@ -417,7 +417,7 @@ namespace AppServer
                 {
                     Workflow.DropEmptyTasks(batchId);
                     Workflow.UpdateBatchStage(batchId);
-                    Store.Log(3, s.UserId, sessionId, 0, batchId, 0, "Document deleted");
+                    Store.Log(0, s.UserId, sessionId, 0, batchId, 0, "Document deleted");
                 }
                 return done;
             }
@@ -635,7 +635,7 @@ namespace AppServer
             var s = Workflow.Session(sessionId);
             Store.Exec("UPDATE Tasks SET Status=@p1, SessionId=0, ModificationTime=@p2 WHERE Id=@p0", taskId, Workflow.Waiting, Store.Now);
             Store.Exec("UPDATE Sessions SET CurrentTaskId=0 WHERE Id=@p0 AND CurrentTaskId=@p1", sessionId, taskId);
-            Store.Log(9, s.UserId, sessionId, 0, 0, taskId, "Task cancelled");
+            Store.Log(16, s.UserId, sessionId, 0, 0, taskId, "Task cancelled");
         }
 
         [WebMethod]
@@ -646,7 +646,7 @@ namespace AppServer
             if (Store.Exec("UPDATE Tasks SET Status=@p1, SessionId=0, Comment=@p2, ModificationTime=@p3 WHERE Id=@p0", taskId, Workflow.Delayed, comment ?? "", Store.Now) == 0)
                 throw Fault("Task {0} does not exist.", taskId);
             Store.Exec("UPDATE Sessions SET CurrentTaskId=0 WHERE Id=@p0 AND CurrentTaskId=@p1", sessionId, taskId);
-            Store.Log(14, s.UserId, sessionId, 0, 0, taskId, "Task postponed");
+            Store.Log(3, s.UserId, sessionId, 0, 0, taskId, "Task postponed");
         }
 
         [WebMethod]

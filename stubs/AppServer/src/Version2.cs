@@ -183,7 +183,7 @@ namespace AppServer
         {
             Store.Exec("UPDATE Tasks SET Status=@p1, SessionId=@p2, ModificationTime=@p3 WHERE Id=@p0", taskId, Workflow.InProcess, s.Id, Store.Now);
             Store.Exec("UPDATE Sessions SET CurrentTaskId=@p1 WHERE Id=@p0", s.Id, taskId);
-            Store.Log(7, s.UserId, s.Id, 0, 0, taskId, "Task opened");
+            Store.Log(15, s.UserId, s.Id, 0, 0, taskId, "Task opened");
         }
 
         static TaskList List(IEnumerable<TaskExt> tasks)

@@ -54,11 +54,19 @@ namespace AppServer
             return s;
         }
 
+        /// <summary>
+        /// The stations' own types as the console names them (its STATION_TYPE_n texts): the Capture station (front office, 11)
+        /// 2 Batch Creation, the verification station (12) 8 Data Corrections, the data verification station (13) 7 Data Verification.
+        /// </summary>
+        static readonly Dictionary<int, int> ConsoleStationTypes = new Dictionary<int, int> { { 11, 2 }, { 12, 8 }, { 13, 7 } };
+
         public static int OpenSession(int userId, int roleType, int stationType, string clientAddress)
         {
+            int consoleType;
+            if (ConsoleStationTypes.TryGetValue(stationType, out consoleType)) stationType = consoleType;
             int id = Store.Insert("INSERT INTO Sessions (UserId, RoleType, StationType, ClientAddress, OpenTime) VALUES (@p0,@p1,@p2,@p3,@p4)",
                 userId, roleType, stationType, clientAddress ?? "", Store.Now);
-            Store.Log(0, userId, id, 0, 0, 0, "Session opened");
+            Store.Log(19, userId, id, 0, 0, 0, "Session opened");
             return id;
         }
 
@@ -72,7 +80,7 @@ namespace AppServer
                 Store.Exec("UPDATE Tasks SET Status=@p1, SessionId=0 WHERE SessionId=@p0 AND Status=@p2", sessionId, Waiting, InProcess);
                 Store.Exec("UPDATE Batches SET OpenedBySession=0 WHERE OpenedBySession=@p0", sessionId);
                 Store.Exec("DELETE FROM Sessions WHERE Id=@p0", sessionId);
-                Store.Log(1, s.UserId, sessionId, 0, 0, 0, "Session closed");
+                Store.Log(7, s.UserId, sessionId, 0, 0, 0, "Session closed");
             }
         }
 
@@ -145,7 +153,7 @@ namespace AppServer
                     batch.P, batchId, stage.ExternalId, priority, Waiting, now, comment ?? "", userId, creatorId);
                 foreach (int d in docIds)
                     Store.Exec("INSERT INTO TaskDocuments (TaskId, DocumentId) VALUES (@p0,@p1)", taskId, d);
-                Store.Log(6, creatorId, 0, batch.P, batchId, taskId, "Task created at stage " + stage.Name);
+                Store.Log(1, creatorId, 0, batch.P, batchId, taskId, "Task created at stage " + stage.Name);
             }
             UpdateBatchStage(batchId);
             return taskId;
@@ -203,7 +211,7 @@ namespace AppServer
                 Store.Exec("DELETE FROM Tasks WHERE Id=@p0", taskId);
                 Store.Exec("UPDATE Sessions SET CurrentTaskId=0 WHERE CurrentTaskId=@p0", taskId);
                 Route(batchId, docs, stageType, s.UserId, comment);
-                Store.Log(13, s.UserId, sessionId, 0, batchId, taskId, "Task closed to stage " + stageType);
+                Store.Log(9, s.UserId, sessionId, 0, batchId, taskId, "Task closed to stage " + stageType);
             }
         }
 
@@ -217,7 +225,7 @@ namespace AppServer
                 if (Store.Scalar<int>("SELECT COUNT(*) FROM Tasks WHERE BatchId=@p0 AND Status=@p1 AND SessionId<>@p2", batchId, InProcess, sessionId) > 0) return false;
                 Store.Exec("DELETE FROM Attachments WHERE BatchId=@p0", batchId);
                 bool done = Store.Exec("DELETE FROM Batches WHERE Id=@p0", batchId) > 0;
-                if (done) Store.Log(3, s.UserId, sessionId, 0, batchId, 0, "Batch deleted");
+                if (done) Store.Log(0, s.UserId, sessionId, 0, batchId, 0, "Batch deleted");
                 return done;
             }
         }
