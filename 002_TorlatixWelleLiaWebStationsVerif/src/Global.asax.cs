@@ -24,10 +24,10 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				if (httpError != null && (httpError.GetHttpCode() == 404))
 					return;
 
-				if (Session != null)
+				if (Context.Session != null)
 				{
 					// Store the last error to session in order to use it from the error page
-					Session["LastServerError"] = lastError;
+					Context.Session["LastServerError"] = lastError;
 				}
 
 				Server.ClearError();
@@ -38,12 +38,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			{
 				// An exception could've occured even in the error handling routine, so we should be sure to catch it and do something sensible
 				// This is the code that is supposed to cause the appearance of HTTP 500 error page
-				string message = "<b>Critical error occured:</b><br>" + ex.Message + "<br><b>StackTrace:</b><br>" + getStackTrace(ex);
+				string message = "<b>Critical error occured:</b><br>" + HttpUtility.HtmlEncode(ex.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(ex);
 
 				// Add the description of original error, if it's being handled now
 				if (lastError != null)
 				{
-					message += "<br><br><b>During exception handling:</b><br>" + lastError.Message + "<br><b>StackTrace:</b><br>" + getStackTrace(lastError);
+					message += "<br><br><b>During exception handling:</b><br>" + HttpUtility.HtmlEncode(lastError.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(lastError);
 				}
 
 				Response.Write(message);
@@ -56,10 +56,10 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			string stackTrace = error.StackTrace;
 			if (string.IsNullOrEmpty(stackTrace) || stackTrace.Length <= 6)
 			{
-				return stackTrace ?? string.Empty;
+				return HttpUtility.HtmlEncode(stackTrace ?? string.Empty);
 			}
 
-			stackTrace = stackTrace.Remove(0, 6);
+			stackTrace = HttpUtility.HtmlEncode(stackTrace.Remove(0, 6));
 			return stackTrace.Replace(" at ", " <br> ");
 		}
 	}
