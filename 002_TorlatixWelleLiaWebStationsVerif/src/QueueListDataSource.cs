@@ -162,14 +162,18 @@ namespace Torlatix.WelleLia.WebStations.Verification
         foreach (var verificationStage in batchType.ProcessingStages)
         {
           string key1 = batchType.Id + "_" + verificationStage.ExternalId;
-          ProcessingStageExt verificationStageInfo = dicIdToStage[key1];
+          ProcessingStageExt verificationStageInfo;
+          if (!dicIdToStage.TryGetValue(key1, out verificationStageInfo))
+            continue;
 
           verificationStageIds.Add(verificationStageInfo.Id);
 
           foreach (var exceptionsStage in verificationStage.Children)
           {
             string key2 = batchType.Id + "_" + exceptionsStage.ExternalId;
-            ProcessingStageExt exceptionsStageInfo = dicIdToStage[key2];
+            ProcessingStageExt exceptionsStageInfo;
+            if (!dicIdToStage.TryGetValue(key2, out exceptionsStageInfo))
+              continue;
 
             childStageIdParentStageMapping[exceptionsStageInfo.Id] = verificationStageInfo;
           }
