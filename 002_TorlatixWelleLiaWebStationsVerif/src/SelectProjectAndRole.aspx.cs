@@ -173,8 +173,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
                                 }
                             }
                         }
-                        // This assumes the project grants at least one role; an empty role array
-                        // would throw here.
+                        // When the project grants no role, the selection page is shown instead.
+                        if (passedRole == null && availableUserRoles.Length == 0)
+                            return false;
                         openProject(project, passedRole != null ? passedRole : availableUserRoles[availableUserRoles.Length - 1]);
                         return true;
                     }
