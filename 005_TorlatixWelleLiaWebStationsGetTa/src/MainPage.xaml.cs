@@ -336,6 +336,9 @@ namespace Torlatix.WelleLia.WebStations.GetTask
 
         void wc_OpenReadCompleted(object sender, OpenReadCompletedEventArgs e)
         {
+            if (e.Error != null || e.Cancelled)
+                return;
+
             using (StreamReader sr = new StreamReader(e.Result))
             {
                 string line = sr.ReadLine();
