@@ -1363,12 +1363,13 @@ namespace Torlatix.WelleLia.WebStations.TaskView
         (GetTaskInfoExtCompletedEventArgs)this.LastCommandResult;
       // A task in the data-verification stage is handed to that page. The session is closed first,
       // and App.NavigateToDataVerification is called only after the close has completed. The
-      // sequence then goes on to set the batch fields and get a ticket.
+      // sequence then ends without setting the batch fields or getting a ticket.
       if (infoArguments.Result.StageType == DataVerificationStageType)
       {
         this.CloseSession();
         yield return 1;
         App.NavigateToDataVerification(App.GeneralInformation.TaskId);
+        yield break;
       }
 
       // These fields feed later calls: GetDetailedBatch, the queue listing and createTaskSequence
