@@ -116,6 +116,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 				if( _changedTemplateId != changedId ) {
 
 					_changedTemplateId = changedId;
+					_templateLoadGeneration++;
 
 					// && binds tighter than ||, so an unprocessed document counts as unprocessed
 					// only while no other template has been chosen (_changedTemplateId < 0).
@@ -804,7 +805,13 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 				FileServiceRequestArguments arguments = FileServiceRequestArguments.CreateForLoadTemplate( App.GeneralInformation.FileServiceUri, App.GeneralInformation.SessionId,
 					App.GeneralInformation.ProjectId, App.GeneralInformation.BatchId, _changedTemplateId, _thumbnailPage.Templates.GetTemplateLatestVersion( _changedTemplateId ) );
 				FileServiceRequest request = new FileServiceRequest( arguments );
-				request.TemplateLoaded += templateLoaded;
+				int generation = _templateLoadGeneration;
+				request.TemplateLoaded += ( s, args ) => {
+					if( generation == _templateLoadGeneration )
+						templateLoaded( s, args );
+					else
+						App.HideWaitingWindow();
+				};
 				request.DoRequest();
 			}
 		}
@@ -888,7 +895,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 			FileServiceRequestArguments arguments = FileServiceRequestArguments.CreateForLoadInvoiceSettings( App.GeneralInformation.FileServiceUri, App.GeneralInformation.SessionId,
 				App.GeneralInformation.ProjectId, _changedTemplateId, 0 );
 			FileServiceRequest request = new FileServiceRequest( arguments );
-			request.InvoiceSettingsLoaded += invoiceSettingsLoaded;
+			int generation = _templateLoadGeneration;
+			request.InvoiceSettingsLoaded += ( s, args ) => { if( generation == _templateLoadGeneration ) invoiceSettingsLoaded( s, args ); };
 			request.DoRequest();
 		}
 
@@ -913,7 +921,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 				FileServiceRequestArguments arguments = FileServiceRequestArguments.CreateForLoadLocalization( App.GeneralInformation.FileServiceUri, App.GeneralInformation.SessionId,
 					App.GeneralInformation.ProjectId, _changedTemplateId, _thumbnailPage.Templates.GetTemplateLatestVersion( _changedTemplateId ) );
 				FileServiceRequest request = new FileServiceRequest( arguments );
-				request.TemplateLoaded += localizationXmlLoaded;
+				int generation = _templateLoadGeneration;
+				request.TemplateLoaded += ( s, args ) => { if( generation == _templateLoadGeneration ) localizationXmlLoaded( s, args ); };
 				request.DoRequest();
 			}
 		}
@@ -951,7 +960,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 				FileServiceRequestArguments arguments = FileServiceRequestArguments.CreateForLoadFormLayout( App.GeneralInformation.FileServiceUri, App.GeneralInformation.SessionId,
 					App.GeneralInformation.ProjectId, _changedTemplateId, _thumbnailPage.Templates.GetTemplateLatestVersion( _changedTemplateId ) );
 				FileServiceRequest request = new FileServiceRequest( arguments );
-				request.TemplateLoaded += formLayoutXmlLoaded;
+				int generation = _templateLoadGeneration;
+				request.TemplateLoaded += ( s, args ) => { if( generation == _templateLoadGeneration ) formLayoutXmlLoaded( s, args ); };
 				request.DoRequest();
 			}
 		}
@@ -1118,6 +1128,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 		private bool _isInEditor;
 		private DocumentTemplate _curTemplate;
 		private int _changedTemplateId = -1;
+		private int _templateLoadGeneration;
 
 		#endregion
 	}
