@@ -61,7 +61,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView {
 		}
 
 		public void SetBestFitZoom() {
-			if ( _currentPage == null || RootScroll.ActualWidth < 10 || RootScroll.ActualHeight < 10 )
+			if ( _currentPage == null || _currentBitmap == null || RootScroll.ActualWidth < 10 || RootScroll.ActualHeight < 10 )
 				return;
 
 			// Subtract 10 pixels to leave to avoid appearance of vertical and horizontal scrolls at the same time
@@ -172,7 +172,11 @@ namespace Torlatix.WelleLia.WebStations.TaskView {
 				_currentPage.Version, App.PageImages.GetShowInColorForPage( _currentPage.Id ), _currentPage.HasColorImage,
 				templateId, sectionId, indexOnPage );
 			var fileServiceRequest = new FileServiceRequest( request );
-			fileServiceRequest.PageImageLoaded += pageImageLoaded;
+			var requestedPage = _currentPage;
+			fileServiceRequest.PageImageLoaded += ( s, args ) => {
+				if ( requestedPage == _currentPage )
+					pageImageLoaded( s, args );
+			};
 			fileServiceRequest.DoRequest();
 		}
 
