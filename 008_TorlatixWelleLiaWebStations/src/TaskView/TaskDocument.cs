@@ -31,8 +31,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 		public event EventHandler<RequestCompletedEventArgs> BatchTypeLoaded;
 
 		/// <summary>
-		/// Only one id is remembered, so overlapping loads would parse each reply using whichever
-		/// id was requested last.
+		/// Each request keeps its own id, so overlapping loads parse each reply with the id
+		/// it was requested for.
 		/// </summary>
 		public void LoadBatchType(int batchTypeId)
         {
@@ -44,16 +44,19 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 				App.GeneralInformation.ProjectId,
 				batchTypeId);
 			FileServiceRequest request = new FileServiceRequest(args);
-            request.BatchTypeLoaded += batchTypeLoaded;
+            request.BatchTypeLoaded += (s, e) => { _currentBatchTypeId = batchTypeId; batchTypeLoaded(s, e); };
             request.DoRequest();
         }
 
         private void batchTypeLoaded(object sender, XmlFileLoadedEventArgs e)
         {
-            BatchTypeXmlParser parser = new BatchTypeXmlParser(e.FileXml, _currentBatchTypeId);
-            BatchTypeProperties properties = parser.Parse();
-            // Stored under the id the parser reports, and a reload overwrites the earlier entry.
-            _batchTypes[properties.Id] = properties;
+            if (e.Error == null)
+            {
+                BatchTypeXmlParser parser = new BatchTypeXmlParser(e.FileXml, _currentBatchTypeId);
+                BatchTypeProperties properties = parser.Parse();
+                // Stored under the id the parser reports, and a reload overwrites the earlier entry.
+                _batchTypes[properties.Id] = properties;
+            }
 			if (BatchTypeLoaded != null)
 			{
 				BatchTypeLoaded(this, new RequestCompletedEventArgs(e.Error));
