@@ -117,7 +117,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
                 }
             }
             panelHeight += maxLineHeight;
-            return new Size( availablePanelSize.Width, panelHeight );
+            return new Size( double.IsInfinity( availablePanelSize.Width ) ? currentX : availablePanelSize.Width, panelHeight );
         }
 
         /// <summary>
