@@ -53,8 +53,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			int checkStartIndex = currentDocumentIndex + searchStep;
 			int currentIndex = checkStartIndex;
 
-			// If documentId is not found, the start index is -1 and the loop stops only when it
-			// returns to -1, which is after one full pass.
+			// If documentId is not found, the current index is -1; the loop stops when it returns
+			// to -1 (backward) or reaches the end of the list (forward), after one full pass.
 			while (currentIndex != currentDocumentIndex)
 			{
 				// When the index goes out of range it is set one past the end; adding the step
@@ -65,6 +65,10 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				}
 				else if (currentIndex >= _documentControls.Count)
 				{
+					if (currentDocumentIndex < 0)
+					{
+						break;
+					}
 					currentIndex = -1;
 				}
 				else
