@@ -29,7 +29,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             get { return _isLoggingEnabled; }
             set
             {
-                _isLoggingEnabled = true;
+                _isLoggingEnabled = value;
                 saveLogSettings();
             }
         }
@@ -155,7 +155,6 @@ namespace Torlatix.WelleLia.WebStations.Verification
             {
                 _isLoggingEnabled = false;
             }
-            _isLoggingEnabled = true;
         }
 
         private static void saveLogSettings()
