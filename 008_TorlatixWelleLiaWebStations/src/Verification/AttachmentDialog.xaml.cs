@@ -26,7 +26,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		/// <summary>
 		/// Represents a list of attachment properties from server.
 		/// </summary>
-		private ObservableCollection<AttachmentProperties> _attachments;
+		private ObservableCollection<AttachmentProperties> _attachments = new ObservableCollection<AttachmentProperties>();
 		/// <summary>
 		/// Represents an identifier of attachments bearer.
 		/// </summary>
@@ -49,6 +49,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		{
 			InitializeComponent();
 			AttachmentGrid.Columns[0].Header = StrRes.RegParamNameColumn;
+			AttachmentGrid.ItemsSource = _attachments;
 			Loaded += new RoutedEventHandler(dialogLoaded);
 		}
 
@@ -99,8 +100,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             if (_attachmentsToDelete.Count > 0)
             {
                 curDeletedAttachmentIndex = 0;
-                // Requires that LoadAttachments has already filled _attachments; with nothing to
-                // delete it is read at once.
+                // With nothing to delete, _attachments is read at once.
                 _attachmentsToDelete[0].DeleteAttachment();
             }
             else if (_attachments.Count > 0)
@@ -120,6 +120,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
             // left untouched.
             if (!e.IsSuccessful)
             {
+                _attachmentsToDelete.RemoveRange(0, curDeletedAttachmentIndex);
+                curDeletedAttachmentIndex = -1;
                 if (AttachmentUpdated != null)
                     AttachmentUpdated(this, e);
                 return;
@@ -131,6 +133,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             else
             {
                 curDeletedAttachmentIndex = -1;
+                _attachmentsToDelete.Clear();
                 if (_attachments.Count > 0)
                 {
                     curUploadedAttachmentIndex = 0;
@@ -190,14 +193,13 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			// A null result leaves the grid and the list as they were.
 			if (e.Result == null)
 				return;
-            // Initialize DataGrid with item source.
-            _attachments = new ObservableCollection<AttachmentProperties>(e.Result);
-            
+            // Add the received items to the list the DataGrid shows.
             // Every item is subscribed, so each one's delete and upload completions move the chain
             // forward.
-            foreach (AttachmentProperties prop in _attachments){
+            foreach (AttachmentProperties prop in e.Result){
                 prop.AttachmentDeleted +=new EventHandler<RequestCompletedEventArgs>(attachmentDeleted);
                 prop.AttachmentUploaded +=new EventHandler<RequestCompletedEventArgs>(attachmentUploaded);
+                _attachments.Add(prop);
             }
             AttachmentGrid.ItemsSource = _attachments;
 
