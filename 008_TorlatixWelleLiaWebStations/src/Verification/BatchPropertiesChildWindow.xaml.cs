@@ -176,6 +176,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				asyncClient.BatchUpdated += changesSaved;
 				asyncClient.ExecuteUpdateBatch( _batch );
 			} else {
+				App.HideWaitingWindow();
 				InformationChildWindow messageWindow = new InformationChildWindow( e.Error.Message );
 				messageWindow.Show();
 			}
