@@ -168,11 +168,11 @@ namespace Torlatix.WelleLia.WebStations.Verification
             else
             {
                 DocumentCommentTextBox.IsReadOnly = true;
-                // This branch reads _taskDocument.Comment and _taskDocument.TemplateName. It
-                // relies on _taskDocument not being null whenever the document XML is missing.
-                DocumentCommentTextBox.Text = _taskDocument.Comment == null ? string.Empty : _taskDocument.Comment;
+                // This branch reads _taskDocument.Comment and _taskDocument.TemplateName. A null
+                // _taskDocument shows an empty comment and the unprocessed template text.
+                DocumentCommentTextBox.Text = _taskDocument == null || _taskDocument.Comment == null ? string.Empty : _taskDocument.Comment;
             }
-            TemplateTextBlock.Text = string.IsNullOrEmpty(_taskDocument.TemplateName) ?
+            TemplateTextBlock.Text = _taskDocument == null || string.IsNullOrEmpty(_taskDocument.TemplateName) ?
                 StrRes.UnprocessedTemplate : string.Format(StrRes.TemplateFormat, _taskDocument.TemplateName);
         }
 
