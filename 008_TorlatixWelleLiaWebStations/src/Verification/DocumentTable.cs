@@ -317,9 +317,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
       {
         App.DocumentEditor.UndoableOperations.AddOperation(op);
       }
-      // After unmatching (negative Id) only the regions change. After matching, the new cells are
+      // After unmatching (Id zero or less) only the regions change. After matching, the new cells are
       // filled with text from the page words.
-      UpdateMatchedCellValues(tableBorder, updateCellRegionsOnly: newColumnId < 0, operations: operations);
+      UpdateMatchedCellValues(tableBorder, updateCellRegionsOnly: newColumnId <= 0, operations: operations);
     }
 
     /// <summary>
