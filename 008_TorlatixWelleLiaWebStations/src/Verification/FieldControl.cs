@@ -402,7 +402,10 @@ namespace Torlatix.WelleLia.WebStations.Verification {
                 }
             }
 
-            // pageInformation is used here even though the check above allows it to be null.
+            // Without page information there is no version to request, so nothing is loaded.
+            if (pageInformation == null) {
+                return;
+            }
             FileServiceRequestArguments args = FileServiceRequestArguments.CreateForLoadPageImage(
                 App.GeneralInformation.FileServiceUri,
                 document.Information.SessionId,
@@ -515,8 +518,8 @@ namespace Torlatix.WelleLia.WebStations.Verification {
                 fieldName.Foreground = App.GetXamlBrush(dataField.IsUncertain ? "UncertainObjectColor" : "CertainObjectColor");
             }
             fieldName.Text = Field.IsInstance ? "" : this.FieldDisplayName;
-            // TemplateField is used without a null check here, unlike IsFieldReadOnly.
-            if ( !Field.TemplateField.RuleSettings.CanBeEmpty ) {
+            // A field with no template gets no required-field mark.
+            if ( Field.TemplateField != null && !Field.TemplateField.RuleSettings.CanBeEmpty ) {
                 if ( Field.TemplateField.Type == TemplateFieldType.Text ||
                     Field.TemplateField.Type == TemplateFieldType.Currency ||
                     Field.TemplateField.Type == TemplateFieldType.DateTime ||
