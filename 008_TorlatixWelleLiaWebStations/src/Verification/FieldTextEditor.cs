@@ -108,10 +108,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
                     if (idx == text.Length - 1)
                         break;
 
-                    ++idx;
-                    start = idx;
+                    start = idx + 1;
 
-                    uncertain = uncertainties[idx];
+                    uncertain = uncertainties[start];
                 }
                 else if (uncertain != uncertainties[idx])
                 {
@@ -193,7 +192,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
                 e.Handled = true;
                 return;
             }
-            else if (e.Key == Key.Enter && Keyboard.Modifiers == ModifierKeys.None)
+            else if (e.Key == Key.Enter && (Keyboard.Modifiers == ModifierKeys.None || Keyboard.Modifiers == ModifierKeys.Shift))
                 return;
 
             // ignore Ctrl+Z, Ctrl+Y
@@ -205,12 +204,21 @@ namespace Torlatix.WelleLia.WebStations.Verification
             // Pasted text is inserted as one certain run so it never inherits uncertain coloring.
             if (e.Key == Key.V && Keyboard.Modifiers == ModifierKeys.Control)
             {
+                if (_field?.ContainsBinaryData == true
+                    || (_field.TemplateField != null && _field.TemplateField.IsReadOnly)
+                    || !App.CanModifyDocumentData)
+                {
+                    e.Handled = true;
+                    return;
+                }
                 // A SecurityException is thrown when clipboard access is denied
                 try
                 {
                     string data = Clipboard.GetText();
                     if (data.Length > 0)
                     {
+                        App.DocumentEditor.UndoableOperations.ClearAllOperationsForRedo();
+                        _hasUnsavedTextInput = true;
                         Run run = new Run();
                         run.Foreground = App.GetXamlBrush("CertainObjectColor");
                         run.Text = data;
