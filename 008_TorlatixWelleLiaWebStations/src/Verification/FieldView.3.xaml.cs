@@ -661,7 +661,11 @@ namespace Torlatix.WelleLia.WebStations.Verification
                 var liControls = new List<FieldControl>();
                 foreach (DocumentField cell in row.Descendants)
                 {
-                    liControls.Add(CreateTableCell(cell, rowCounter, columnIndex, tableControl, false));
+                    var cellControl = CreateTableCell(cell, rowCounter, columnIndex, tableControl, false);
+                    if (cellControl != null)
+                    {
+                        liControls.Add(cellControl);
+                    }
                     columnIndex++;
                 }
 
@@ -673,7 +677,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
         public FieldControl CreateTableCell(DocumentField cell, int rowIndex, int cellIndex, TableControl tableControl, bool addToGrid)
         {
-            // Hidden cells get no control, and null is added to the returned row list.
+            // Hidden cells get no control, and null is returned.
             if (!cell.IsVisible)
             {
                 return null;
