@@ -416,7 +416,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             {
                 // Groups other than tables have no image snippet. Only value field types and
                 // instance groups of tables get one.
-                if (!(field is DocumentTable) && (field is DocumentGroup))
+                if (!(field is DocumentTable) && (field is DocumentGroup) && (field.TemplateField.Type != TemplateFieldType.InstanceGroup))
                 {
                     return null;
                 }
