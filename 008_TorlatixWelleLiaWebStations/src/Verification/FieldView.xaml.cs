@@ -221,6 +221,14 @@ namespace Torlatix.WelleLia.WebStations.Verification
         private void fieldViewUnloaded(object sender, RoutedEventArgs e)
         {
             App.CurrentUserSettings.FieldTextSizeChanged -= fieldTextSizeChanged;
+            Unloaded -= fieldViewUnloaded;
+            if (App.DocumentEditor != null)
+            {
+                App.DocumentEditor.ActiveFieldChanged -= focusedFieldChanged;
+                App.DocumentEditor.UndoableOperations.OperationUndoOrRedoed -= operationUndoOrRedo;
+            }
+            FieldViewGrid.KeyDown -= keyPressed;
+            FieldViewGrid.MouseWheel -= mouseWheelTurned;
 
             foreach (FieldControl control in _fieldControls.Values)
                 clearControl(control);
