@@ -101,6 +101,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			// Load-type requests send the formatted load body. Save-type requests, including the
 			// send-to-check ones, send the multipart body with DocumentXml. The body must be
 			// written and its stream closed before BeginGetResponse is called.
+			try {
 			switch (_arguments.Type) {
 			case FileServiceRequestType.LoadDocument: {
 					fillRequestBodyForLoadObject (result);
@@ -176,6 +177,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
 					Assertions.ArgumentValid (false);
 					break;
 				}
+			}
+			} catch (Exception ex) {
+				requestFailed (ex);
 			}
 		}
 
@@ -508,6 +512,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		firePageImageLoaded (PageImage pageImage, Exception error)
 		{
 			App.Dispatcher.BeginInvoke (() => {
+				App.PageImages.RequestProcessing = false;
 				if (PageImageLoaded != null) {
 					PageImageLoaded (this, new PageImageLoadedEventArgs (pageImage, error,
 						_arguments.PageTemplateId, _arguments.PageSectionId, _arguments.PageIndex));
