@@ -148,7 +148,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
     public static FileServiceRequestArguments CreateForLoadDocument(Uri fileServiceUri, int sessionId, int projectId,
       int batchId, int documentId, int documentVersion, int taskId = -1)
     {
-      return new FileServiceRequestArguments(fileServiceUri, sessionId, projectId, batchId, FileServiceRequestType.LoadDocument, RequestStrings.DefaultContentType, (taskId < 0) ? DocumentObjectType : TaskObjectType, RequestStrings.DocumentStreamName, (taskId < 0) ? documentId : taskId, documentVersion, false, null, generateRequestId());
+      return new FileServiceRequestArguments(fileServiceUri, sessionId, projectId, batchId, FileServiceRequestType.LoadDocument, RequestStrings.DefaultContentType, (taskId < 0) ? DocumentObjectType : TaskObjectType, RequestStrings.DocumentStreamName, (taskId < 0) ? documentId : taskId, (taskId < 0) ? documentVersion : FirstVersion, false, null, generateRequestId());
     }
 
     /// <summary>
@@ -292,7 +292,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
     public static FileServiceRequestArguments CreateForLoadInvoiceSettings(Uri fileServiceUri, int sessionId,
       int projectId, int templateId, int templateVersion)
     {
-      return new FileServiceRequestArguments(fileServiceUri, sessionId, projectId, /*batchId*/0, FileServiceRequestType.LoadInvoiceSettings, RequestStrings.DefaultContentType, TemplateObjectType, RequestStrings.InvoiceSettingsStreamName, templateId, templateVersion, false, null, generateRequestId());
+      return new FileServiceRequestArguments(fileServiceUri, sessionId, projectId, /*batchId*/0, FileServiceRequestType.LoadInvoiceSettings, RequestStrings.DefaultContentType, InvoiceSettingsObjectType, RequestStrings.InvoiceSettingsStreamName, templateId, templateVersion, false, null, generateRequestId());
     }
 
     public static FileServiceRequestArguments CreateForLoadBatchType(Uri fileServiceUri, int sessionId, int projectId,
