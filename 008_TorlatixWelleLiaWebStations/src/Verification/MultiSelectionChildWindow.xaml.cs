@@ -10,7 +10,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
         public MultiSelectionChildWindow(IEnumerable<DocumentCheckmark> checkmarks, bool enableSaving)
         {
             InitializeComponent();
-            // With saving disabled, OK is greyed out, but Enter still reaches confirmAndClose.
+            // With saving disabled, OK is greyed out, and Enter does not reach confirmAndClose.
             _okButton.IsEnabled = enableSaving;
 
             foreach (var checkmark in checkmarks)
@@ -45,7 +45,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
             {
                 case Key.Enter:
                 {
-                    confirmAndClose();
+                    if (_okButton.IsEnabled)
+                        confirmAndClose();
                     break;
                 }
                 case Key.Escape:
