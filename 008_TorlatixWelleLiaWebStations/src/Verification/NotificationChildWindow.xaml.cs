@@ -27,6 +27,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
         void closeTimerFired( object sender, EventArgs e )
         {
+            _closeTimer.Stop();
             Close();
         }
 
@@ -41,6 +42,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
         void keyPressed( object sender, KeyEventArgs e )
         {
             if( e.Key == Key.Escape ) {
+                _closeTimer.Stop();
                 Close();
             }
         }
