@@ -184,11 +184,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
             isColorBitmapImage = showInColor;
             if (bitmapImage == null)
             {
-                bitmapImage = new WriteableBitmap(1, 1);
+                var decodedBitmap = new WriteableBitmap(1, 1);
                 using (var stream = new MemoryStream(_pngImage))
                 {
-                    bitmapImage.SetSource(stream);
+                    decodedBitmap.SetSource(stream);
                 }
+                bitmapImage = decodedBitmap;
                 // An explicit Size set earlier is kept; only an empty size is filled from the
                 // decoded pixels.
                 if (_pageSize.IsEmpty)
