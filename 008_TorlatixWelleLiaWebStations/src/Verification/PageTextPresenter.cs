@@ -384,7 +384,7 @@ namespace Torlatix.WelleLia.WebStations.Verification {
                     // проверяем все остальные страницы этой секции
                     foreach (int pageId in _regionView.CurrentPageBorder.Section.PageIds) {
                         if (pageId != currentPageID) {
-                            if (hasUnmatchedTextFields(currentPageID, _regionView.PageBorders[pageId])) {
+                            if (hasUnmatchedTextFields(pageId, _regionView.PageBorders[pageId])) {
                                 unmatchedFieldsExist = true;
                                 break;
                             }
