@@ -293,7 +293,14 @@ namespace Torlatix.WelleLia.WebStations.Verification
 					}
 				}
 
-				// pageInfo is used here without a null check, unlike the section lookup above.
+				// Without page information the page image cannot be requested.
+				if (pageInfo == null)
+				{
+					_image.Source = null;
+					updateImageSize(0);
+					return;
+				}
+
 				FileServiceRequestArguments args = FileServiceRequestArguments.CreateForLoadPageImage(
 					App.GeneralInformation.FileServiceUri,
 					_document.Information.SessionId,
