@@ -296,6 +296,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			HorizontalScrollBar.ValueChanged -= new RoutedPropertyChangedEventHandler<double>(horizontalScrollBarMoved);
 
 			PageImageSwitcher.CurrentPageChanged -= new EventHandler<PageChangedEventArgs>(currentPageChanged);
+			if (App.DocumentEditor != null)
+				App.DocumentEditor.ActiveFieldChanged -= new EventHandler<ModificationEventArgs<DocumentField>>(activeFieldChanged);
 			App.CurrentUserSettings.DocumentEditorPageImageZoomPercentageChanged -= new EventHandler(zoomChanged);
 			App.ControlTreeRoot.MouseLeftButtonDoubleClick -= new MouseButtonEventHandler(doubleClicked);
 
@@ -865,7 +867,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				_document.Information.ProjectId, _document.Information.BatchId, _currentPageBorder.PageId);
 
 			FileServiceRequest request = new FileServiceRequest(arguments);
-			request.PageTextLoaded += new EventHandler<XmlFileLoadedEventArgs>(pageTextLoaded);
+			PageBorder requestedPageBorder = _currentPageBorder;
+			request.PageTextLoaded += (s, args) => pageTextLoaded(requestedPageBorder, args);
 			request.DoRequest();
 		}
 
@@ -878,9 +881,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			}
 
 			PageTextParser parser = new PageTextParser(e.FileXml);
-			// The text is stored on whatever page is current when the response arrives.
-			_currentPageBorder.CachedText = parser.CreatePageText();
-			_pageTextPresenter.CreatePageText(_currentPageBorder);
+			// The text is stored on the page it was requested for, and shown only if that page
+			// is still current.
+			PageBorder pageBorder = (PageBorder)sender;
+			pageBorder.CachedText = parser.CreatePageText();
+			if (pageBorder == _currentPageBorder)
+				_pageTextPresenter.CreatePageText(pageBorder);
 		}
 
 		void canvasClicked(object sender, MouseButtonEventArgs e)
