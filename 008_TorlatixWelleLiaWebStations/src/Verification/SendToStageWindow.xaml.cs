@@ -10,6 +10,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
     {
         private bool _isCreateTaskVisible;
         private bool wasCreateTaskEnabled;
+        private int _usersRequestId;
 
         /// <summary>
         /// Builds the send-to-stage dialog. When isCreateTaskVisible is false the create-task
@@ -184,10 +185,15 @@ namespace Torlatix.WelleLia.WebStations.Verification
             this.UserComboBox.Items.Clear();
             this.UserComboBox.Items.Add((object)this.AnyUserItem);
             this.UserComboBox.SelectedIndex = 0;
-            // Each stage change starts a new request; replies are not matched to stages, so a late
-            // reply for an earlier stage can still add its users.
+            // Each stage change starts a new request; only the reply to the latest request adds
+            // its users.
+            int requestId = ++this._usersRequestId;
             AsyncApplicationServer applicationServer = new AsyncApplicationServer();
-            applicationServer.UsersForStageReceived += new EventHandler<ResultReceivedEventArgs<System.Collections.Generic.Dictionary<int, string>>>(this.usersReceived);
+            applicationServer.UsersForStageReceived += new EventHandler<ResultReceivedEventArgs<System.Collections.Generic.Dictionary<int, string>>>((s, args) =>
+            {
+                if (requestId == this._usersRequestId)
+                    this.usersReceived(s, args);
+            });
             applicationServer.ExecuteGetUsersForStage(App.GeneralInformation.ProjectId, App.GeneralInformation.BatchTypeId, id);
             // For stage ids 900 and 800 the checkbox is forced off and disabled.
             // wasCreateTaskEnabled remembers that it had been checked, so it is checked again once
