@@ -198,12 +198,16 @@ namespace Torlatix.WelleLia.WebStations.Verification {
         }
 
         void tableLoaded(object sender, RoutedEventArgs e) {
+            App.DocumentEditor.ActiveFieldChanged -= activeFieldChanged;
+            App.DocumentEditor.ActiveFieldChanged += activeFieldChanged;
             // The handler is registered with handledEventsToo set to true, so wheel events the
             // scroll viewer already handled still reach this table.
             FieldRegionView.MainScroll.AddHandler(UIElement.MouseWheelEvent, new MouseWheelEventHandler(mouseWheelRotated), true);
         }
 
         void tableUnloaded(object sender, RoutedEventArgs e) {
+            if (App.DocumentEditor != null)
+                App.DocumentEditor.ActiveFieldChanged -= activeFieldChanged;
             FieldRegionView.MainScroll.RemoveHandler(UIElement.MouseWheelEvent, new MouseWheelEventHandler(mouseWheelRotated));
         }
 
