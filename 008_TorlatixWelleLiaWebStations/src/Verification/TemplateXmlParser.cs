@@ -318,11 +318,11 @@ namespace Torlatix.WelleLia.WebStations.Verification
             else
             {
                 double value;
-                // Double.TryParse here uses the current culture. A separator that the culture does
-                // not accept makes the limit null, for example "12.5" under a comma-decimal
-                // culture. Null also results from an absent or empty attribute, so an unusable
+                // Double.TryParse here uses the invariant culture, so a point is always the
+                // decimal separator. Text that does not parse makes the limit null.
+                // Null also results from an absent or empty attribute, so an unusable
                 // limit and a missing one look the same to the field.
-                if (Double.TryParse(valueString, out value))
+                if (Double.TryParse(valueString, System.Globalization.NumberStyles.Float | System.Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture, out value))
                     return value;
                 else
                     return null;
