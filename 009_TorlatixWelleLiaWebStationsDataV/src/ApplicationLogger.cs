@@ -49,9 +49,9 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 			get { return _isLoggingEnabled; }
 			set
 			{
-				// Stores true whatever value is assigned, then persists the state through
+				// Stores the assigned value, then persists the state through
 				// saveLogSettings.
-				_isLoggingEnabled = true;
+				_isLoggingEnabled = value;
 				saveLogSettings();
 			}
 		}
