@@ -129,10 +129,15 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
             else
             {
                 // If the page image is not cached, images are built asynchronously when it
-                // arrives. A late response reads CurrentField at that time, which may be a
-                // different group.
+                // arrives. A late response is ignored if another group is current by then.
                 LoadPageImageRequest loadPageImageRequest = new LoadPageImageRequest(verificationField.ContextRectangles[0].PageId);
-                loadPageImageRequest.PageImageLoaded += new EventHandler<LoadPageImageEventArgs>(checkmarkGroupPageImageLoaded);
+                loadPageImageRequest.PageImageLoaded += (s, args) =>
+                {
+                    if (_currentState.CurrentField == verificationField)
+                    {
+                        checkmarkGroupPageImageLoaded(s, args);
+                    }
+                };
                 loadPageImageRequest.DoRequest();
             }
         }
