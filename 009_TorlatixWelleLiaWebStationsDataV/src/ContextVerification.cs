@@ -635,6 +635,7 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 			try {
 				using( IsolatedStorageFile f = IsolatedStorageFile.GetUserStoreForApplication() ) {
 					if( f.AvailableFreeSpace >= 2 * App.CurrentTask.XmlSize ) {
+						_blockPanel.SaveUserChanges();
 						App.CurrentTask.SaveXmlToIsolatedStorage( f );
 					} else {
 						errorMessage = string.Format( StringRes.StorageError, StringRes.IncreaseQuota );
