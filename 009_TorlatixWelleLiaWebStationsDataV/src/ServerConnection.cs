@@ -101,15 +101,28 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 
         private void getRequestStream(IAsyncResult result)
         {
-            WebRequest webRequest = (WebRequest)result.AsyncState;
-            using (var requestStream = webRequest.EndGetRequestStream(result))
+            try
             {
-                using (var writer = new StreamWriter(requestStream))
+                WebRequest webRequest = (WebRequest)result.AsyncState;
+                using (var requestStream = webRequest.EndGetRequestStream(result))
                 {
-                    writeToRequestStream(writer);
+                    using (var writer = new StreamWriter(requestStream))
+                    {
+                        writeToRequestStream(writer);
+                    }
                 }
+                webRequest.BeginGetResponse(getResponse, webRequest);
             }
-            webRequest.BeginGetResponse(getResponse, webRequest);
+            catch (Exception exc) when (this is LoadXmlRequest)
+            {
+                // Reported as a failed task XML response is; a save or page image request that fails
+                // here is not turned into an invalid task.
+                App.CurrentDispatcher.BeginInvoke(() =>
+                {
+                    App.SetInvalidXmlError(exc);
+                    App.ChangeVerificationStage(VerificationStage.InvalidXml);
+                });
+            }
         }
     }
 
