@@ -161,8 +161,8 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
         }
 
         /// <summary>
-        /// Fields count only as confirmed or postponed; a corrected or deleted field adds nothing
-        /// to the field totals.
+        /// Fields count only as confirmed or postponed; a corrected or deleted field counts with
+        /// the confirmed fields.
         /// </summary>
         void changeFields(VerificationObjectState state, int fieldCount)
         {
@@ -171,6 +171,8 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
                 default:
                     return;
 
+                case VerificationObjectState.Corrected:
+                case VerificationObjectState.Deleted:
                 case VerificationObjectState.Confirmed:
                     _confirmedFieldCount += fieldCount;
                     break;
