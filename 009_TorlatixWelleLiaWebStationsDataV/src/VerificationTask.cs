@@ -477,6 +477,7 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 		/// </summary>
 		public void UpdateContextSetsAfterGroupVerification()
 		{
+			var contextCorrections = new List<Tuple<GroupVerificationObject, ContextVerificationObject, int>>();
 			foreach (GroupVerificationSet set in _groupSets)
 			{
 				// Only sets whose original symbol is "true" or "false" are treated as checkmark
@@ -495,9 +496,14 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 					int symbolIndex = 0;
 					if (findContextObject(obj, ref contextObject, ref symbolIndex))
 					{
-						correctContextObject(obj, contextObject, symbolIndex);
+						contextCorrections.Add(Tuple.Create(obj, contextObject, symbolIndex));
 					}
 				}
+			}
+			// Highest symbol index first, so a deletion does not shift the indexes still to apply.
+			foreach (var correction in contextCorrections.OrderByDescending(c => c.Item3))
+			{
+				correctContextObject(correction.Item1, correction.Item2, correction.Item3);
 			}
 			for (int i = _contextSets.Count - 1; i >= 0; i--)
 			{
