@@ -30,6 +30,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 		private VerificationDocument _documentXml;
         private bool _isInEditor;
         private DocumentTemplate _curTemplate;
+        private int _templateLoadGeneration;
 
         #endregion Данные
 
@@ -128,6 +129,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
                 if (_changedTemplateId != templateId)
                 {
                     _changedTemplateId = templateId;
+                    ++_templateLoadGeneration;
                     // The document shows as unprocessed when there is no document XML, when the
                     // user picked 0, or when it was unprocessed and no other template was chosen.
                     bool isUnprocessed = (_documentXml == null ||  _changedTemplateId == 0 || (_documentXml.IsUnprocessed && _changedTemplateId < 0));
@@ -854,7 +856,18 @@ namespace Torlatix.WelleLia.WebStations.TaskView
                 _changedTemplateId,
                 _thumbnailPage.Templates.GetTemplateLatestVersion(_changedTemplateId));
             FileServiceRequest request = new FileServiceRequest(args);
-            request.TemplateLoaded += templateLoaded;
+            int generation = _templateLoadGeneration;
+            request.TemplateLoaded += (s, a) =>
+            {
+                if (generation == _templateLoadGeneration)
+                {
+                    templateLoaded(s, a);
+                }
+                else
+                {
+                    App.HideWaitingWindow();
+                }
+            };
             request.DoRequest();
         }
 
@@ -941,7 +954,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
                        _changedTemplateId,
                        0);
             FileServiceRequest request = new FileServiceRequest(args);
-            request.InvoiceSettingsLoaded += invoiceSettingsLoaded;
+            int generation = _templateLoadGeneration;
+            request.InvoiceSettingsLoaded += (s, a) => { if (generation == _templateLoadGeneration) invoiceSettingsLoaded(s, a); };
             request.DoRequest();
         }
         /// <summary>
@@ -984,7 +998,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
                         _changedTemplateId,
                         _thumbnailPage.Templates.GetTemplateLatestVersion(_changedTemplateId));
             FileServiceRequest request = new FileServiceRequest(args);
-            request.TemplateLoaded += localizationXmlLoaded;
+            int generation = _templateLoadGeneration;
+            request.TemplateLoaded += (s, a) => { if (generation == _templateLoadGeneration) localizationXmlLoaded(s, a); };
             request.DoRequest();
         }
 
@@ -1036,7 +1051,8 @@ namespace Torlatix.WelleLia.WebStations.TaskView
                                                     _changedTemplateId,
                                                     _thumbnailPage.Templates.GetTemplateLatestVersion(_changedTemplateId));
             FileServiceRequest request = new FileServiceRequest(args);
-            request.TemplateLoaded += formLayoutXmlLoaded;
+            int generation = _templateLoadGeneration;
+            request.TemplateLoaded += (s, a) => { if (generation == _templateLoadGeneration) formLayoutXmlLoaded(s, a); };
             request.DoRequest();
         }
 
