@@ -1042,7 +1042,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 
                     break;
                 case Key.T:
-                    if (Keyboard.Modifiers.HasAllKeys(ModifierKeys.Alt | ModifierKeys.Control))
+                    if (Keyboard.Modifiers.HasAllKeys(ModifierKeys.Alt | ModifierKeys.Control) && _thumbnailPresenter.ActiveDocument != null)
                     {
                         showTemplateWindow();
                     }
