@@ -427,9 +427,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
         private void applicationExiting(object sender, EventArgs e)
         {                     
-            // PageImages must already exist here. If the application exits before
-            // createThumbnailView has run, this call fails.
-            PageImages.ResetDelayedShowingPicture();
+            // PageImages exists only after createThumbnailView has run.
+            if (PageImages != null)
+                PageImages.ResetDelayedShowingPicture();
 
             AppClosing = true;
 
@@ -439,6 +439,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
             // because WCF uses data cashing and can revalidate ticket and refresh session.
 
             stopUpdateTicketTimer();
+            if (GeneralInformation == null)
+                return;
             string sessionPostData = "id=" + GeneralInformation.SessionId;
             ScriptObject closeSession = (ScriptObject)HtmlPage.Window.GetProperty("runCloseSessionHandler");
             // The close-session script function is called only if the hosting page defines it.
@@ -592,6 +594,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
         {
             int index = findDocumentIndex(documentId);
             int step = searchForward ? 1 : -1;
+            if (index < 0 && searchForward)
+                index = _documentControls.Count;
             int result = index + step;
 
             // The search starts next to the current document, wraps around past either end, and
