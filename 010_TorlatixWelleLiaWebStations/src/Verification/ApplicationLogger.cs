@@ -24,8 +24,8 @@ using System.IO.IsolatedStorage;
       }
       set
       {
-        // The setter always stores true, whatever value is passed.
-        _isLoggingEnabled = true;
+        // The setter stores the value passed and persists it to the settings file.
+        _isLoggingEnabled = value;
         saveLogSettings();
       }
     }
