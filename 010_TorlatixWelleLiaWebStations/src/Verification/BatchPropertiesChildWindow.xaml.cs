@@ -200,6 +200,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			else
 			{
 				// On attachment failure the batch itself is not sent.
+				App.HideWaitingWindow();
 				InformationChildWindow child = new InformationChildWindow(e.Error.Message);
 				child.Show();
 			}
