@@ -34,8 +34,10 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 				}
 			}
 
-			if (!CheckFieldEmptyness(_currencyField.Text, templateField.RuleSettings.CanBeEmpty))
+			if (!CheckFieldEmptyness(_currencyField.Text, templateField.RuleSettings.CanBeEmpty)) {
+				_lastFieldText = null;
 				return;
+			}
 
 			// Unchanged text skips parsing, so the error state from the last check stays.
 			if (_currencyField.Text.Equals(_lastFieldText, StringComparison.CurrentCulture))
