@@ -66,6 +66,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 			if (!CheckFieldEmptyness(_dateTimeField.Text, templateDateTimeField.RuleSettings.CanBeEmpty))
 			{
+				_lastFieldText = null;
 				return;
 			}
 
