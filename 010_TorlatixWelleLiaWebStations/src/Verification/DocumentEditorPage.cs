@@ -1634,10 +1634,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		// Reanalyze/Extrapolate rows
 		if (tool == TableTools.ExtrapolateRows || tool ==TableTools.ReanalyzeRows)
 		{
-			// Extrapolate and reanalyze expect the focus to be on the line-items table or on one
-			// of its rows.
+			// Extrapolate and reanalyze expect the focus to be on the line-items table, on one
+			// of its rows or on a cell of one of its rows.
 			Assertions.ArgumentValid(ActiveField != null);
-			Assertions.ArgumentValid(isLineItems(ActiveField) || isLineItems(ActiveField.Parent));
+			DocumentField lineItems = isLineItems(ActiveField) ? ActiveField
+				: isLineItems(ActiveField.Parent) ? ActiveField.Parent : ActiveField.Parent.Parent;
+			Assertions.ArgumentValid(isLineItems(lineItems));
 
 			// Save the current data & set initial focus position
 			FieldViewControl.SaveChangesForFocusedField();
@@ -1653,7 +1655,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			// empty. The empty field gets the focus and a message is shown.
 			if (_document.Template.IsInvoice)
 			{
-				DocumentField emptyField = findEmptyCountryField(isLineItems(ActiveField) ? ActiveField : ActiveField.Parent);
+				DocumentField emptyField = findEmptyCountryField(lineItems);
 				if (emptyField != null)
 				{
 					ActiveField = emptyField;
@@ -1666,7 +1668,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 			TableRowsExtrapolator extrapolator = new TableRowsExtrapolator(_document,
 				RegionViewControl, // Need for a region zoom changing (the use case with a focused invisible field is disabled in the UI)
-				isLineItems(ActiveField) ? ActiveField.GetIndex() : ActiveField.Parent.GetIndex(),
+				lineItems.GetIndex(),
 				tool == TableTools.ReanalyzeRows);
 			extrapolator.Process();
 			return;
