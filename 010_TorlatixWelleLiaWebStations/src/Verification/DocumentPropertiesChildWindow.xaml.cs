@@ -171,9 +171,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			else
 			{
 				DocumentCommentTextBox.IsReadOnly = true;
-				DocumentCommentTextBox.Text = _taskDocument.Comment == null ? string.Empty : _taskDocument.Comment;
+				DocumentCommentTextBox.Text = _taskDocument == null || _taskDocument.Comment == null ? string.Empty : _taskDocument.Comment;
 			}
-			TemplateTextBlock.Text = string.IsNullOrEmpty(_taskDocument.TemplateName)
+			TemplateTextBlock.Text = string.IsNullOrEmpty(_taskDocument == null ? null : _taskDocument.TemplateName)
 			                         	? StrRes.UnprocessedTemplate
 			                         	: string.Format(StrRes.TemplateFormat, _taskDocument.TemplateName);
 		}
