@@ -70,7 +70,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             // set flow direction
             foreach(Paragraph p in Blocks)
             {
-                foreach(Run run in p.Inlines)
+                foreach(Inline run in p.Inlines)
                 {
                     run.FlowDirection=isRtlTextPresent?FlowDirection.RightToLeft:FlowDirection.LeftToRight;
                 }
@@ -104,7 +104,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             var isUncertain = uncertainties[0];
 
             // The loop runs to i == text.Length so that the final pending run is flushed there.
-            for (int i = 1; i <= text.Length; i++)
+            for (int i = 0; i <= text.Length; i++)
             {
                 if (i == text.Length)
                 {
@@ -124,10 +124,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
                         if (i == text.Length - 1)
                             break;
 
-                        i++;
-
-                        textIdx = i;
-                        isUncertain = uncertainties[i];
+                        textIdx = i + 1;
+                        isUncertain = uncertainties[i + 1];
                     }
                     else
                         if (isUncertain != uncertainties[i])
@@ -154,7 +152,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
         /// <summary>
         /// Inverse of SetText: gives one uncertainty flag per character, with separators always
-        /// false. Every inline is assumed to be a Run with a solid color brush.
+        /// false. A LineBreak inline gives U+2028; other runs are assumed to have a solid color brush.
         /// </summary>
         public void GetText(out string text, out bool[] uncertainties)
         {
@@ -181,7 +179,14 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
                 foreach (var run in paragraph.Inlines)
                 {
-                    if (((Run)run).Text.Length == 0)
+                    if (run is LineBreak)
+                    {
+                        text += '\u2028';
+                        uncertainDict.Add(false);
+                        continue;
+                    }
+
+                    if (!(run is Run) || ((Run)run).Text.Length == 0)
                         continue;
 
                     if (((Run)run).Text == TextBoxNewLine || ((Run)run).Text == TextBoxNewRegion)
@@ -248,6 +253,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
                         run.Foreground = App.GetXamlBrush("CertainObjectColor");
                         run.Text = clipboardText;
 
+                        App.DocumentEditor.UndoableOperations.ClearAllOperationsForRedo();
+                        _hasUnsavedTextInput = true;
                         this.Selection.Insert(run);
                     }
                 }
