@@ -66,7 +66,7 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 				, FileServiceRequestType.LoadDocument, RequestStrings.DefaultContentType
 				, (taskId < 0) ? DocumentObjectType : TaskObjectType
 				, RequestStrings.DocumentStreamName
-				, (taskId < 0) ? documentId : taskId, documentVersion, false, null, FileServiceRequestArguments.generateRequestId());
+				, (taskId < 0) ? documentId : taskId, (taskId < 0) ? documentVersion : FirstVersion, false, null, FileServiceRequestArguments.generateRequestId());
 		}
 
 		public static FileServiceRequestArguments CreateForSaveDocument(Uri fileServiceUri
