@@ -27,6 +27,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 		private void closeTimerFired(object sender,EventArgs e)
 		{
+			_closeTimer.Stop();
 			Close();
 		}
 
@@ -40,9 +41,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 	    private void keyPressed(object sender, KeyEventArgs e)
 	    {
-            // Escape closes the window before the timer does; the timer is not stopped here.
+            // Escape closes the window before the timer does; the timer is stopped here.
             if (e.Key == Key.Escape)
+            {
+                _closeTimer.Stop();
                 Close();
+            }
 	    }
 	}
 }
