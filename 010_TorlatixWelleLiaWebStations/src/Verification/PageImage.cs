@@ -338,7 +338,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
       byte resultNoAlpha = (byte)( 255 );
       // The top byte is forced to 255, so the AND leaves the page pixel's top byte unchanged; the
       // remaining three channels come from the interpolation.
-      return resultNoAlpha << 24 | resultRed << 16 | resultGreen << 8 | resultAlpha;
+      return resultNoAlpha << 24 | resultAlpha << 16 | resultRed << 8 | resultGreen;
     }
     #endregion
   }
