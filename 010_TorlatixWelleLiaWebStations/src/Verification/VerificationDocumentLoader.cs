@@ -143,7 +143,15 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
     private void createDocument()
     {
-      _document = new VerificationDocument(_information, _template, _parser, _documentXml);
+      try
+      {
+        _document = new VerificationDocument(_information, _template, _parser, _documentXml);
+      }
+      catch (Exception exception)
+      {
+        raiseDocumentLoaded(exception);
+        return;
+      }
       raiseDocumentLoaded(null);
     }
 
@@ -223,19 +231,26 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
     private void invoiceSettingsLoaded(object sender, XmlFileLoadedEventArgs e)
     {
-      if (e.IsSuccessful && e.FileXml != null)
+      try
       {
-        _template.InvoiceSettings = e.FileXml;
-      }
+        if (e.IsSuccessful && e.FileXml != null)
+        {
+          _template.InvoiceSettings = e.FileXml;
+        }
 
-      // Template page images are requested at most once per template id for the app's lifetime.
-      if (App.PageImages.IsTemplateImagesProcessed(_header.TemplateId))
-      {
-        loadLocalization();
+        // Template page images are requested at most once per template id for the app's lifetime.
+        if (App.PageImages.IsTemplateImagesProcessed(_header.TemplateId))
+        {
+          loadLocalization();
+        }
+        else
+        {
+          loadTemplatePages();
+        }
       }
-      else
+      catch (Exception exception)
       {
-        loadTemplatePages();
+        raiseDocumentLoaded(exception);
       }
     }
 
