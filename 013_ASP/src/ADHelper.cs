@@ -295,20 +295,27 @@ public class ADHelper : IDisposable
             throw new ApplicationException(exc.Message);
         }
         
-        foreach (SearchResult result in results)
+        try
         {
-            // The SID list removes duplicate entries, so every SID appears in the result only
-            // once.
-            SecurityIdentifier sid = new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0);
-            if (!sidList.Contains(sid))
+            foreach (SearchResult result in results)
             {
-                sidList.Add(sid);
-                list.Add(new ADUser(
-                    sid ?? new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0),
-                    (String)result.Properties["cn"][0],
-                    (result.Properties["mail"].Count > 0) ? (String)result.Properties["mail"][0] : ""
-                    ));
+                // The SID list removes duplicate entries, so every SID appears in the result only
+                // once.
+                SecurityIdentifier sid = new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0);
+                if (!sidList.Contains(sid))
+                {
+                    sidList.Add(sid);
+                    list.Add(new ADUser(
+                        sid ?? new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0),
+                        (String)result.Properties["cn"][0],
+                        (result.Properties["mail"].Count > 0) ? (String)result.Properties["mail"][0] : ""
+                        ));
+                }
             }
+        }
+        finally
+        {
+            results.Dispose();
         }
 
         return list.ToArray();
@@ -361,18 +368,25 @@ public class ADHelper : IDisposable
             throw new ApplicationException(exc.Message);
         }
 
-        foreach (SearchResult result in results)
+        try
         {
-            SecurityIdentifier sid = new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0);
-            if (!sidList.Contains(sid))
+            foreach (SearchResult result in results)
             {
-                sidList.Add(sid);
-                list.Add(new ADGroup(
-                    sid ?? new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0),
-                    (String)result.Properties["cn"][0],
-                    (result.Properties["description"].Count > 0) ? (String)result.Properties["description"][0] : ""
-                    ));
+                SecurityIdentifier sid = new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0);
+                if (!sidList.Contains(sid))
+                {
+                    sidList.Add(sid);
+                    list.Add(new ADGroup(
+                        sid ?? new SecurityIdentifier((byte[])result.Properties["objectSid"][0], 0),
+                        (String)result.Properties["cn"][0],
+                        (result.Properties["description"].Count > 0) ? (String)result.Properties["description"][0] : ""
+                        ));
+                }
             }
+        }
+        finally
+        {
+            results.Dispose();
         }
         return list.ToArray();
     }
