@@ -762,7 +762,7 @@ namespace ASP {
             #line 215 "Sessions.aspx"
             // Convert.ToInt32 of a DBNull WorkstationType throws InvalidCastException, so the
             // select must always return a value in that column.
-            @__ctrl.Text = global::System.Convert.ToString(global::ResourceHelper.LoadStationTypeName(global::System.Convert.ToInt32(this.Eval("WorkstationType")), global::System.Convert.ToString(this.Eval("WorkstationName"))), global::System.Globalization.CultureInfo.CurrentCulture);
+            @__ctrl.Text = global::System.Convert.ToString(global::ResourceHelper.LoadStationTypeName(global::System.Convert.ToInt32(this.Eval("WorkstationType")), global::System.Web.HttpUtility.HtmlEncode(global::System.Convert.ToString(this.Eval("WorkstationName")))), global::System.Globalization.CultureInfo.CurrentCulture);
             
             #line default
             #line hidden
