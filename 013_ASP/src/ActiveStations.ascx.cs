@@ -16,5 +16,7 @@ public partial class ActiveStations : BaseUserControl
     {
         if (stationsView.Rows.Count == 0)
             stationsView.Visible = false;
+        else
+            stationsView.Visible = true;
     }
 }
