@@ -189,9 +189,9 @@ public partial class FilterSettingsPage : BasePage, IFilterSettingsPage
 			btnDelete.Enabled = true;
 			string delConfirmMessage = string.Format(
 				ResourceHelper.LoadFilterResString("MSG_DELETE_FILTER_CONFIRM"), filterName);
-			// The message passes through string.Format and HtmlEncode before being placed inside a
-			// single-quoted confirm() call.
-			string delConfirmScript = string.Format("if(!confirm('{0}')) return false;", HttpUtility.HtmlEncode(delConfirmMessage));
+			// The message passes through string.Format and JavaScriptStringEncode before being placed
+			// inside a single-quoted confirm() call.
+			string delConfirmScript = string.Format("if(!confirm('{0}')) return false;", HttpUtility.JavaScriptStringEncode(delConfirmMessage));
 			btnDelete.Attributes.Add("OnClick", delConfirmScript);
 		}
 	}
