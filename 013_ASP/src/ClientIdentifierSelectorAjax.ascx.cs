@@ -280,10 +280,11 @@ public class ClientIdentifierSelectorAjax : System.Web.UI.UserControl
 
     private void loadData()
     {
-        // Each call binds again with AppendDataBoundItems on and never clears, so a second call
-        // adds the batch types a second time.
+        // Each call binds again with AppendDataBoundItems on, so the list is cleared first to keep
+        // a second call from adding the batch types a second time.
         ListItem li = null;
         // Load BatchTypes 
+        ddlBatchType.Items.Clear();
         ddlBatchType.DataSource = SqlDBManager.GetAllBatchTypes(Configuration.CurrentConnectionString, projectId);
         ddlBatchType.DataTextField = "Name";
         ddlBatchType.DataValueField = "Id";
