@@ -371,6 +371,7 @@ public static class CustomReportHelper
             switch (reader.NodeType)
             {
                 case XmlNodeType.Text:
+                case XmlNodeType.CDATA:
                     // Only the last text node is kept, so text split by a comment keeps only the
                     // part after it.
                     res = reader.Value;
