@@ -25,11 +25,11 @@ public partial class CustomReportPage : BasePage, IMonitoringPage
 
     public void RefreshData()
     {
-        lblXMLReportFileValue.Text = reportfileName;
-        String name = CustomReportHelper.GetCustomReportName(Server, reportfileName);
-        pageTitle = string.Format(ResourceHelper.LoadResString("MSG_CUSTOMREPORT_TITLE"), name);
+        lblXMLReportFileValue.Text = HttpUtility.HtmlEncode(reportfileName);
         try
         {
+            String name = CustomReportHelper.GetCustomReportName(Server, reportfileName);
+            pageTitle = string.Format(ResourceHelper.LoadResString("MSG_CUSTOMREPORT_TITLE"), name);
             lblNameValue.Text = CustomReportHelper.GetCustomReportName(Server, reportfileName);
         }
         catch (Exception ex)
