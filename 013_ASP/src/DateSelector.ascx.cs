@@ -50,7 +50,10 @@ public partial class DateSelector : System.Web.UI.UserControl
     #region Обработчики событий
     protected void Page_Load(object sender, EventArgs e) {
         //Даем возможность или нет ручного ввода
-        txtDate.Enabled = IsEnabledHandInput;
+        if(IsEnabledHandInput)
+            txtDate.Attributes.Remove("readonly");
+        else
+            txtDate.Attributes["readonly"] = "readonly";
         registerSelectDateScript();
     }
 
