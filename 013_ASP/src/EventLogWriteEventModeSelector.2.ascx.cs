@@ -18,8 +18,8 @@ public partial class EventLogWriteEventModeSelector : System.Web.UI.UserControl
 
     /// <summary>
     /// Keys under which this control keeps its state in ViewState. They are prefixed with the
-    /// control name so they stay distinct from other keys. CurrentMode is shared by the cached mode
-    /// table and by the current mode object, so whichever was written last is what the key holds.
+    /// control name so they stay distinct from other keys. The cached mode table is kept under
+    /// PossibleModes, apart from the current mode object.
     /// </summary>
     public static class ViewStateKeys 
     {
@@ -43,6 +43,10 @@ public partial class EventLogWriteEventModeSelector : System.Web.UI.UserControl
         /// Список типов событий
         /// </summary>
         public const string EventTypesList = "EventLogWriteEventModeSelector_eventTypesList";
+        /// <summary>
+        /// Таблица возможных режимов записи в журнал событий
+        /// </summary>
+        public const string PossibleModes = "EventLogWriteEventModeSelector_possibleModes";
 
     }
     #region Константы
@@ -81,15 +85,14 @@ public partial class EventLogWriteEventModeSelector : System.Web.UI.UserControl
         // Lazily loads the mode table once, converts it to XML and caches it in ViewState, so
         // later postbacks skip the database unless the key has been cleared.
         get {
-            // The mode setters and the CurrentMode getter also write this key. If the key already
-            // holds a mode object, the "as XElement" below yields null.
-            if(this.ViewState[ViewStateKeys.CurrentMode] == null) {
-                this.ViewState[ViewStateKeys.CurrentMode] = XElement.Parse(TortazaJsonWriter.WriteString(
+            // The table has its own key, separate from the mode objects.
+            if(this.ViewState[ViewStateKeys.PossibleModes] == null) {
+                this.ViewState[ViewStateKeys.PossibleModes] = XElement.Parse(TortazaJsonWriter.WriteString(
                     StoredProcedureExecHelper.GetTable(DBHelper.DB().SystemManagement,
                 "sp_GetPossibleEventLogWriteModes",
                 new Parameter("@Language", HttpHelper.FullLocale))));
             }
-            return this.ViewState[ViewStateKeys.CurrentMode] as XElement;
+            return this.ViewState[ViewStateKeys.PossibleModes] as XElement;
         }
     }
     /// <summary>
@@ -108,7 +111,7 @@ public partial class EventLogWriteEventModeSelector : System.Web.UI.UserControl
                         this.ViewState[ViewStateKeys.CurrentIndex] = Array.FindIndex(this.PossibleModes.Element("Table").Elements("Row").ToArray(), delegate(XElement arg3) {
                             return (bool)arg3.Element("IsCurrent");
                         });
-                        // This write goes to the same key the mode table is cached under.
+                        // The mode object is kept under its own key, apart from the mode table.
                         this.ViewState[ViewStateKeys.CurrentMode] =
                             new EventLogWriteEventMode((Guid)element.Element("EventLogWriteModeId"), element.Element("Name").Value,
                                 element.Element("Description").Value, (bool)element.Element("UseReportSchema"));
@@ -122,18 +125,18 @@ public partial class EventLogWriteEventModeSelector : System.Web.UI.UserControl
                     delegate(XElement arg3) { return EventLogWriteEventMode.CompareModeId((Guid)arg3.Element("EventLogWriteModeId"), (this.ViewState[ViewStateKeys.CurrentMode] as EventLogWriteEventMode).EventLogWriteModeId); });
             return this.ViewState[ViewStateKeys.CurrentMode] as EventLogWriteEventMode;
         }
-        // A non-null value is kept only if some row matches the mode already stored under the key
+        // A non-null value is kept only if some row matches it
         // on every field: id, name, description and UseReportSchema. Otherwise the stored mode
         // becomes null. Null is stored as given.
         set {
             if(value != null) {
                 this.ViewState[ViewStateKeys.CurrentIndex] = Array.FindIndex(this.PossibleModes.Element("Table").Elements("Row").ToArray(),
                     delegate(XElement arg3) {
-                        // The comparison is against the previously stored mode, not against value.
-                        return EventLogWriteEventMode.CompareModeId((Guid)arg3.Element("EventLogWriteModeId"), (this.ViewState[ViewStateKeys.CurrentMode] as EventLogWriteEventMode).EventLogWriteModeId)
-                        && string.Compare(arg3.Element("Name").Value, (this.ViewState[ViewStateKeys.CurrentMode] as EventLogWriteEventMode).Name) == 0
-                        && string.Compare(arg3.Element("Description").Value, (this.ViewState[ViewStateKeys.CurrentMode] as EventLogWriteEventMode).Description) == 0
-                        && (bool)arg3.Element("UseReportSchema") == (bool)(this.ViewState[ViewStateKeys.CurrentMode] as EventLogWriteEventMode).UseReportSchema;
+                        // The comparison is against the new value.
+                        return EventLogWriteEventMode.CompareModeId((Guid)arg3.Element("EventLogWriteModeId"), value.EventLogWriteModeId)
+                        && string.Compare(arg3.Element("Name").Value, value.Name) == 0
+                        && string.Compare(arg3.Element("Description").Value, value.Description) == 0
+                        && (bool)arg3.Element("UseReportSchema") == (bool)value.UseReportSchema;
                     });
                 // An index of -1 means no row matched. The mode is cleared, and value is dropped
                 // without being stored.
@@ -170,16 +173,16 @@ public partial class EventLogWriteEventModeSelector : System.Web.UI.UserControl
                     delegate(XElement arg3) { return EventLogWriteEventMode.CompareModeId((Guid)arg3.Element("EventLogWriteModeId"), (this.ViewState[ViewStateKeys.SelectedMode] as EventLogWriteEventMode).EventLogWriteModeId); });
             return this.ViewState[ViewStateKeys.SelectedMode] as EventLogWriteEventMode;
         }
-        // Matching runs against the previously stored SelectedMode, not against value. If nothing
+        // Matching runs against the new value. If nothing
         // matches, the stored mode is cleared.
         set {
             if(value != null) {
                 this.ViewState[ViewStateKeys.SelectedIndex] = Array.FindIndex(this.PossibleModes.Element("Table").Elements("Row").ToArray(),
                     delegate(XElement arg3) {
-                        return EventLogWriteEventMode.CompareModeId((Guid)arg3.Element("EventLogWriteModeId"), (this.ViewState[ViewStateKeys.SelectedMode] as EventLogWriteEventMode).EventLogWriteModeId)
-                        && string.Compare(arg3.Element("Name").Value, (this.ViewState[ViewStateKeys.SelectedMode] as EventLogWriteEventMode).Name) == 0
-                        && string.Compare(arg3.Element("Description").Value, (this.ViewState[ViewStateKeys.SelectedMode] as EventLogWriteEventMode).Description) == 0
-                        && (bool)arg3.Element("UseReportSchema") == (bool)(this.ViewState[ViewStateKeys.SelectedMode] as EventLogWriteEventMode).UseReportSchema;
+                        return EventLogWriteEventMode.CompareModeId((Guid)arg3.Element("EventLogWriteModeId"), value.EventLogWriteModeId)
+                        && string.Compare(arg3.Element("Name").Value, value.Name) == 0
+                        && string.Compare(arg3.Element("Description").Value, value.Description) == 0
+                        && (bool)arg3.Element("UseReportSchema") == (bool)value.UseReportSchema;
                     });
                 if((int)this.ViewState[ViewStateKeys.SelectedIndex] == -1) {
                     this.ViewState[ViewStateKeys.SelectedMode] = null;
