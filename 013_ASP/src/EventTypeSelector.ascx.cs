@@ -80,10 +80,12 @@ public class EventTypeSelector : System.Web.UI.UserControl
         }
         else
         {
+            this.SelectAll(false);
+            eventTypesList.ClearSelection();
             string[] eventTypes = selectedItems.Split(',');
             foreach (String eventType in eventTypes)
             {
-                // Each value must match a list item, and earlier checks are not cleared.
+                // Each value must match a list item; earlier checks were cleared above.
                 eventTypesList.Items.FindByValue(eventType).Selected = true;
             }
         }
