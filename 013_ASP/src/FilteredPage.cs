@@ -165,9 +165,8 @@ public partial class FilteredPage : MasterPage, IFilteredPage
 		btnDelete.Enabled = filterId != 0 && filterId != -1;
 		if (btnDelete.Enabled)
 		{
-			// The name is HTML-encoded before it is placed in the confirm script; an apostrophe in
-			// a name still ends the quoted string.
-			string filterName = HttpUtility.HtmlEncode(filtersList.SelectedItem.Text);
+			// The name is encoded as a script string before it is placed in the confirm script.
+			string filterName = HttpUtility.JavaScriptStringEncode(filtersList.SelectedItem.Text);
 			string messageString = string.Format(ResourceHelper.LoadFilterResString("MSG_DELETE_FILTER_CONFIRM"), filterName);
 			string script = string.Format("if(!confirm('{0}')) return false;", messageString);
 			btnDelete.Attributes.Add("OnClick", script);
