@@ -166,9 +166,12 @@ public class MonitoringMasterPage : System.Web.UI.MasterPage
         this.languagesList.Items.Add(new ListItem(ResourceHelper.LoadResString("LANGUAGE_SERBIAN"), "sr"));
         this.languagesList.Items.Add(new ListItem(ResourceHelper.LoadResString("LANGUAGE_KOREAN"), "ko"));
         this.languagesList.Items.Add(new ListItem(ResourceHelper.LoadResString("LANGUAGE_JAPANESE"), "ja"));
-        // Matches on the full culture name, so the value must equal one of the item values above
-        // (for example "en-US", not "en").
-        this.languagesList.SelectedValue = System.Globalization.CultureInfo.CurrentUICulture.Name;
+        // Matches on the full culture name, so only a value equal to one of the item values above
+        // (for example "en-US", not "en") is selected; otherwise the first item stays selected.
+        if (this.languagesList.Items.FindByValue(System.Globalization.CultureInfo.CurrentUICulture.Name) != null)
+        {
+            this.languagesList.SelectedValue = System.Globalization.CultureInfo.CurrentUICulture.Name;
+        }
     }
     protected void mainMenu_Load(object sender, EventArgs e)
     {
