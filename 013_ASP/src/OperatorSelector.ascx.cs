@@ -10,7 +10,7 @@ using System.Web.UI.HtmlControls;
 /// <summary>
 /// Drop-down of users where the "-1" item means all users and maps to an empty UserId.
 /// </summary>
-public class OperatorSelector : System.Web.UI.UserControl
+public partial class OperatorSelector : System.Web.UI.UserControl
 {
     protected DropDownList usersList;
 
