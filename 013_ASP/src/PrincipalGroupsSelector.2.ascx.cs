@@ -60,14 +60,13 @@ public partial class PrincipalGroupsSelector : System.Web.UI.UserControl
         if (defaultGroup != null && defaultGroup.Id > 0)
         {
             groupIds.Add(defaultGroup.Id);
-            // This attaches the handler to whatever item is first in the current list, before
-            // LoadGroups clears and rebuilds it, and it throws if the list is empty.
-            if (BdpWebConfig.AppSettings.AccountLoginSettings.RequerfAssigningGroupRolesBeforeLogin)
-                cblGroups.Items[0].Attributes["onclick"] = "CheckChangeEvent(this, " + validationGroup + ");";
         }
         
         // установить выбор групп по умолчанию
         this.LoadGroups(groupIds);
+        // This attaches the handler to the first item of the rebuilt list, if there is one.
+        if (groupIds.Count > 0 && cblGroups.Items.Count > 0 && BdpWebConfig.AppSettings.AccountLoginSettings.RequerfAssigningGroupRolesBeforeLogin)
+            cblGroups.Items[0].Attributes["onclick"] = "CheckChangeEvent(this, " + validationGroup + ");";
     }
 
     /// <summary>
