@@ -54,7 +54,7 @@ public partial class PrincipalRolesSelector : System.Web.UI.UserControl
 	{
         // On postback the items come back from view state, so the database is read only on first
         // load or when a selection is set.
-        if (!IsPostBack)
+        if (!IsPostBack && cblRoles.Items.Count == 0)
             LoadGroups(new List<int>());
     }
 
