@@ -337,7 +337,7 @@ public partial class PrincipalRolesSelector : System.Web.UI.UserControl
                             foreach (DataRow permissionValidatorItem in permissionValidator.Rows)
                             {
                                 bool fromGroup = Convert.ToBoolean(permissionValidatorItem["IsFromGroup"]);
-                                if (fromGroup)
+                                if (fromGroup && Convert.ToInt32(permissionValidatorItem["BatchTypeId"]) == 0)
                                 {
                                     TVStoredNode inheritedNode = new TVStoredNode(0, false, false, oldProjectNode.Name, string.Format(ResourceHelper.LoadResString("MSG_INHERIT_FROM_GROUP"), permissionValidatorItem["GroupName"], oldProjectNode.Decrciption));
                                     newNodes.Add(inheritedNode);
