@@ -44,7 +44,7 @@ public partial class Project : System.Web.UI.MasterPage
             int projectId = Configuration.CurrentProjectId;
             int userId = Configuration.CurrentUserId;
 
-            bool isMon = SqlDBManager.HasMonitoringPermission(connString, userId);
+            bool isMon = hasMonitoringPermission(connString, userId);
 
             if (!isMon)
             {
@@ -62,8 +62,7 @@ public partial class Project : System.Web.UI.MasterPage
             else
             {
                 contentViews.ActiveViewIndex = SelectedProjectViewIndex;
-                // This check also passes for admins, which the monitoring check above does not
-                // cover.
+                // This check also passes for admins, as does the check above.
                 if (hasMonitoringPermission(connString, userId))
                 {
                     contentViews.ActiveViewIndex = SelectedProjectViewIndex;
