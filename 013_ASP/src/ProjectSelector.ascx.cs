@@ -21,7 +21,7 @@ public partial class ProjectSelector : System.Web.UI.UserControl
     {
         set
         { 
-            projectsList.SelectedValue = "-1";
+            projectsList.SelectedValue = value.ToString();
         }
         get { return Int32.Parse(projectsList.SelectedValue); }
     }
