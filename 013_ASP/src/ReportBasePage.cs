@@ -551,9 +551,9 @@ public abstract class ReportBasePage : BasePage, IReportPage
         string rowText = string.Empty;
         for (int i = 0; i < view.Columns.Count; i++)
         {
-            // The separator is added only when rowText is already non-empty. An empty first cell
-            // therefore gets no separator before the second cell.
-            rowText += (!string.IsNullOrEmpty(rowText)) ? ";" : string.Empty;
+            // The separator is added before every cell except the first, so empty cells keep
+            // their column position.
+            rowText += (i > 0) ? ";" : string.Empty;
 
             string text = GetGridViewCellText(row, i);
             // GridView renders an empty cell as "&nbsp;", which must not reach the CSV.
@@ -586,7 +586,7 @@ public abstract class ReportBasePage : BasePage, IReportPage
             // included.
             string text = ((DataControlFieldCell)cell).ContainingField.HeaderText;
 
-            if (string.IsNullOrEmpty(headerRowText) == false)
+            if (cell != row.Cells[0])
                 headerRowText += ";";
 
             headerRowText += text;
