@@ -219,7 +219,7 @@ public class ReportManager
             {
                 initializeCustomReport();
             }
-            else if ((int)reportType < (int)ReportManager.ReportType.BatchVerificators)
+            else if ((int)reportType <= (int)ReportManager.ReportType.BatchVerificators)
             {
                 initializeReport(useTemporaryFilter);
             }
@@ -263,14 +263,14 @@ public class ReportManager
     }
 
     /// <summary>
-    /// Writes the shared document as PDF straight into the response; it needs a prior Crystal load.
+    /// Writes this report's document as PDF straight into the response; it needs a prior Crystal load.
     /// </summary>
     public void ShowPrintPreview(HttpResponse response)
     {
         Utility.Assert(_isLoaded, "MSG_ERR_CRYSTAL_REPORT_NOT_LOADED");
         // The last two arguments are passed as false and an empty string, the non-attachment form
         // of the export call.
-        _exportToResponseMethod.Invoke(_reportDocument, new object[] { _exportFormatPdf, response, false, "" });
+        _exportToResponseMethod.Invoke(_internalReportDocument ?? _reportDocument, new object[] { _exportFormatPdf, response, false, "" });
     }
 
     /// <summary>
@@ -283,13 +283,16 @@ public class ReportManager
 
         string currentPath = HttpContext.Current.Server.MapPath("Reports\\" + getReportFileName());
 
-        _loadMethod.Invoke(_reportDocument, new object[] { currentPath });
+        Assembly crsAssembly = Assembly.LoadWithPartialName("CrystalDecisions.CrystalReports.Engine");
+        _internalReportDocument = crsAssembly.CreateInstance("CrystalDecisions.CrystalReports.Engine.ReportDocument");
+
+        _loadMethod.Invoke(_internalReportDocument, new object[] { currentPath });
 
         SqlDBManager.FilterType filterType = getFilterType();
         int currentFilterId = Configuration.GetCurrentFilterId(filterType);
         FilterHelper filterHelper = new FilterHelper(currentFilterId, useTemporaryFilter, filterType);
 
-        _setDataSourceMethod.Invoke(_reportDocument, new object[] { getReportDataSource(filterHelper) });
+        _setDataSourceMethod.Invoke(_internalReportDocument, new object[] { getReportDataSource(filterHelper) });
 
         localizeReportHeader(filterHelper.GetFilterDescription());
     }
@@ -730,8 +733,8 @@ public class ReportManager
             Type exportFormatTypeType = crsSharedAssembly.GetType("CrystalDecisions.Shared.ExportFormatType");
             _exportFormatPdf = Convert.ToInt32(Enum.Parse(exportFormatTypeType, "PortableDocFormat"));
 
-            // This shared document backs the filter-based reports and print preview; the
-            // parameter-based and custom reports create their own documents.
+            // This shared document is the print preview fallback; each report creates its own
+            // document.
             _reportDocument = crsAssembly.CreateInstance("CrystalDecisions.CrystalReports.Engine.ReportDocument");
 
             Type reportDocumentType = _reportDocument.GetType();
@@ -969,16 +972,16 @@ public class ReportManager
     }
 
     /// <summary>
-    /// Only the shared document: page headers get translated field headings, the page footer its
+    /// Only this report's document: page headers get translated field headings, the page footer its
     /// page counter text, the report header its date label and the filter text.
     /// </summary>
     private void localizeReportHeader(string filterDescription)
     {
         string reportTitle = getReportTitle();
-        object summaryInfo = _summaryInfoProperty.GetValue(_reportDocument, null);
+        object summaryInfo = _summaryInfoProperty.GetValue(_internalReportDocument, null);
         _reportTitleProperty.SetValue(summaryInfo, reportTitle, null);
 
-        object repDefinition = _repDefinitionProperty.GetValue(_reportDocument, null);
+        object repDefinition = _repDefinitionProperty.GetValue(_internalReportDocument, null);
         object sections = _sectionsProperty.GetValue(repDefinition, null);
         int sectionsCount = (int)_countProperty.GetValue(sections, null);
 
