@@ -108,9 +108,8 @@ public partial class SLABatches : System.Web.UI.Page
 
     protected void ViewSorted(object sender, EventArgs e)
     {
-        // Runs before DataBind, so it works on the rows as they stand, and rebinding recreates the
-        // rows.
-        SetElapseTime();
+        // Runs each time the grid has been bound, since rebinding recreates the rows.
+        slaBatchsView.DataBound += delegate(object s, EventArgs a) { SetElapseTime(); };
         slaBatchsView.DataBind();
     }
 
@@ -132,16 +131,20 @@ public partial class SLABatches : System.Web.UI.Page
         if (e.Row.RowType == DataControlRowType.DataRow)
         {
             // Each row's stage decides which columns are hidden, so rows in the same grid can
-            // differ.
-            int stage = Convert.ToInt32(((Label)e.Row.FindControl("lblStage")).Text);
-            int elapse_pos = (stage == eOpenClaimsBatchStages.ocNone) ?
-                slaBatchsView.Columns.Count - 3 : slaBatchsView.Columns.Count - 4;
-            // Hides the cell at elapse_pos and the two to its left, plus the Id column, so which
-            // columns vanish depends on the stage.
-            e.Row.Cells[elapse_pos - 1].Visible = false;
-            e.Row.Cells[elapse_pos - 2].Visible = false;
-            e.Row.Cells[elapse_pos].Visible = false;
-            e.Row.Cells[0].Visible = false;          
+            // differ. The stage label holds its text only once the row is bound or restored, so
+            // this runs when the row is about to render.
+            e.Row.PreRender += delegate(object s, EventArgs a)
+            {
+                int stage = Convert.ToInt32(((Label)e.Row.FindControl("lblStage")).Text);
+                int elapse_pos = (stage == eOpenClaimsBatchStages.ocNone) ?
+                    slaBatchsView.Columns.Count - 3 : slaBatchsView.Columns.Count - 4;
+                // Hides the cell at elapse_pos and the two to its left, plus the Id column, so which
+                // columns vanish depends on the stage.
+                e.Row.Cells[elapse_pos - 1].Visible = false;
+                e.Row.Cells[elapse_pos - 2].Visible = false;
+                e.Row.Cells[elapse_pos].Visible = false;
+                e.Row.Cells[0].Visible = false;
+            };
         }
     }
 
