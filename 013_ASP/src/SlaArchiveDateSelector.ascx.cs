@@ -67,7 +67,10 @@ public partial class ArchiveDateSelector : UserControl
 			}
 			
 			// Parses with the current culture, matching ToShortDateString in setCurrentDateValue.
-			return DateTime.Parse(dsDate.Date);
+			DateTime parsed;
+			if (DateTime.TryParse(dsDate.Date, out parsed))
+				return parsed;
+			return null;
 		}
 	}
 
