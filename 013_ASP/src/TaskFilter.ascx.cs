@@ -10,7 +10,7 @@ using System.Web.UI.WebControls.WebParts;
 /// Filter panel for tasks: it loads, saves and stashes operator, stage, priority, state and batch
 /// settings.
 /// </summary>
-public class TaskFilter : BaseFilter
+public partial class TaskFilter : BaseFilter
 {
     #region Fields
 
