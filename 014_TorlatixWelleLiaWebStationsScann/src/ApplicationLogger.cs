@@ -29,7 +29,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
         public static bool IsLoggingEnabled
         {
             get { return _isLoggingEnabled; }
-            set { _isLoggingEnabled = true; saveLogSettings(); }
+            set { _isLoggingEnabled = value; saveLogSettings(); }
         }
 
 		/// <summary>
