@@ -304,12 +304,14 @@ namespace Torlatix.WelleLia.WebStations.Scanning
             }
 
             bool changed = false;
+            bool groupStarted = false;
 
             try
             {
                 // All batch edits below are grouped into one plug-in operation and ended after the
-                // commit. If an exception is thrown, the end call is skipped.
+                // commit. If an exception is thrown, the group is ended in the handler below.
                 HtmlPage.Window.Invoke("CurrentBatch_BeginGroupOperation");
+                groupStarted = true;
 
                 double batchTypeObj = (double)HtmlPage.Window.Invoke("ScanPlugin_KeepBatchType", this.batchTypeIndex);
 
@@ -367,11 +369,14 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                 }
                 int pagesInDocCount = 0;
                 // Empty, non-numeric or zero input leaves the stored page count untouched. This
-                // change does not set the changed flag.
+                // change sets the changed flag.
                 if (int.TryParse(DocPropsPagesInDocument.Text, out pagesInDocCount) && pagesInDocCount != 0)
                 {
                     if (pagesInDocCount != (int)(double)(HtmlPage.Window.Invoke("DocumentOptions_getPagesInDocumentCount", docPropsObjIndex)))
+                    {
                         HtmlPage.Window.Invoke("DocumentOptions_setPagesInDocumentCount", docPropsObjIndex, pagesInDocCount);
+                        changed = true;
+                    }
                 }
 
 
@@ -514,11 +519,12 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                     if (repFailUploadPeriod < 0 || repFailUploadPeriod > 999)
                         repFailUploadPeriod = 0;
                     // Input is capped at 999 hours, which is 59940 minutes. Period and attempts
-                    // changes do not set the changed flag.
+                    // changes set the changed flag.
                     repFailUploadPeriod *= 60; // hours to minutes
                     if (repFailUploadPeriod != (int)(double)(HtmlPage.Window.Invoke("BackgroundUploadingSettings_getRepeatFailedTaskUploadingPeriod", uploadingOptionsObjIndex)))
                     {
                         HtmlPage.Window.Invoke("BackgroundUploadingSettings_setRepeatFailedTaskUploadingPeriod", uploadingOptionsObjIndex, repFailUploadPeriod);
+                        changed = true;
                     }
                     int repFailAttempts = 0;
                     int.TryParse(RepeatFailedUploadingAttempts.Text, out repFailAttempts);
@@ -527,6 +533,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                     if (repFailAttempts != (int)(double)(HtmlPage.Window.Invoke("BackgroundUploadingSettings_getRepeatFailedTaskUploadingAttempts", uploadingOptionsObjIndex)))
                     {
                         HtmlPage.Window.Invoke("BackgroundUploadingSettings_setRepeatFailedTaskUploadingAttempts", uploadingOptionsObjIndex, repFailAttempts);
+                        changed = true;
                     }
                 }
 
@@ -544,11 +551,22 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                 if (changed)
                     HtmlPage.Window.Invoke("ScanPlugin_CommitBatchTypeChanges", batchTypeIndex);
 
+                groupStarted = false;
                 HtmlPage.Window.Invoke("CurrentBatch_EndGroupOperation");
             }
             catch (Exception ex)
             {
                 App.ShowLastScanPluginError(ex, true);
+                try
+                {
+                    HtmlPage.Window.Invoke("ScanPlugin_ReleaseObjects");
+                    if (groupStarted)
+                        HtmlPage.Window.Invoke("CurrentBatch_EndGroupOperation");
+                }
+                catch (Exception ex2)
+                {
+                    App.ShowLastScanPluginError(ex2, true);
+                }
             }
 
             // OK reports confirmation even when the save failed.
@@ -1143,8 +1161,10 @@ namespace Torlatix.WelleLia.WebStations.Scanning
             if (index >= 0)
             {
                 // The parameter at index i is referenced by the tag "<R:i+1>", so its tag is
-                // removed from the batch schema. Tags of later parameters are not renumbered.
+                // removed from the batch schema. Tags of later parameters are renumbered down by one.
                 batchNamingSchema = batchNamingSchema.Replace(itemNamingRegParamSuffix(index + 1), "");
+                for (int j = index + 1; j < batchRegParams.Count; j++)
+                    batchNamingSchema = batchNamingSchema.Replace(itemNamingRegParamSuffix(j + 1), itemNamingRegParamSuffix(j));
                 BatchRegParamGrid.ItemsSource = null;
                 batchRegParams.RemoveAt(index);
                 BatchRegParamGrid.ItemsSource = batchRegParams;
