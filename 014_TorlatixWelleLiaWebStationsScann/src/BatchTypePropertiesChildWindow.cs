@@ -476,6 +476,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                 if (pagesInDocumentVal != 0 && pagesInDocumentVal != (int)(Double)HtmlPage.Window.Invoke("DocumentOptions_getPagesInDocumentCount", docOptIndex))
                 {
                     HtmlPage.Window.Invoke("DocumentOptions_setPagesInDocumentCount", docOptIndex, pagesInDocumentVal);
+                    batchTypeChanged = true;
                 }
 
                 //empty page detection options
@@ -640,6 +641,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                     if (repUploadingVal != (int)(Double)HtmlPage.Window.Invoke("BackgroundUploadingSettings_getRepeatFailedTaskUploadingPeriod", bkgUploadingOptIndex))
                     {
                         HtmlPage.Window.Invoke("BackgroundUploadingSettings_setRepeatFailedTaskUploadingPeriod", bkgUploadingOptIndex, repUploadingVal);
+                        batchTypeChanged = true;
                     }
 
                     repUploadingVal = 0;
@@ -649,6 +651,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
                     if (repUploadingVal != (int)(Double)HtmlPage.Window.Invoke("BackgroundUploadingSettings_getRepeatFailedTaskUploadingAttempts", bkgUploadingOptIndex))
                     {
                         HtmlPage.Window.Invoke("BackgroundUploadingSettings_setRepeatFailedTaskUploadingAttempts", bkgUploadingOptIndex, repUploadingVal);
+                        batchTypeChanged = true;
                     }
                 }
 
