@@ -44,8 +44,8 @@ namespace Torlatix.WelleLia.WebStations.Scanning
         }
         private void okButtonClicked(object sender, RoutedEventArgs e)
         {
-            // OK calls Stop again rather than closing, so the page script is invoked once more.
-            Stop();
+            // OK closes the dialog once stopping has completed.
+            this.Close();
         }
 	}
 }
