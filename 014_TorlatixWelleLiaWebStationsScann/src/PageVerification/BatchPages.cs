@@ -700,8 +700,9 @@ namespace Torlatix.WelleLia.WebStations.Scanning.PageVerification
                     outputStream.Write(buf, 0, buf.Length);
                 }
 
-                // The stream is still positioned at its end after the writes; SetThumbnailSource
-                // reads it as passed.
+                // The stream is rewound after the writes so SetThumbnailSource reads it from the
+                // start.
+                outputStream.Position = 0;
                 page.SetThumbnailSource(outputStream);
                 
                 // Plug-in objects are released only on success; a failure goes straight to the
