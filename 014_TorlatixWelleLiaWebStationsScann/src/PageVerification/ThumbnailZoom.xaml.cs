@@ -231,7 +231,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning.PageVerification
 
         void zoomedPage_PropertyChanged(object sender, PropertyChangedEventArgs e)
         {
-            if (e.PropertyName == "Thumbnail")
+            if (e.PropertyName == "Thumbnail" && zoomedPage != null)
             {
                 ZoomImage.Source = zoomedPage.Thumbnail;
                 updateZoomImageCenter();
