@@ -337,7 +337,7 @@ namespace Torlatix.WelleLia.WebStations.Scanning
 						if (findIndex < 0)
 						{
 							// Нету. Записываем в конец
-							findIndex = count + cn - 1;
+							findIndex = paramsList.Count;
 							HtmlPage.Window.Invoke ("RegistrationParameters_InsertAt", curParams, findIndex, name);
 							paramsList.Add (name);
 							inserted = true;
