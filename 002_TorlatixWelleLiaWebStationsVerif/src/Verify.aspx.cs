@@ -182,7 +182,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			}
 
 			string requestFromDocView = Request.QueryString["fromDocView"];
-			if (!String.IsNullOrEmpty(requestTaskIdString))
+			if (!String.IsNullOrEmpty(requestFromDocView))
 			{
 				mainBody.Attributes[NonLocalizedResources.ReturnToDocViewAttribute] = HttpUtility.HtmlEncode(requestFromDocView);
 			}
@@ -231,7 +231,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				else
 				{
 					string applicationPath = Request.Url.AbsoluteUri.Substring(0, secondLast);
-					return applicationPath.Substring(0, applicationPath.LastIndexOf('/'));
+					int lastSlash = applicationPath.LastIndexOf('/');
+					return lastSlash > applicationPath.IndexOf("://") + 2 ? applicationPath.Substring(0, lastSlash) : applicationPath;
 				}
 			}
 		}
