@@ -283,5 +283,13 @@ namespace VerificationStation.Tests
             b.Get("UpgradeSilverlight.aspx");
             Assert.Contains("newer Microsoft Silverlight", b.Text);
         }
+
+        [Fact]
+        public void ErrorInAHandlerWithoutSessionShowsTheErrorPage()
+        {
+            var b = new Browser();
+            b.Get("CloseSessionHandler.ashx?id=x");
+            Assert.Contains("An error has occurred.", b.Text);
+        }
     }
 }
