@@ -261,10 +261,17 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		private void applicationExiting(object sender, EventArgs e)
 		{
 			// AppClosing is set before the session close request so other code can tell the exit
-			// apart from normal work.
-			PageImages.ResetDelayedShowingPicture();
+			// apart from normal work. PageImages exists only after createThumbnailView has run.
+			if (PageImages != null)
+			{
+				PageImages.ResetDelayedShowingPicture();
+			}
 			AppClosing = true;
 			stopUpdateTicketTimer();
+			if (GeneralInformation == null)
+			{
+				return;
+			}
 			string closeSessionParameters = "id=" + GeneralInformation.SessionId;
 			// runCloseSessionHandler is optional on the page; if it is absent the session is not
 			// closed from here.
