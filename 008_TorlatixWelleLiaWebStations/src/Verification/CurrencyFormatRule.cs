@@ -34,7 +34,10 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			}
 
             if (!CheckFieldEmptyness(_currencyField.Text, templateField.RuleSettings.CanBeEmpty))
+            {
+                _lastFieldText = null;
                 return;
+            }
 
             // Parsing and range checks are skipped when the text is unchanged since the last
             // check, so an earlier error or clear remains in place.
