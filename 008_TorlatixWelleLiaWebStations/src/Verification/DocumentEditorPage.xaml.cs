@@ -1783,7 +1783,8 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 			TableTools tool = (TableTools)int.Parse((string)button.Tag);
 			if (tool == TableTools.ExtrapolateRows || tool == TableTools.ReanalyzeRows) {
 				Assertions.ArgumentValid(ActiveField != null);
-				Assertions.ArgumentValid(isLineItems(ActiveField) || isLineItems(ActiveField.Parent));
+				var lineItems = isLineItems(ActiveField) ? ActiveField : isLineItems(ActiveField.Parent) ? ActiveField.Parent : ActiveField.Parent.Parent;
+				Assertions.ArgumentValid(isLineItems(lineItems));
 				FieldViewControl.SaveChangesForFocusedField();
 
 				// Mark focused field.
@@ -1795,7 +1796,7 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 				if (_document.Template.IsInvoice) {
 					// Extrapolation or reanalysis is refused while the BU or Vendor country is
 					// empty. Instead, focus moves to that field and a message is shown.
-					var emptyCountryField = findEmptyCountryField(isLineItems(ActiveField) ? ActiveField : ActiveField.Parent);
+					var emptyCountryField = findEmptyCountryField(lineItems);
 					if (emptyCountryField != null) {
 						ActiveField = emptyCountryField;
 						InformationChildWindow errorWindow = new InformationChildWindow(StrRes.DBSaveErrorCountryEmpty);
@@ -1805,7 +1806,7 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 					}
 				}
 
-				var update = new TableRowsExtrapolator(_document, RegionViewControl, isLineItems(ActiveField) ? ActiveField.GetIndex() : ActiveField.Parent.GetIndex(),
+				var update = new TableRowsExtrapolator(_document, RegionViewControl, lineItems.GetIndex(),
 					tool == TableTools.ReanalyzeRows);
 				update.Process();
 				return;
