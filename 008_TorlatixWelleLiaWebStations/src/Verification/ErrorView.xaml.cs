@@ -262,6 +262,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			DispatcherTimer timer = (DispatcherTimer)sender;
 			timer.Stop();
 			timer.Tick -= scrollTimerTicked;
+			_scrollFactor = 0;
+			ErrorViewScrollBar.Value = 0;
 			ErrorViewScroll.ScrollToVerticalOffset( 0 );
 		}
 
