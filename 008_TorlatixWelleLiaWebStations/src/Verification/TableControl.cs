@@ -443,7 +443,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
             List<FieldControl> rowFieldControls = new List<FieldControl>();
             foreach ( DocumentField cellField in Field.GetDescendant( e.Index ).Descendants )
             {
-                rowFieldControls.Add( App.DocumentEditor.FieldViewEditor.CreateTableCell( cellField, e.Index + 1, j, this, needColumnVisibility( j ) ) );
+                FieldControl cellControl = App.DocumentEditor.FieldViewEditor.CreateTableCell( cellField, e.Index + 1, j, this, needColumnVisibility( j ) );
+                if ( cellControl != null )
+                    rowFieldControls.Add( cellControl );
                 j++;
             }
 
