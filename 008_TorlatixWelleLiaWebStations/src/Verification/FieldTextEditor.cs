@@ -93,7 +93,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
             int start = 0;
             bool uncertain = uncertainties[0];
 
-            for (int idx = 1; idx <= text.Length; ++idx)
+            for (int idx = 0; idx <= text.Length; ++idx)
             {
                 if (idx == text.Length)
                 {
