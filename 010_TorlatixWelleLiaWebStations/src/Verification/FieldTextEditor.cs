@@ -243,6 +243,13 @@ namespace Torlatix.WelleLia.WebStations.Verification
             // reaches GetText's color check.
             if (e.Key == Key.V && Keyboard.Modifiers == ModifierKeys.Control)
             {
+                // Pasting is refused where typing is: binary data and read-only fields.
+                if ((_field != null && _field.ContainsBinaryData) || (_field.TemplateField != null && _field.TemplateField.IsReadOnly))
+                {
+                    e.Handled = true;
+                    return;
+                }
+
                 try
                 {
                     var clipboardText = Clipboard.GetText();
