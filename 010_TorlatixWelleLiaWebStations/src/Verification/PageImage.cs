@@ -210,11 +210,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
       if ( bitmapImage == null )
       {
-        bitmapImage = new WriteableBitmap( 1, 1 );
+        var decodedBitmap = new WriteableBitmap( 1, 1 );
         using ( var stream = new MemoryStream( _pngImage ) )
         {
-          bitmapImage.SetSource( stream );
+          decodedBitmap.SetSource( stream );
         }
+        bitmapImage = decodedBitmap;
 
         if (_pageSize.IsEmpty)
         {
