@@ -366,7 +366,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 		/// <summary>
 		/// Returns null for a missing, empty or unparsable value, so a bad limit means no limit
-		/// rather than an error. Parsing follows the current culture's number format.
+		/// rather than an error. Parsing uses the invariant culture, so a point is the decimal separator.
 		/// </summary>
 		private static double? getDoubleValue( string valueString )
 		{
@@ -376,7 +376,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			}
 
 			double value;
-			return double.TryParse( valueString, out value ) ? value : (double?)null;
+			return double.TryParse( valueString, NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out value ) ? value : (double?)null;
 		}
 
 		/// <summary>
