@@ -624,7 +624,7 @@ namespace Torlatix.WelleLia.WebStations.TaskView {
 			Assertions.ArgumentNotNull(document != null);
 			ActivePage = document.FirstPage;
 			ActiveDocument = document;
-			_selectedPages.AddRange(document.Pages);
+			_selectedPages.AddRange(document.Pages.Where(page => !_selectedPages.Contains(page)).ToList());
 			raiseSelectionChanged();
 		}
 
