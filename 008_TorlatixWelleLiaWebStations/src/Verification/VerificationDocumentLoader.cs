@@ -167,7 +167,15 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 		private void createDocument()
 		{
-			_document = new VerificationDocument(_information, _template, _parser, _documentXml);
+			try
+			{
+				_document = new VerificationDocument(_information, _template, _parser, _documentXml);
+			}
+			catch (Exception ex)
+			{
+				raiseDocumentLoaded(ex);
+				return;
+			}
 			raiseDocumentLoaded(null);
 		}
 
@@ -286,7 +294,14 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			}
 			else
 			{
-				loadTemplatePages();
+				try
+				{
+					loadTemplatePages();
+				}
+				catch (Exception ex)
+				{
+					raiseDocumentLoaded(ex);
+				}
 			}
 		}
 
