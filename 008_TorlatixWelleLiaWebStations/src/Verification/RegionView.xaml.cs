@@ -768,6 +768,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			// пользователь мог ужать страницу в процессе загрузки
 			if (App.DocumentEditor == null) 
 				return;
+			// The image of a page switched away from meanwhile is not shown; it stays cached.
+			if (e.IsSuccessful && e.PageImage.Id != _currentPageBorder.PageId)
+				return;
          
 			if (e.IsSuccessful)
 			{
