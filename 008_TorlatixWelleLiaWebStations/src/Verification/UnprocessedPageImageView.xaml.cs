@@ -210,6 +210,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
                 ApplicationLogger.WriteExceptionToLog(e.Error);
                 return;
             }
+            // The image of a page switched away from meanwhile is not shown; it stays cached.
+            if (e.PageImage.Id != _pageIds[PageImageSwitcher.CurrentPage - 1])
+                return;
 
             showPageBitmap(e.PageImage);
         }
