@@ -193,8 +193,6 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 			{
 				_isLoggingEnabled = false;
 			}
-			// Runs after both branches, so logging always ends up enabled.
-			_isLoggingEnabled = true;
 		}
 
 		// Writes the log settings file.
