@@ -42,6 +42,9 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 		private RectangleGeometry _context;
 		private Border _object;
 		private RectangleGeometry _pageExceptContext;
+
+		// The page last asked for; a page image that arrives after another page was asked for is not drawn.
+		private string _pageId;
 		
 		#endregion
 
@@ -87,6 +90,7 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 			// An object rect is required only when an object highlight control exists.
 			Assertions.ArgumentValid((_object == null) || !objectRect.IsEmpty);
 
+			_pageId = pageId;
 			calculateZoomedRects(contextRect, objectRect);
 
 			// A cached image is drawn at once; otherwise it is requested, and the drawing happens
@@ -144,7 +148,8 @@ namespace Torlatix.WelleLia.WebStations.DataVerification
 		// A callback method that is called when the image is loaded from the server
 		private void pageImageLoaded(object sender, LoadPageImageEventArgs e)
 		{
-			drawPageAndHighlights(e.PageImage);
+			if (e.PageImage.Id == _pageId)
+				drawPageAndHighlights(e.PageImage);
 		}
 
 		// Draws page image and field and context highlights.
