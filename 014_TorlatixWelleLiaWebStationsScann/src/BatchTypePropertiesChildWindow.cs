@@ -1302,8 +1302,14 @@ namespace Torlatix.WelleLia.WebStations.Scanning
         private void BatchParamsDeleteButton_Click(object sender, RoutedEventArgs e) {
             int index = BatchRegParamGrid.SelectedIndex;
             if (index >= 0) {
-                // The grid is detached and reattached so it drops the removed row, and the
-                // checkmarks are rebuilt because tag numbers shift with positions.
+                // The removed parameter's tag "<R:index+1>" leaves the schema and the tags of later
+                // parameters are renumbered down by one. The grid is detached and reattached so it
+                // drops the removed row, and the checkmarks are rebuilt because tag numbers shift
+                // with positions.
+                String schema = BatchPropsNamingSchema.Text.Replace(itemNamingRegParamSuffix(index + 1), "");
+                for (int j = index + 1; j < batchRegParams.Count; j++)
+                    schema = schema.Replace(itemNamingRegParamSuffix(j + 1), itemNamingRegParamSuffix(j));
+                BatchPropsNamingSchema.Text = schema;
                 BatchRegParamGrid.ItemsSource = null;
                 batchRegParams.RemoveAt(index);
                 BatchRegParamGrid.ItemsSource = batchRegParams;
