@@ -38,5 +38,21 @@ namespace DataVerificationApp.Tests
             Assert.Equal(3, stats.ConfirmedCharacterCount);
             Assert.Equal(3, changes);
         }
+
+        [Fact]
+        public void TaskWithEveryFieldCorrectedIsDone()
+        {
+            Parsed task = Load(Session(Context("VerifyAlways",
+                TextField("F1", "Initial", "7a2", "101", null, Region("p1", "[10, 5, 100, 35]")),
+                TextField("F2", "Initial", "9", "1", null, Region("p1", "[10, 5, 100, 35]")))));
+            var stats = new TaskStatistics();
+            foreach (ContextVerificationObject field in task.Contexts[0].Fields)
+                stats.InitStatisticsForContextVerificationObject(field);
+
+            foreach (ContextVerificationObject field in task.Contexts[0].Fields)
+                field.State = VerificationObjectState.Corrected;
+
+            Assert.Equal(100, stats.ProgressPercentage);
+        }
     }
 }
