@@ -98,8 +98,8 @@ public class SpanDateSelector : System.Web.UI.UserControl
     }
 
     /// <summary>
-    /// The text box is enabled only when both the control and hand input are enabled; the button
-    /// follows Enabled alone.
+    /// Both follow Enabled; without hand input the enabled text box is read-only, not disabled, so
+    /// a date picked in the calendar is still posted back.
     /// </summary>
     public bool Enabled
     {
@@ -107,7 +107,11 @@ public class SpanDateSelector : System.Web.UI.UserControl
         set
         {
             btnSelectDate.Enabled = value;
-            txtDate.Enabled = (value) ? IsEnabledHandInput : false;
+            txtDate.Enabled = value;
+            if (value && !IsEnabledHandInput)
+                txtDate.Attributes["readonly"] = "readonly";
+            else
+                txtDate.Attributes.Remove("readonly");
         }
     }
 
