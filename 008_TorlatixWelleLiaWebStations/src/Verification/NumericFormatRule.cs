@@ -30,8 +30,10 @@ namespace Torlatix.WelleLia.WebStations.Verification {
                         Enumerable.Repeat(false, convertedValue.Length).ToArray());
             }
 
-            if (!CheckFieldEmptyness(_numericField.Text, templateField.RuleSettings.CanBeEmpty))
+            if (!CheckFieldEmptyness(_numericField.Text, templateField.RuleSettings.CanBeEmpty)) {
+                _lastFieldText = null;
                 return;
+            }
 
             // Parsing and range checks are skipped when the text has not changed since the last
             // check, so the error state from that check stays in place.
