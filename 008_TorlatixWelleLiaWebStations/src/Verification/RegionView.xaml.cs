@@ -296,6 +296,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			HorizontalScrollBar.ValueChanged -= new RoutedPropertyChangedEventHandler<double>(horizontalScrollBarMoved);
 
 			PageImageSwitcher.CurrentPageChanged -= new EventHandler<PageChangedEventArgs>(currentPageChanged);
+			if (App.DocumentEditor != null)
+				App.DocumentEditor.ActiveFieldChanged -= new EventHandler<ModificationEventArgs<DocumentField>>(activeFieldChanged);
 			App.CurrentUserSettings.DocumentEditorPageImageZoomPercentageChanged -= new EventHandler(zoomChanged);
 			App.ControlTreeRoot.MouseLeftButtonDoubleClick -= new MouseButtonEventHandler(doubleClicked);
 
@@ -766,6 +768,9 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			// пользователь мог ужать страницу в процессе загрузки
 			if (App.DocumentEditor == null) 
 				return;
+			// The image of a page switched away from meanwhile is not shown; it stays cached.
+			if (e.IsSuccessful && e.PageImage.Id != _currentPageBorder.PageId)
+				return;
          
 			if (e.IsSuccessful)
 			{
@@ -865,7 +870,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				_document.Information.ProjectId, _document.Information.BatchId, _currentPageBorder.PageId);
 
 			FileServiceRequest request = new FileServiceRequest(arguments);
-			request.PageTextLoaded += new EventHandler<XmlFileLoadedEventArgs>(pageTextLoaded);
+			PageBorder requestedPageBorder = _currentPageBorder;
+			request.PageTextLoaded += (s, args) => pageTextLoaded(requestedPageBorder, args);
 			request.DoRequest();
 		}
 
@@ -878,9 +884,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			}
 
 			PageTextParser parser = new PageTextParser(e.FileXml);
-			// The text is stored on whatever page is current when the response arrives.
-			_currentPageBorder.CachedText = parser.CreatePageText();
-			_pageTextPresenter.CreatePageText(_currentPageBorder);
+			// The text is stored on the page it was requested for, and shown only if that page
+			// is still current.
+			PageBorder pageBorder = (PageBorder)sender;
+			pageBorder.CachedText = parser.CreatePageText();
+			if (pageBorder == _currentPageBorder)
+				_pageTextPresenter.CreatePageText(pageBorder);
 		}
 
 		void canvasClicked(object sender, MouseButtonEventArgs e)

@@ -210,11 +210,12 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
       if ( bitmapImage == null )
       {
-        bitmapImage = new WriteableBitmap( 1, 1 );
+        var decodedBitmap = new WriteableBitmap( 1, 1 );
         using ( var stream = new MemoryStream( _pngImage ) )
         {
-          bitmapImage.SetSource( stream );
+          decodedBitmap.SetSource( stream );
         }
+        bitmapImage = decodedBitmap;
 
         if (_pageSize.IsEmpty)
         {
@@ -338,7 +339,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
       byte resultNoAlpha = (byte)( 255 );
       // The top byte is forced to 255, so the AND leaves the page pixel's top byte unchanged; the
       // remaining three channels come from the interpolation.
-      return resultNoAlpha << 24 | resultRed << 16 | resultGreen << 8 | resultAlpha;
+      return resultNoAlpha << 24 | resultAlpha << 16 | resultRed << 8 | resultGreen;
     }
     #endregion
   }
