@@ -21,9 +21,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnGetAvailableTasksExt2OperationCompleted(object arg) {
-            if ((this.dp != null)) {
+            if ((this.getAvailableTasksExt2Completed != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.dp(this, new GetAvailableTasksExt2CompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
+                this.getAvailableTasksExt2Completed(this, new GetAvailableTasksExt2CompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
             }
         }
         
@@ -54,9 +54,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnGetAvailableTasksByStageIdExt2OperationCompleted(object arg) {
-            if ((this.dq != null)) {
+            if ((this.getAvailableTasksByStageIdExt2Completed != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.dq(this, new GetAvailableTasksByStageIdExt2CompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
+                this.getAvailableTasksByStageIdExt2Completed(this, new GetAvailableTasksByStageIdExt2CompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
             }
         }
 
@@ -85,9 +85,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnGetUserStatisticsOperationCompleted(object arg) {
-            if ((this.dr != null)) {
+            if ((this.getUserStatisticsCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.dr(this, new GetUserStatisticsCompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
+                this.getUserStatisticsCompleted(this, new GetUserStatisticsCompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
             }
         }
         
@@ -113,9 +113,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnGetRolesOperationCompleted(object arg) {
-            if ((this.ds != null)) {
+            if ((this.getRolesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ds(this, new GetRolesCompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
+                this.getRolesCompleted(this, new GetRolesCompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
             }
         }
         
@@ -140,9 +140,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnGetUserRolesOperationCompleted(object arg) {
-            if ((this.dt != null)) {
+            if ((this.getUserRolesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.dt(this, new GetUserRolesCompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
+                this.getUserRolesCompleted(this, new GetUserRolesCompletedEventArgs(e.Results, e.Error, e.Cancelled, e.UserState));
             }
         }
         
@@ -169,9 +169,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnSetTaskPriorityOperationCompleted(object arg) {
-            if ((this.du != null)) {
+            if ((this.setTaskPriorityCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.du(this, new System.ComponentModel.AsyncCompletedEventArgs(e.Error, e.Cancelled, e.UserState));
+                this.setTaskPriorityCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(e.Error, e.Cancelled, e.UserState));
             }
         }
         
@@ -198,9 +198,9 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         private void OnSetDocumentPriorityOperationCompleted(object arg) {
-            if ((this.dv != null)) {
+            if ((this.setDocumentPriorityCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs e = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.dv(this, new System.ComponentModel.AsyncCompletedEventArgs(e.Error, e.Cancelled, e.UserState));
+                this.setDocumentPriorityCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(e.Error, e.Cancelled, e.UserState));
             }
         }
         

@@ -5,13 +5,13 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         /// <remarks/>
         public event GetBatchesExtCompletedEventHandler GetBatchesExtCompleted {
             // Adds the handler without a lock: build a new combined delegate from a snapshot of
-            // the backing field dj, then publish it only if dj still holds that snapshot. If
-            // another thread changed dj in between, the loop retries with the value it found, so
+            // the backing field getBatchesExtCompleted, then publish it only if getBatchesExtCompleted still holds that snapshot. If
+            // another thread changed getBatchesExtCompleted in between, the loop retries with the value it found, so
             // no concurrent subscription is lost.
             add {
                 // The first read is not synchronized. A stale value costs only one more loop pass,
                 // because CompareExchange fails and returns the current value.
-                GetBatchesExtCompletedEventHandler Handler = this.dj;
+                GetBatchesExtCompletedEventHandler Handler = this.getBatchesExtCompleted;
                 GetBatchesExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
@@ -20,10 +20,10 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
                     // instance, so readers holding the old one still see a consistent invocation
                     // list. Combining with a null value gives back the snapshot unchanged.
                     Temp = ((GetBatchesExtCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    // CompareExchange writes Temp only if dj still equals Snapshot by reference,
-                    // and it always returns the value dj held before the call. That return value
+                    // CompareExchange writes Temp only if getBatchesExtCompleted still equals Snapshot by reference,
+                    // and it always returns the value getBatchesExtCompleted held before the call. That return value
                     // drives the loop test below.
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dj, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getBatchesExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -31,7 +31,7 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
             // handler that was never added, or a null one, gives back the snapshot unchanged, so
             // the exchange succeeds and nothing changes.
             remove {
-                GetBatchesExtCompletedEventHandler Handler = this.dj;
+                GetBatchesExtCompletedEventHandler Handler = this.getBatchesExtCompleted;
                 GetBatchesExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
@@ -40,7 +40,7 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
                     // twice stays subscribed once after one removal. Removing the only handler
                     // gives null, which leaves the event with no subscribers.
                     Temp = ((GetBatchesExtCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dj, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getBatchesExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -49,29 +49,29 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         /// <remarks/>
         public event GetTaskExtCompletedEventHandler GetTaskExtCompleted {
             // Same lock-free compare-and-swap loop as GetBatchesExtCompleted, using the backing
-            // field dk.
+            // field getTaskExtCompleted.
             add {
-                GetTaskExtCompletedEventHandler Handler = this.dk;
+                GetTaskExtCompletedEventHandler Handler = this.getTaskExtCompleted;
                 GetTaskExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetTaskExtCompletedEventHandler Temp = null;
                     Temp = ((GetTaskExtCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dk, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getTaskExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dk. The casts to object in the loop test force a reference
+            // Same removal loop, on getTaskExtCompleted. The casts to object in the loop test force a reference
             // comparison, because the delegate == operator compares invocation lists and could end
             // the loop wrongly.
             remove {
-                GetTaskExtCompletedEventHandler Handler = this.dk;
+                GetTaskExtCompletedEventHandler Handler = this.getTaskExtCompleted;
                 GetTaskExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetTaskExtCompletedEventHandler Temp = null;
                     Temp = ((GetTaskExtCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dk, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getTaskExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -79,27 +79,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetTaskByStageIdExtCompletedEventHandler GetTaskByStageIdExtCompleted {
-            // Same compare-and-swap subscription loop, on the backing field dl.
+            // Same compare-and-swap subscription loop, on the backing field getTaskByStageIdExtCompleted.
             add {
-                GetTaskByStageIdExtCompletedEventHandler Handler = this.dl;
+                GetTaskByStageIdExtCompletedEventHandler Handler = this.getTaskByStageIdExtCompleted;
                 GetTaskByStageIdExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetTaskByStageIdExtCompletedEventHandler Temp = null;
                     Temp = ((GetTaskByStageIdExtCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dl, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getTaskByStageIdExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dl.
+            // Same removal loop, on getTaskByStageIdExtCompleted.
             remove {
-                GetTaskByStageIdExtCompletedEventHandler Handler = this.dl;
+                GetTaskByStageIdExtCompletedEventHandler Handler = this.getTaskByStageIdExtCompleted;
                 GetTaskByStageIdExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetTaskByStageIdExtCompletedEventHandler Temp = null;
                     Temp = ((GetTaskByStageIdExtCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dl, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getTaskByStageIdExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -107,27 +107,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetAvailableTasksExtCompletedEventHandler GetAvailableTasksExtCompleted {
-            // Same compare-and-swap subscription loop, on the backing field dm.
+            // Same compare-and-swap subscription loop, on the backing field getAvailableTasksExtCompleted.
             add {
-                GetAvailableTasksExtCompletedEventHandler Handler = this.dm;
+                GetAvailableTasksExtCompletedEventHandler Handler = this.getAvailableTasksExtCompleted;
                 GetAvailableTasksExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksExtCompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksExtCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dm, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dm.
+            // Same removal loop, on getAvailableTasksExtCompleted.
             remove {
-                GetAvailableTasksExtCompletedEventHandler Handler = this.dm;
+                GetAvailableTasksExtCompletedEventHandler Handler = this.getAvailableTasksExtCompleted;
                 GetAvailableTasksExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksExtCompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksExtCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dm, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -135,27 +135,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetAvailableTasksByStageIdExtCompletedEventHandler GetAvailableTasksByStageIdExtCompleted {
-            // Same compare-and-swap subscription loop, on the backing field dn.
+            // Same compare-and-swap subscription loop, on the backing field getAvailableTasksByStageIdExtCompleted.
             add {
-                GetAvailableTasksByStageIdExtCompletedEventHandler Handler = this.dn;
+                GetAvailableTasksByStageIdExtCompletedEventHandler Handler = this.getAvailableTasksByStageIdExtCompleted;
                 GetAvailableTasksByStageIdExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksByStageIdExtCompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksByStageIdExtCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dn, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksByStageIdExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dn.
+            // Same removal loop, on getAvailableTasksByStageIdExtCompleted.
             remove {
-                GetAvailableTasksByStageIdExtCompletedEventHandler Handler = this.dn;
+                GetAvailableTasksByStageIdExtCompletedEventHandler Handler = this.getAvailableTasksByStageIdExtCompleted;
                 GetAvailableTasksByStageIdExtCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksByStageIdExtCompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksByStageIdExtCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dn, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksByStageIdExtCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -163,27 +163,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetAvailableTasksExt2CompletedEventHandler GetAvailableTasksExt2Completed {
-            // Same compare-and-swap subscription loop, on the backing field dp.
+            // Same compare-and-swap subscription loop, on the backing field getAvailableTasksExt2Completed.
             add {
-                GetAvailableTasksExt2CompletedEventHandler Handler = this.dp;
+                GetAvailableTasksExt2CompletedEventHandler Handler = this.getAvailableTasksExt2Completed;
                 GetAvailableTasksExt2CompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksExt2CompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksExt2CompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dp, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksExt2Completed, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dp.
+            // Same removal loop, on getAvailableTasksExt2Completed.
             remove {
-                GetAvailableTasksExt2CompletedEventHandler Handler = this.dp;
+                GetAvailableTasksExt2CompletedEventHandler Handler = this.getAvailableTasksExt2Completed;
                 GetAvailableTasksExt2CompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksExt2CompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksExt2CompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dp, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksExt2Completed, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -191,27 +191,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetAvailableTasksByStageIdExt2CompletedEventHandler GetAvailableTasksByStageIdExt2Completed {
-            // Same compare-and-swap subscription loop, on the backing field dq.
+            // Same compare-and-swap subscription loop, on the backing field getAvailableTasksByStageIdExt2Completed.
             add {
-                GetAvailableTasksByStageIdExt2CompletedEventHandler Handler = this.dq;
+                GetAvailableTasksByStageIdExt2CompletedEventHandler Handler = this.getAvailableTasksByStageIdExt2Completed;
                 GetAvailableTasksByStageIdExt2CompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksByStageIdExt2CompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksByStageIdExt2CompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dq, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksByStageIdExt2Completed, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dq.
+            // Same removal loop, on getAvailableTasksByStageIdExt2Completed.
             remove {
-                GetAvailableTasksByStageIdExt2CompletedEventHandler Handler = this.dq;
+                GetAvailableTasksByStageIdExt2CompletedEventHandler Handler = this.getAvailableTasksByStageIdExt2Completed;
                 GetAvailableTasksByStageIdExt2CompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetAvailableTasksByStageIdExt2CompletedEventHandler Temp = null;
                     Temp = ((GetAvailableTasksByStageIdExt2CompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dq, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getAvailableTasksByStageIdExt2Completed, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -219,27 +219,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetUserStatisticsCompletedEventHandler GetUserStatisticsCompleted {
-            // Same compare-and-swap subscription loop, on the backing field dr.
+            // Same compare-and-swap subscription loop, on the backing field getUserStatisticsCompleted.
             add {
-                GetUserStatisticsCompletedEventHandler Handler = this.dr;
+                GetUserStatisticsCompletedEventHandler Handler = this.getUserStatisticsCompleted;
                 GetUserStatisticsCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetUserStatisticsCompletedEventHandler Temp = null;
                     Temp = ((GetUserStatisticsCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dr, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getUserStatisticsCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dr.
+            // Same removal loop, on getUserStatisticsCompleted.
             remove {
-                GetUserStatisticsCompletedEventHandler Handler = this.dr;
+                GetUserStatisticsCompletedEventHandler Handler = this.getUserStatisticsCompleted;
                 GetUserStatisticsCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetUserStatisticsCompletedEventHandler Temp = null;
                     Temp = ((GetUserStatisticsCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dr, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getUserStatisticsCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -247,27 +247,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetRolesCompletedEventHandler GetRolesCompleted {
-            // Same compare-and-swap subscription loop, on the backing field ds.
+            // Same compare-and-swap subscription loop, on the backing field getRolesCompleted.
             add {
-                GetRolesCompletedEventHandler Handler = this.ds;
+                GetRolesCompletedEventHandler Handler = this.getRolesCompleted;
                 GetRolesCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetRolesCompletedEventHandler Temp = null;
                     Temp = ((GetRolesCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.ds, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getRolesCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on ds.
+            // Same removal loop, on getRolesCompleted.
             remove {
-                GetRolesCompletedEventHandler Handler = this.ds;
+                GetRolesCompletedEventHandler Handler = this.getRolesCompleted;
                 GetRolesCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetRolesCompletedEventHandler Temp = null;
                     Temp = ((GetRolesCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.ds, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getRolesCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -275,27 +275,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event GetUserRolesCompletedEventHandler GetUserRolesCompleted {
-            // Same compare-and-swap subscription loop, on the backing field dt.
+            // Same compare-and-swap subscription loop, on the backing field getUserRolesCompleted.
             add {
-                GetUserRolesCompletedEventHandler Handler = this.dt;
+                GetUserRolesCompletedEventHandler Handler = this.getUserRolesCompleted;
                 GetUserRolesCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetUserRolesCompletedEventHandler Temp = null;
                     Temp = ((GetUserRolesCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dt, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getUserRolesCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dt.
+            // Same removal loop, on getUserRolesCompleted.
             remove {
-                GetUserRolesCompletedEventHandler Handler = this.dt;
+                GetUserRolesCompletedEventHandler Handler = this.getUserRolesCompleted;
                 GetUserRolesCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     GetUserRolesCompletedEventHandler Temp = null;
                     Temp = ((GetUserRolesCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dt, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.getUserRolesCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -303,27 +303,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event SetTaskPriorityCompletedEventHandler SetTaskPriorityCompleted {
-            // Same compare-and-swap subscription loop, on the backing field du.
+            // Same compare-and-swap subscription loop, on the backing field setTaskPriorityCompleted.
             add {
-                SetTaskPriorityCompletedEventHandler Handler = this.du;
+                SetTaskPriorityCompletedEventHandler Handler = this.setTaskPriorityCompleted;
                 SetTaskPriorityCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     SetTaskPriorityCompletedEventHandler Temp = null;
                     Temp = ((SetTaskPriorityCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.du, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.setTaskPriorityCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on du.
+            // Same removal loop, on setTaskPriorityCompleted.
             remove {
-                SetTaskPriorityCompletedEventHandler Handler = this.du;
+                SetTaskPriorityCompletedEventHandler Handler = this.setTaskPriorityCompleted;
                 SetTaskPriorityCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     SetTaskPriorityCompletedEventHandler Temp = null;
                     Temp = ((SetTaskPriorityCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.du, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.setTaskPriorityCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -331,27 +331,27 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         
         /// <remarks/>
         public event SetDocumentPriorityCompletedEventHandler SetDocumentPriorityCompleted {
-            // Same compare-and-swap subscription loop, on the backing field dv.
+            // Same compare-and-swap subscription loop, on the backing field setDocumentPriorityCompleted.
             add {
-                SetDocumentPriorityCompletedEventHandler Handler = this.dv;
+                SetDocumentPriorityCompletedEventHandler Handler = this.setDocumentPriorityCompleted;
                 SetDocumentPriorityCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     SetDocumentPriorityCompletedEventHandler Temp = null;
                     Temp = ((SetDocumentPriorityCompletedEventHandler)(System.Delegate.Combine(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dv, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.setDocumentPriorityCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
-            // Same removal loop, on dv.
+            // Same removal loop, on setDocumentPriorityCompleted.
             remove {
-                SetDocumentPriorityCompletedEventHandler Handler = this.dv;
+                SetDocumentPriorityCompletedEventHandler Handler = this.setDocumentPriorityCompleted;
                 SetDocumentPriorityCompletedEventHandler Snapshot;
                 do {
                     Snapshot = Handler;
                     SetDocumentPriorityCompletedEventHandler Temp = null;
                     Temp = ((SetDocumentPriorityCompletedEventHandler)(System.Delegate.Remove(Snapshot, value)));
-                    Handler = System.Threading.Interlocked.CompareExchange(ref this.dv, Temp, Snapshot);
+                    Handler = System.Threading.Interlocked.CompareExchange(ref this.setDocumentPriorityCompleted, Temp, Snapshot);
                 }
                 while ((object)Handler != (object)Snapshot);
             }
@@ -389,17 +389,17 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through the field r. If nobody is subscribed, the result and
+        /// Raises the completion event through the field openSessionCompleted. If nobody is subscribed, the result and
         /// any error are dropped without notice.
         /// </summary>
         private void OnOpenSessionOperationCompleted(object arg) {
             // The field is read twice, once in the test and once in the call. An unsubscribe on
             // another thread in between could make the second read null.
-            if ((this.r != null)) {
+            if ((this.openSessionCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results is handed over as it is. Reading Result from the event args rethrows
                 // Error when the call failed or was cancelled.
-                this.r(this, new OpenSessionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.openSessionCompleted(this, new OpenSessionCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -432,12 +432,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through s. A completion with no subscriber is dropped.
+        /// Raises the completion event through openSessionExCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnOpenSessionExOperationCompleted(object arg) {
-            if ((this.s != null)) {
+            if ((this.openSessionExCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.s(this, new OpenSessionExCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.openSessionExCompleted(this, new OpenSessionExCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -466,12 +466,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through t. A completion with no subscriber is dropped.
+        /// Raises the completion event through getProjectsCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnGetProjectsOperationCompleted(object arg) {
-            if ((this.t != null)) {
+            if ((this.getProjectsCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.t(this, new GetProjectsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getProjectsCompleted(this, new GetProjectsCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -504,12 +504,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through u. A completion with no subscriber is dropped.
+        /// Raises the completion event through getProjectsForUserCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnGetProjectsForUserOperationCompleted(object arg) {
-            if ((this.u != null)) {
+            if ((this.getProjectsForUserCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.u(this, new GetProjectsForUserCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getProjectsForUserCompleted(this, new GetProjectsForUserCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -547,12 +547,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through v. A completion with no subscriber is dropped.
+        /// Raises the completion event through getProcessingStagesCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnGetProcessingStagesOperationCompleted(object arg) {
-            if ((this.v != null)) {
+            if ((this.getProcessingStagesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.v(this, new GetProcessingStagesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getProcessingStagesCompleted(this, new GetProcessingStagesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -589,12 +589,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through w. A completion with no subscriber is dropped.
+        /// Raises the completion event through getProcessingStagesExtCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnGetProcessingStagesExtOperationCompleted(object arg) {
-            if ((this.w != null)) {
+            if ((this.getProcessingStagesExtCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.w(this, new GetProcessingStagesExtCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getProcessingStagesExtCompleted(this, new GetProcessingStagesExtCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -625,12 +625,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through z. A completion with no subscriber is dropped.
+        /// Raises the completion event through getTemplatesCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnGetTemplatesOperationCompleted(object arg) {
-            if ((this.z != null)) {
+            if ((this.getTemplatesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.z(this, new GetTemplatesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getTemplatesCompleted(this, new GetTemplatesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -661,12 +661,12 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         }
         
         /// <summary>
-        /// Raises the completion event through aa. A completion with no subscriber is dropped.
+        /// Raises the completion event through getBatchTypeTemplatesCompleted. A completion with no subscriber is dropped.
         /// </summary>
         private void OnGetBatchTypeTemplatesOperationCompleted(object arg) {
-            if ((this.aa != null)) {
+            if ((this.getBatchTypeTemplatesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.aa(this, new GetBatchTypeTemplatesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getBatchTypeTemplatesCompleted(this, new GetBatchTypeTemplatesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -698,11 +698,11 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
         /// failure only through Error.
         /// </summary>
         private void OnCloseSessionOperationCompleted(object arg) {
-            if ((this.ab != null)) {
+            if ((this.closeSessionCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                // Raises the completion event through ab. A completion with no subscriber is
+                // Raises the completion event through closeSessionCompleted. A completion with no subscriber is
                 // dropped.
-                this.ab(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.closeSessionCompleted(this, new System.ComponentModel.AsyncCompletedEventArgs(invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -7,56 +7,56 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
 		public event GetTaskDocumentsCompletedEventHandler GetTaskDocumentsCompleted {
 			// Add and remove for each event must name the same member; if they differed, removing
 			// a handler would not undo the add, and the handler would stay subscribed.
-			add => this.ci += value;
-			remove => this.ci -= value;
+			add => this.getTaskDocumentsCompleted += value;
+			remove => this.getTaskDocumentsCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event CloseTaskCompletedEventHandler CloseTaskCompleted {
-			add => this.cj += value;
-			remove => this.cj -= value;
+			add => this.closeTaskCompleted += value;
+			remove => this.closeTaskCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event CloseTaskExCompletedEventHandler CloseTaskExCompleted {
-			add => this.ck += value;
-			remove => this.ck -= value;
+			add => this.closeTaskExCompleted += value;
+			remove => this.closeTaskExCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event CancelTaskCompletedEventHandler CancelTaskCompleted {
-			add => this.cl += value;
-			remove => this.cl -= value;
+			add => this.cancelTaskCompleted += value;
+			remove => this.cancelTaskCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event PostponeTaskCompletedEventHandler PostponeTaskCompleted {
-			add => this.cm += value;
-			remove => this.cm -= value;
+			add => this.postponeTaskCompleted += value;
+			remove => this.postponeTaskCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetPostponedTasksCompletedEventHandler GetPostponedTasksCompleted {
-			add => this.cn += value;
-			remove => this.cn -= value;
+			add => this.getPostponedTasksCompleted += value;
+			remove => this.getPostponedTasksCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetPostponedTasksExt2CompletedEventHandler GetPostponedTasksExt2Completed {
-			add => this.co += value;
-			remove => this.co -= value;
+			add => this.getPostponedTasksExt2Completed += value;
+			remove => this.getPostponedTasksExt2Completed -= value;
 		}
 
 		/// <remarks/>
 		public event SendTaskToExceptionCompletedEventHandler SendTaskToExceptionCompleted {
-			add => this.cp += value;
-			remove => this.cp -= value;
+			add => this.sendTaskToExceptionCompleted += value;
+			remove => this.sendTaskToExceptionCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event SendTaskCompletedEventHandler SendTaskCompleted {
-			add => this.cq += value;
-			remove => this.cq -= value;
+			add => this.sendTaskCompleted += value;
+			remove => this.sendTaskCompleted -= value;
 		}
 
 		/// <remarks/>
@@ -79,92 +79,92 @@ namespace Torlatix.WelleLia.WebStations.Verification.ApplicationServerApi {
 
 		/// <remarks/>
 		public event HasRightsForBatchTypeCompletedEventHandler HasRightsForBatchTypeCompleted {
-			add => this.cu += value;
-			remove => this.cu -= value;
+			add => this.hasRightsForBatchTypeCompleted += value;
+			remove => this.hasRightsForBatchTypeCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetSettingValueCompletedEventHandler GetSettingValueCompleted {
-			add => this.cv += value;
-			remove => this.cv -= value;
+			add => this.getSettingValueCompleted += value;
+			remove => this.getSettingValueCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event SetSettingValueCompletedEventHandler SetSettingValueCompleted {
-			add => this.cw += value;
-			remove => this.cw -= value;
+			add => this.setSettingValueCompleted += value;
+			remove => this.setSettingValueCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event FindUserCompletedEventHandler FindUserCompleted {
-			add => this.cx += value;
-			remove => this.cx -= value;
+			add => this.findUserCompleted += value;
+			remove => this.findUserCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event AddUserIfNotExistCompletedEventHandler AddUserIfNotExistCompleted {
-			add => this.cy += value;
-			remove => this.cy -= value;
+			add => this.addUserIfNotExistCompleted += value;
+			remove => this.addUserIfNotExistCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetUserCompletedEventHandler GetUserCompleted {
-			add => this.cz += value;
-			remove => this.cz -= value;
+			add => this.getUserCompleted += value;
+			remove => this.getUserCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetUsersCompletedEventHandler GetUsersCompleted {
-			add => this.da += value;
-			remove => this.da -= value;
+			add => this.getUsersCompleted += value;
+			remove => this.getUsersCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetAvailableUsersCompletedEventHandler GetAvailableUsersCompleted {
-			add => this.db += value;
-			remove => this.db -= value;
+			add => this.getAvailableUsersCompleted += value;
+			remove => this.getAvailableUsersCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event CreateRequestCompletedEventHandler CreateRequestCompleted {
-			add => this.dc += value;
-			remove => this.dc -= value;
+			add => this.createRequestCompleted += value;
+			remove => this.createRequestCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event DeleteRequestCompletedEventHandler DeleteRequestCompleted {
-			add => this.dd += value;
-			remove => this.dd -= value;
+			add => this.deleteRequestCompleted += value;
+			remove => this.deleteRequestCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetRequestStatusCompletedEventHandler GetRequestStatusCompleted {
-			add => this.de += value;
-			remove => this.de -= value;
+			add => this.getRequestStatusCompleted += value;
+			remove => this.getRequestStatusCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event SetRequestStatusCompletedEventHandler SetRequestStatusCompleted {
-			add => this.df += value;
-			remove => this.df -= value;
+			add => this.setRequestStatusCompleted += value;
+			remove => this.setRequestStatusCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetRequestsCompletedEventHandler GetRequestsCompleted {
-			add => this.dg += value;
-			remove => this.dg -= value;
+			add => this.getRequestsCompleted += value;
+			remove => this.getRequestsCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event GetAvailableQueuesCompletedEventHandler GetAvailableQueuesCompleted {
-			add => this.dh += value;
-			remove => this.dh -= value;
+			add => this.getAvailableQueuesCompleted += value;
+			remove => this.getAvailableQueuesCompleted -= value;
 		}
 
 		/// <remarks/>
 		public event AddNewBatchExtCompletedEventHandler AddNewBatchExtCompleted {
-			add => this.di += value;
-			remove => this.di -= value;
+			add => this.addNewBatchExtCompleted += value;
+			remove => this.addNewBatchExtCompleted -= value;
 		}
 	}
 }
