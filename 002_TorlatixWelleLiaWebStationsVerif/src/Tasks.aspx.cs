@@ -37,9 +37,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			// Set up browser cache properties
 			Response.Cache.SetCacheability(HttpCacheability.NoCache);
 
-			// {{ Bug 44119
 			this.Page.Error += new EventHandler(Tools.Page_Error);
-			// }} Bug 44119
 
 			_areTasksPostponed = Tools.AreNoCaseEqual(Request.QueryString["postponed"], bool.TrueString);
 
@@ -72,10 +70,8 @@ namespace Torlatix.WelleLia.WebStations.Verification
 				return;
 			}
 
-			// {{ Bug 44751
 			ApplicationServerWrapper.TryCloseLastOpenedSession();
 			ApplicationServerWrapper.OpenSession(false);
-			// }} Bug 44751
 
 			if (!Page.IsPostBack)
 			{
