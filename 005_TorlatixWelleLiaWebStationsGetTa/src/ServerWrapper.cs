@@ -289,11 +289,11 @@ namespace Torlatix.WelleLia.WebStations.GetTask
 					{
 						// Stage type codes: 490 is preprocessing, 510 is postprocessing and 260 is
 						// script. The stage name is kept at the same index as its external ID.
-						if(processingStage.Type == 490 /*ProcessingStageType_Preprocessing*/)
+						if(processingStage.Type == (int)Batch.ProcessingStage.Preprocessing)
 							preprocessingStages.Add(processingStage.ExternalId);
-						else if(processingStage.Type == 510 /*ProcessingStageType_Postprocessing*/)
+						else if(processingStage.Type == (int)Batch.ProcessingStage.Postprocessing)
 							postprocessingStages.Add(processingStage.ExternalId);
-						else if(processingStage.Type == 260 /*ProcessingStageType_Script*/)
+						else if(processingStage.Type == (int)Batch.ProcessingStage.Script)
 						{
 							scriptStages.Add(processingStage.ExternalId);
 							scriptStageNames.Add(processingStage.Name);
