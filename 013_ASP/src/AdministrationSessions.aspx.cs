@@ -25,7 +25,8 @@ public partial class AdministrationSessions : ReportBasePage, IMonitoringPage
     /// </summary>
     private enum SessionViewColumnIndex
     {
-        Id = 0,
+        DeleteCheckBox = 0,
+        Id,
         CreationDate,
         LastAccessDate,
         UserName,
