@@ -20,6 +20,9 @@ namespace AdministrationReports.Tests
                     string[] lines = b.Html.Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries);
                     Assert.True(lines.Length > 1, b.Text);
                     Assert.Equal(lines[1].Split(';').Length, lines[0].Split(';').Length);
+                    // each value stands under its own header
+                    int id = Array.IndexOf(lines[0].Split(';'), "Id");
+                    Assert.Contains(lines, l => l.Split(';')[id] == session);
                 }
             }
             finally
