@@ -12,7 +12,6 @@ namespace Torlatix.WelleLia.WebStations.TaskView
     public class ProjectBatchTypes
     {
         private Dictionary<int, BatchTypeProperties> _batchTypes = new Dictionary<int, BatchTypeProperties>();
-        private int _currentBatchTypeId;
 
 		public BatchTypeProperties GetBatchType(int batchTypeId)
         {
@@ -36,7 +35,6 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 		/// </summary>
 		public void LoadBatchType(int batchTypeId)
         {
-            _currentBatchTypeId = batchTypeId;
 			Assertions.ArgumentValid(batchTypeId >= 0);
             FileServiceRequestArguments args = FileServiceRequestArguments.CreateForLoadBatchType(
 				App.GeneralInformation.FileServiceUri,
@@ -44,15 +42,15 @@ namespace Torlatix.WelleLia.WebStations.TaskView
 				App.GeneralInformation.ProjectId,
 				batchTypeId);
 			FileServiceRequest request = new FileServiceRequest(args);
-            request.BatchTypeLoaded += (s, e) => { _currentBatchTypeId = batchTypeId; batchTypeLoaded(s, e); };
+            request.BatchTypeLoaded += (s, e) => batchTypeLoaded(batchTypeId, e);
             request.DoRequest();
         }
 
-        private void batchTypeLoaded(object sender, XmlFileLoadedEventArgs e)
+        private void batchTypeLoaded(int batchTypeId, XmlFileLoadedEventArgs e)
         {
             if (e.Error == null)
             {
-                BatchTypeXmlParser parser = new BatchTypeXmlParser(e.FileXml, _currentBatchTypeId);
+                BatchTypeXmlParser parser = new BatchTypeXmlParser(e.FileXml, batchTypeId);
                 BatchTypeProperties properties = parser.Parse();
                 // Stored under the id the parser reports, and a reload overwrites the earlier entry.
                 _batchTypes[properties.Id] = properties;

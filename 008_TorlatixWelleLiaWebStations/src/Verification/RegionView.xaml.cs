@@ -875,7 +875,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			request.DoRequest();
 		}
 
-		void pageTextLoaded(object sender, XmlFileLoadedEventArgs e)
+		void pageTextLoaded(PageBorder pageBorder, XmlFileLoadedEventArgs e)
 		{
 			if (!e.IsSuccessful)
 			{
@@ -886,7 +886,6 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			PageTextParser parser = new PageTextParser(e.FileXml);
 			// The text is stored on the page it was requested for, and shown only if that page
 			// is still current.
-			PageBorder pageBorder = (PageBorder)sender;
 			pageBorder.CachedText = parser.CreatePageText();
 			if (pageBorder == _currentPageBorder)
 				_pageTextPresenter.CreatePageText(pageBorder);
