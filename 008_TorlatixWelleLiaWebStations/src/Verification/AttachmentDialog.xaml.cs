@@ -201,7 +201,6 @@ namespace Torlatix.WelleLia.WebStations.Verification
                 prop.AttachmentUploaded +=new EventHandler<RequestCompletedEventArgs>(attachmentUploaded);
                 _attachments.Add(prop);
             }
-            AttachmentGrid.ItemsSource = _attachments;
 
             if (_attachments.Count > 0)
             {
