@@ -128,6 +128,8 @@ public partial class Cleanup : System.Web.UI.Page
         // The current check boxes and day count are copied into the configuration before
         // UpdateLabels, so the counts shown match what is selected on screen now rather than what
         // was loaded.
+        if (this._handCleanupConf == null)
+            this._handCleanupConf = new CleanupConf();
         this._handCleanupConf.ComputeBathsDelete = chkCompleteBatchs.Checked;
         this._handCleanupConf.ComputeEventLogDelete = chkEventLog.Checked;
         this._handCleanupConf.ComputeReportDataDelete = chkReportData.Checked;
