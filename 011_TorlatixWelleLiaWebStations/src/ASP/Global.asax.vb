@@ -26,16 +26,19 @@ Public Class global_asax
                 Return
             End If
 
-            If Session IsNot Nothing Then
+            If Context.Session IsNot Nothing Then
                 ' Stored under the same session key that Tools.Page_Error uses.
-                Session("LastServerError") = Exception
+                Context.Session("LastServerError") = Exception
             End If
             Server.ClearError()
             Server.Transfer(NonLocalizedResources.ErrorPath)
         Catch ex As Exception
-            Dim message As String = "<b>Critical error occured:</b><br>" + ex.Message + "<br><b>StackTrace:</b><br>" + getStackTrace(ex)
+            Dim message As String = "<b>Critical error occured:</b><br>" + Server.HtmlEncode(ex.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(ex)
             If Exception IsNot Nothing Then
-                message += "<br><br><b>During exception handling:</b><br>" + Exception.Message + "<br><b>StackTrace:</b><br>" + getStackTrace(Exception)
+                message += "<br><br><b>During exception handling:</b><br>" + Server.HtmlEncode(Exception.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(Exception)
+            End If
+            If Context.IsCustomErrorEnabled Then
+                message = "<b>Critical error occured.</b>"
             End If
             Response.Write(message)
             Server.ClearError()
@@ -55,7 +58,7 @@ Public Class global_asax
             trace = trace.Remove(0, 6)
         End If
 
-        Return trace.Replace(" at ", " <br> ")
+        Return Server.HtmlEncode(trace).Replace(" at ", " <br> ")
     End Function
 
     Private Sub Session_Start(ByVal sender As Object, ByVal e As EventArgs)
