@@ -1,3 +1,4 @@
+Imports System.Runtime.Serialization
 Imports Torlatix.WelleLia.WebStations.Common
 Namespace DataVerification
 
@@ -19,6 +20,10 @@ Namespace DataVerification
 
 		Public Sub New(ByVal message As String, ByVal inner As Exception)
 			MyBase.New(message, inner)
+		End Sub
+
+		Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
+			MyBase.New(info, context)
 		End Sub
 
 	End Class
