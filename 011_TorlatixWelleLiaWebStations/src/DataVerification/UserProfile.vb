@@ -450,6 +450,7 @@ Namespace DataVerification
             Dim c As HttpCookie = New HttpCookie(AuthCookieName)
             c(TempLoginKey) = EncodeTaggedString(login)
             c(TempPasswordKey) = EncodeTaggedString(password)
+            c.Secure = HttpContext.Current.Request.IsSecureConnection
             HttpContext.Current.Response.Cookies.Set(c)
         End Sub
 
