@@ -736,7 +736,7 @@ Namespace DataVerification
 					' Recorded so TryCloseLastOpenedSession can close this session later.
 					service.SetSettingValue(UserProfile.UserId, UserProfile.ProjectProperties.Id, 0, DataVerificationLastOpenedSessionIDStr, sessionId.ToString())
 				End If
-				AddMessageToEventLog("WebServiceWrapper.OpenSession" + System.Environment.NewLine + "SessionId: " + CStr(sessionId) + System.Environment.NewLine + "User: " + UserProfile.Login, EventLogMessageType.CloseSession, sessionId)
+				AddMessageToEventLog("WebServiceWrapper.OpenSession" + System.Environment.NewLine + "SessionId: " + CStr(sessionId) + System.Environment.NewLine + "User: " + UserProfile.Login, EventLogMessageType.OpenSession, sessionId)
 			Catch ex As Exception
 				AddExceptionToEventLog(ex)
 			Finally
@@ -1134,12 +1134,13 @@ Namespace DataVerification
 		End Function
 
 		Private Sub writeToEventLog(message As String, messageType As EventLogMessageType, id As Integer)
-			Dim eventLog As New EventLog(NonLocalizedResources.EventLogName)
-			eventLog.Source = NonLocalizedResources.EventSourceName
-			' Event ids must fit in 0 to 65535, so only the low 16 bits are kept: 70000 becomes
-			' 4464 and -1 becomes 65535. The message type becomes the category and must fit in a
-			' Short.
-			eventLog.WriteEntry(message, EventLogEntryType.Information, id And &HFFFF, CShort(messageType))
+			Using eventLog As New EventLog(NonLocalizedResources.EventLogName)
+				eventLog.Source = NonLocalizedResources.EventSourceName
+				' Event ids must fit in 0 to 65535, so only the low 16 bits are kept: 70000 becomes
+				' 4464 and -1 becomes 65535. The message type becomes the category and must fit in a
+				' Short.
+				eventLog.WriteEntry(message, EventLogEntryType.Information, id And &HFFFF, CShort(messageType))
+			End Using
 		End Sub
 
 #End Region
