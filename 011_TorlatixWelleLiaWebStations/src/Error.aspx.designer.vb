@@ -157,7 +157,7 @@ Namespace Global.ASP
             CType(underline, IAttributeAccessor).SetAttribute("class", "global_HorizontalLineDivClass")
             underline.ID = "headerUnderline"
             Dim parser As IParserAccessor = underline
-            parser.AddParsedSubObject(New LiteralControl(">" & vbCrLf & vbTab & vbTab & vbTab & "<hr />" & vbCrLf & vbTab & vbTab))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbTab & vbTab & vbTab & "<hr />" & vbCrLf & vbTab & vbTab))
             Return underline
         End Function
 
