@@ -169,7 +169,7 @@ Partial Class GetTask
                     If String.IsNullOrEmpty(errorString) Then
                         errorString = Me.GetLocalResourceObject("NoActiveTasks").ToString
                     End If
-                    mainBody.Attributes("onload") = "pageLoaded(); window.alert('" + errorString + "');"
+                    mainBody.Attributes("onload") = "pageLoaded(); window.alert('" + HttpUtility.JavaScriptStringEncode(errorString) + "');"
                     showTaskInfo()
                 End If
             Case Else
