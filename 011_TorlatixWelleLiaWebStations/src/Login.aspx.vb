@@ -22,7 +22,7 @@ Partial Public Class Login
         mainBody.Attributes("onload") = "loadAndFocus()"
 
         If Not Me.Page.IsPostBack Then
-            If Request.UserAgent.IndexOf("x64") >= 0 Then
+            If If(Request.UserAgent, String.Empty).IndexOf("x64") >= 0 Then
                 ErrorMessageLiteral.Text = GetLocalResourceObject("No64Mode").ToString()
                 LogOnButton.Visible = False
                 setRegistrationUrl()
@@ -51,7 +51,7 @@ Partial Public Class Login
                 Dim s As String = Request.Url.AbsoluteUri
                 Dim i As Integer = s.IndexOf("?")
                 If i >= 0 Then
-                    s = s.Substring(i)
+                    s = s.Substring(0, i)
                 End If
                 cookie.Value = UserProfile.EncodeString(s + "?redirect=true")
                 Response.Cookies.Set(cookie)
@@ -161,12 +161,12 @@ Partial Public Class Login
 
             Dim batchName As String = Request.QueryString("batchName")
             If Not String.IsNullOrEmpty(batchName) Then
-                createBatchParams = createBatchParams + "&batchName=" + batchName
+                createBatchParams = createBatchParams + "&batchName=" + HttpUtility.UrlEncode(batchName)
             End If
 
             Dim batchType As String = Request.QueryString("batchType")
             If Not String.IsNullOrEmpty(batchType) Then
-                createBatchParams = createBatchParams + "&batchType=" + batchType
+                createBatchParams = createBatchParams + "&batchType=" + HttpUtility.UrlEncode(batchType)
             End If
 
             Dim i As Integer = 1
@@ -176,12 +176,12 @@ Partial Public Class Login
                 If String.IsNullOrEmpty(paramName) Then
                     Exit While
                 End If
-                createBatchParams = createBatchParams + "&" + paramNameKey + "=" + paramName
+                createBatchParams = createBatchParams + "&" + paramNameKey + "=" + HttpUtility.UrlEncode(paramName)
 
                 Dim paramValueKey As String = "param" + i.ToString() + "Value"
                 Dim paramValue As String = Request.QueryString(paramValueKey)
                 If Not String.IsNullOrEmpty(paramValue) Then
-                    createBatchParams = createBatchParams + "&" + paramValueKey + "=" + paramValue
+                    createBatchParams = createBatchParams + "&" + paramValueKey + "=" + HttpUtility.UrlEncode(paramValue)
                 End If
 
                 Dim paramRequiredKey As String = "param" + i.ToString() + "Required"
@@ -201,7 +201,7 @@ Partial Public Class Login
                     If String.IsNullOrEmpty(paramValueItem) Then
                         Exit While
                     End If
-                    createBatchParams = createBatchParams + "&" + paramValueItemKey + "=" + paramValueItem
+                    createBatchParams = createBatchParams + "&" + paramValueItemKey + "=" + HttpUtility.UrlEncode(paramValueItem)
                     j = j + 1
                 End While
 
@@ -290,7 +290,7 @@ Partial Public Class Login
     Private Sub setError()
         Dim lastError As String = Request.QueryString("error")
         If Not String.IsNullOrEmpty(lastError) Then
-            ErrorMessageLiteral.Text = GetLocalResourceObject(lastError).ToString()
+            ErrorMessageLiteral.Text = Convert.ToString(GetLocalResourceObject(lastError))
         End If
     End Sub
 
@@ -310,7 +310,7 @@ Partial Public Class Login
 
     Private Sub detectOldBrowser(ByVal browser As String, ByVal requiredVersion As Integer)
         Dim str As String = browser + "/"
-        Dim pos As Integer = Request.UserAgent.IndexOf(str)
+        Dim pos As Integer = If(Request.UserAgent, String.Empty).IndexOf(str)
         If pos = -1 Then
             Return
         End If
