@@ -858,6 +858,7 @@ Partial Public Class ScanningWithoutPlugin
         End If
 
         Dim deletedImages As New List(Of Integer)
+        removeAbsentDocuments(Nothing)
 
         For i As Integer = 0 To ImageTable.Rows.Count - 1
             Dim imgRow As GridViewRow = ImageTable.Rows.Item(i)
@@ -895,7 +896,7 @@ Partial Public Class ScanningWithoutPlugin
                 docIds.Add(creatingBatchIds(0))
 
                 For Each imgDef As ImageDefinition In imageDefinitions
-                    docIds.Add(imgDef.DocID.ToString & "?" & imgDef.FileName)
+                    docIds.Add(imgDef.DocID.ToString & "?" & imgDef.FileName.Replace("*"c, "_"c).Replace("|"c, "_"c).Replace("?"c, "_"c))
                 Next
 
                 ' Rebuilds the entry for the current batch from imageDefinitions. For example,
