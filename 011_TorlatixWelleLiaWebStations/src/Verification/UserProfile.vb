@@ -136,6 +136,7 @@ Namespace Verification
                 Dim newCookie As New HttpCookie(AuthCookieName)
                 newCookie(TempLoginKey) = EncodeTaggedString(login)
                 newCookie(TempPasswordKey) = EncodeTaggedString(password)
+                newCookie.Secure = HttpContext.Current.Request.IsSecureConnection
                 HttpContext.Current.Response.Cookies.Set(newCookie)
             End If
         End Sub
