@@ -178,6 +178,7 @@ Public Module WebServiceWrapper
 			webServiceInit = WebServiceInitializer.CreateInitializer()
 			Dim service As WelleLiaWebServiceApiVersion2 = webServiceInit.Service
 
+			Dim sessionId As Integer = 0
 			Try
 				Dim userId As Integer = UserProfile.CurrentUserId
 				Dim projectsInfo As ApplicationServerApi.Project() = service.GetProjectsForUser(userId, operatorType)
@@ -200,7 +201,7 @@ Public Module WebServiceWrapper
 
 				' A temporary session is needed to ask for queues. A project is listed only when
 				' this session sees at least one queue for it.
-				Dim sessionId As Integer = service.OpenSessionEx(frontOfficeRoleType, frontOfficeStationType)
+				sessionId = service.OpenSessionEx(frontOfficeRoleType, frontOfficeStationType)
 				For Each projectInfo As ApplicationServerApi.Project In projectsInfo
 					If availableProjectIds.Contains(projectInfo.Id) Then
 						Dim queues As Queue() = service.GetAvailableQueues(sessionId, projectInfo.Id)
@@ -213,6 +214,12 @@ Public Module WebServiceWrapper
 			Catch
 				' Any failure while collecting projects yields an empty list rather than an
 				' exception.
+				If sessionId > 0 Then
+					Try
+						service.CloseSession(sessionId)
+					Catch
+					End Try
+				End If
 				Return New List(Of ProjectProperties)()
 			End Try
 		Finally
@@ -429,9 +436,9 @@ Public Module WebServiceWrapper
 
 			Dim service As WelleLiaWebServiceApiVersion2 = webServiceInit.Service
 			' Id 0 means the default batch type, which is not fetched from the server. If the
-			' server returns a batch type with a different id, the default type is used instead.
+			' server returns no batch type or one with a different id, the default type is used instead.
 			Dim batchTypeInfo As BatchType = If(batchTypeId = 0, Nothing, service.GetBatchType(batchTypeId))
-			If Nothing IsNot batchTypeInfo AndAlso batchTypeInfo.Id <> batchTypeId Then
+			If batchTypeInfo Is Nothing OrElse batchTypeInfo.Id <> batchTypeId Then
 				batchTypeId = 0
 			End If
 
