@@ -383,7 +383,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 		private void detectOldBrowser(string browser, int requiredVersion)
 		{
 			string browserNameAndVersion = browser + "/";
-			int posInUserAgent = this.Request.UserAgent.IndexOf(browserNameAndVersion);
+			int posInUserAgent = (this.Request.UserAgent ?? string.Empty).IndexOf(browserNameAndVersion);
 			if (posInUserAgent == -1)
 			{
 				return;
