@@ -899,6 +899,7 @@ namespace Torlatix.WelleLia.WebStations.Verification
 			HttpCookie authCookie = new HttpCookie( AuthCookieName );
 			authCookie[ TempLoginKey ] = EncodeTaggedString(login);
 			authCookie[ TempPasswordKey ] = EncodeTaggedString(password);
+			authCookie.Secure = HttpContext.Current.Request.IsSecureConnection;
 			HttpContext.Current.Response.Cookies.Set(authCookie);
 		}
 
