@@ -15,7 +15,7 @@ Public Class Browser
 
     Public Sub New(Optional ByVal userAgent As String = "Mozilla/5.0 (X11; Linux x86_64) AppleWebKit/537.36 Chrome/120.0 Safari/537.36")
         _client = New HttpClient(New HttpClientHandler() With {.CookieContainer = Cookies, .AllowAutoRedirect = True}) With {.Timeout = TimeSpan.FromMinutes(3)}
-        _client.DefaultRequestHeaders.TryAddWithoutValidation("User-Agent", userAgent)
+        If userAgent IsNot Nothing Then _client.DefaultRequestHeaders.TryAddWithoutValidation("User-Agent", userAgent)
     End Sub
 
     Public ReadOnly Property Page As String

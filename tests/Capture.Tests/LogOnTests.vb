@@ -49,6 +49,29 @@ Public Class LogOnTests
         Assert.DoesNotContain("LogOnButton", b.Html)
     End Sub
 
+    <Theory>
+    <InlineData(Nothing, "Login.aspx")>                                         ' a client that sends no user agent
+    <InlineData("Mozilla/5.0 (X11; Linux x86_64) Chrome/120.0", "Login.aspx?error=NoSuchMessage")>   ' an error the page has no text for
+    Public Sub LogOnPageOpensForAnyClientAndErrorKey(ByVal userAgent As String, ByVal page As String)
+        Dim b As New Browser(userAgent)
+        b.Get(page)
+        Assert.Equal("Login.aspx", b.Page)
+        Assert.Contains("LogOnButton", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub BatchToCreateKeepsNamesWithAmpersandAndEqualsSign()
+        Dim b As New Browser()
+        b.Get("Login.aspx?createBatch=true&batchName=" & Uri.EscapeDataString("R&D=1") & "&param1Name=" & Uri.EscapeDataString("Cost & tax") & "&param1Value=" & Uri.EscapeDataString("a=b"))
+        b.Click("LogOnButton", New Dictionary(Of String, String) From {{"LoginTextBox", Station.Login}, {"PasswordTextBox", Station.Password}})
+        If b.Page = "EULAPage.aspx" Then b.ClickText("Accept the EULA")
+        Dim query = Text.Encoding.UTF8.GetString(Convert.FromBase64String(b.Tag("body")("createBatchParams")))
+        Dim pairs = query.Split("&"c).Select(Function(p) p.Split("="c)).ToDictionary(Function(p) p(0), Function(p) Web.HttpUtility.UrlDecode(p(1)))
+        Assert.Equal("R&D=1", pairs("batchName"))
+        Assert.Equal("Cost & tax", pairs("param1Name"))
+        Assert.Equal("a=b", pairs("param1Value"))
+    End Sub
+
     <Fact>
     Public Sub OldBrowserIsWarned()
         Dim b As New Browser("Mozilla/5.0 (X11; Linux i686; rv:10.0) Gecko/20100101 Firefox/10.0")

@@ -15,6 +15,14 @@ Public Class PageTests
         Assert.Contains("FormatException", b.Text)
     End Sub
 
+    <Fact>
+    Public Sub ErrorBeforeAnySessionShowsErrorPage()
+        Dim b As New Browser()
+        b.Get("Web.config")                                          ' a forbidden file: refused before the session is read
+        Assert.Contains("An error occurred on the server.", b.Text)
+        Assert.DoesNotContain("Critical error", b.Text)
+    End Sub
+
     <Theory>
     <InlineData("RestartBrowser.aspx", "Restart the browser.")>
     <InlineData("UpgradeSilverlight.aspx", "Microsoft Silverlight is required.")>

@@ -79,6 +79,23 @@ Public Class ScanningTests
         Assert.ThrowsAny(Of Exception)(Function() Station.Server().GetDetailedBatch(batchId))
     End Sub
 
+    <Fact>
+    Public Sub ImageDeletedAfterAnotherLeftTheBatchIsTheCheckedOne()
+        Dim b = BatchPage()
+        Dim batchId = CreateBatch(b)
+        b.Upload("ImageUploadButton", "ImageUploader", "page1.png", PageImage)
+        b.Upload("ImageUploadButton", "ImageUploader", "page2.png", PageImage)
+        Dim server = Station.Server()
+        Dim session = server.OpenSessionEx(13, 11)
+        server.DeleteDocument(session, batchId, server.GetDocuments(batchId).Min(Function(d) d.Id))   ' page1.png is removed elsewhere
+        server.CloseSession(session)
+        b.Get("ScanningWithoutPlugin.aspx")
+        Assert.Contains("Images (1)", b.Text)
+        Dim box = Regex.Match(b.Html, "name=""([^""]*isImageCheckedBox)""").Groups(1).Value
+        b.Click("ImageDeleteButton", New Dictionary(Of String, String) From {{box, "on"}})
+        Assert.Empty(server.GetDocuments(batchId))
+    End Sub
+
     <Theory>
     <InlineData("Verification.aspx")>
     <InlineData("VerifyData.aspx")>
