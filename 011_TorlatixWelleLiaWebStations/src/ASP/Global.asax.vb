@@ -17,25 +17,25 @@ Public Class global_asax
     Private Sub Application_Error(ByVal sender As Object, ByVal e As EventArgs)
         ' Declared outside the Try so the Catch block can report the original error together with
         ' the one raised while handling it.
-        Dim Exception As Exception = Nothing
+        Dim lastError As Exception = Nothing
         Try
-            Exception = Server.GetLastError()
+            lastError = Server.GetLastError()
 
             ' Not-found errors are left uncleared, so the default 404 handling still runs.
-            If TypeOf Exception Is System.Web.HttpException AndAlso DirectCast(Exception, System.Web.HttpException).GetHttpCode() = 404 Then
+            If TypeOf lastError Is System.Web.HttpException AndAlso DirectCast(lastError, System.Web.HttpException).GetHttpCode() = 404 Then
                 Return
             End If
 
             If Context.Session IsNot Nothing Then
                 ' Stored under the same session key that Tools.Page_Error uses.
-                Context.Session("LastServerError") = Exception
+                Context.Session("LastServerError") = lastError
             End If
             Server.ClearError()
             Server.Transfer(NonLocalizedResources.ErrorPath)
         Catch ex As Exception
             Dim message As String = "<b>Critical error occured:</b><br>" + Server.HtmlEncode(ex.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(ex)
-            If Exception IsNot Nothing Then
-                message += "<br><br><b>During exception handling:</b><br>" + Server.HtmlEncode(Exception.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(Exception)
+            If lastError IsNot Nothing Then
+                message += "<br><br><b>During exception handling:</b><br>" + Server.HtmlEncode(lastError.Message) + "<br><b>StackTrace:</b><br>" + getStackTrace(lastError)
             End If
             If Context.IsCustomErrorEnabled Then
                 message = "<b>Critical error occured.</b>"
