@@ -61,10 +61,7 @@ Public Class LogOnTests
 
     <Fact>
     Public Sub BatchToCreateKeepsNamesWithAmpersandAndEqualsSign()
-        Dim b As New Browser()
-        b.Get("Login.aspx?createBatch=true&batchName=" & Uri.EscapeDataString("R&D=1") & "&param1Name=" & Uri.EscapeDataString("Cost & tax") & "&param1Value=" & Uri.EscapeDataString("a=b"))
-        b.Click("LogOnButton", New Dictionary(Of String, String) From {{"LoginTextBox", Station.Login}, {"PasswordTextBox", Station.Password}})
-        If b.Page = "EULAPage.aspx" Then b.ClickText("Accept the EULA")
+        Dim b = Station.LogOn("Login.aspx?createBatch=true&batchName=" & Uri.EscapeDataString("R&D=1") & "&param1Name=" & Uri.EscapeDataString("Cost & tax") & "&param1Value=" & Uri.EscapeDataString("a=b"))
         Dim query = Text.Encoding.UTF8.GetString(Convert.FromBase64String(b.Tag("body")("createBatchParams")))
         Dim pairs = query.Split("&"c).Select(Function(p) p.Split("="c)).ToDictionary(Function(p) p(0), Function(p) Web.HttpUtility.UrlDecode(p(1)))
         Assert.Equal("R&D=1", pairs("batchName"))

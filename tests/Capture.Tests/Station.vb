@@ -17,10 +17,10 @@ Public Module Station
             .Credentials = New NetworkCredential(Login, Password), .PreAuthenticate = True}
     End Function
 
-    ''' <summary>Logs on through the log-on page; accepts the EULA when the station asks for it.</summary>
-    Public Function LogOn() As Browser
+    ''' <summary>Logs on through the log-on page (with the given query); accepts the EULA when the station asks for it.</summary>
+    Public Function LogOn(Optional ByVal page As String = "Login.aspx") As Browser
         Dim b As New Browser()
-        b.Get("Login.aspx")
+        b.Get(page)
         b.Click("LogOnButton", New Dictionary(Of String, String) From {{"LoginTextBox", Login}, {"PasswordTextBox", Password}})
         If b.Page = "EULAPage.aspx" Then b.ClickText("Accept the EULA")
         Return b
