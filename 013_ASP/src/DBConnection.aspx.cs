@@ -133,18 +133,24 @@ public partial class DBConnection : BasePage, System.Web.SessionState.IRequiresS
         if (!IsPostBack)
         {
             Configuration.CurrentMenuItem = "SettingsItem";
+        }
 
-            string connString = Configuration.CurrentConnectionString;
+        string connString = Configuration.CurrentConnectionString;
 
-            if (!(HttpContext.Current.User.Identity is WindowsIdentity))
-            {
-                Server.Transfer("AccessDeniedWin.aspx");
-            }
+        // The checks run on every request, postbacks included, so a button event cannot run for
+        // a user who is not a Windows administrator of the database.
+        if (!(HttpContext.Current.User.Identity is WindowsIdentity))
+        {
+            Server.Transfer("AccessDeniedWin.aspx");
+        }
 
-            if (_appServerHelper.HasDatabase() && SqlDBManager.IsValidDBConnection(connString) && !SqlDBManager.HasAdminPermission(connString, Configuration.CurrentUserId))
-            {
-                Server.Transfer("AccessDeniedWin.aspx");
-            }
+        if (_appServerHelper.HasDatabase() && SqlDBManager.IsValidDBConnection(connString) && !SqlDBManager.HasAdminPermission(connString, Configuration.CurrentUserId))
+        {
+            Server.Transfer("AccessDeniedWin.aspx");
+        }
+
+        if (!IsPostBack)
+        {
             showInfoView();
 
             storedPassword = "";
