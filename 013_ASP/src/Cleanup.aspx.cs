@@ -40,16 +40,17 @@ public partial class Cleanup : BasePage, IMonitoringPage
     {
         this.mainScriptManager.AsyncPostBackTimeout = 1200;
 
+        // on every request, postbacks and timer ticks included, so a clean-up runs only for an administrator
+        int userId = Configuration.CurrentUserId;
+        string conString = Configuration.CurrentConnectionString;
+        bool hasAdmibPrivileges = SqlDBManager.HasAdminPermission(conString, userId);
+        if (!hasAdmibPrivileges)
+        {
+            Server.Transfer("AccessDenied.aspx", false);
+        }
+
         if (!IsPostBack)
         {
-            int userId = Configuration.CurrentUserId;
-            string conString = Configuration.CurrentConnectionString;
-            bool hasAdmibPrivileges = SqlDBManager.HasAdminPermission(conString, userId);
-            if (!hasAdmibPrivileges)
-            {
-                Server.Transfer("AccessDenied.aspx", false);
-            }
-
             timerProgress.Enabled = false;
             Configuration.CurrentMenuItem = "SettingsItem";
             loadSettings();

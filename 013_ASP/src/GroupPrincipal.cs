@@ -43,15 +43,17 @@ public partial class GroupPrincipal : BasePage, IMonitoringPage
 		if (!Page.IsPostBack)
 		{
 			Configuration.CurrentMenuItem = "PermissionsItem";
+		}
 
-			// Check for Admin Permissions
-			if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString, Configuration.CurrentUserId))
-			{
-				// Server.Transfer ends the current request, so loadData never runs for a user who
-				// is not an admin.
-				Server.Transfer("AccessDenied.aspx");
-			}
+		// Check for Admin Permissions on every request, postbacks included, so neither loadData
+		// nor a save runs for a user who is not an admin (Server.Transfer ends the request).
+		if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString, Configuration.CurrentUserId))
+		{
+			Server.Transfer("AccessDenied.aspx");
+		}
 
+		if (!Page.IsPostBack)
+		{
 			loadData();
 		}
 	}

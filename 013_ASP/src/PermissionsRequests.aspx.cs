@@ -63,10 +63,14 @@ public partial class PermissionsRequests : BasePage, IMonitoringPage
         if (!this.Page.IsPostBack)
         {
             Configuration.CurrentMenuItem = "PermissionsItem";
-            if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString, Configuration.CurrentUserId))
-            {
-                Server.Transfer("AccessDenied.aspx");
-            }
+        }
+        // on every request, postbacks included, so a request is processed only by an administrator
+        if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString, Configuration.CurrentUserId))
+        {
+            Server.Transfer("AccessDenied.aspx");
+        }
+        if (!this.Page.IsPostBack)
+        {
             loadData();
         }
     }

@@ -61,14 +61,17 @@ public partial class UsersPrincipal : BasePage, System.Web.SessionState.IRequire
         if (!IsPostBack)
         {
             Configuration.CurrentMenuItem = "PermissionsItem";
+        }
 
-            if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString, Configuration.CurrentUserId))
-            {
-                // Server.Transfer ends the current request, so non-administrators never reach the
-                // setup below.
-                Server.Transfer("AccessDenied.aspx");
-            }
-               
+        // Server.Transfer ends the current request, so non-administrators never reach the setup
+        // below nor, on a postback, a button event.
+        if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString, Configuration.CurrentUserId))
+        {
+            Server.Transfer("AccessDenied.aspx");
+        }
+
+        if (!IsPostBack)
+        {
             btnDelete.Attributes.Add("onclick", 
                 string.Format("return confirm('{0}');", ResourceHelper.LoadResString("MSG_DELETE_USERS_CONFIRM")));
         }

@@ -47,14 +47,16 @@ public partial class UserPrincipal : BasePage, System.Web.SessionState.IRequires
             isFromRequestsPage = true;
         }
 
+		// The admin check runs on every request, postbacks included, so a save cannot run for a
+		// user without admin rights.
+		if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString,
+            Configuration.CurrentUserId))
+		{
+			Server.Transfer("AccessDenied.aspx");
+		}
+
 		if (!Page.IsPostBack)
 		{
-			if (!SqlDBManager.HasAdminPermission(Configuration.CurrentConnectionString,
-                Configuration.CurrentUserId))
-			{
-				Server.Transfer("AccessDenied.aspx");
-			}
-			
 			loadData();			
 		}
 	}
