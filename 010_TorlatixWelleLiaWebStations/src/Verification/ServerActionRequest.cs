@@ -47,14 +47,14 @@ namespace Torlatix.WelleLia.WebStations.Verification {
 		private void fillRequestBodyAndSendRequest (System.IAsyncResult result)
 		{
 			var request = ((WebRequest)(result.AsyncState));
-			using (var stream = request.EndGetRequestStream(result)) {
-				using (var writer = new StreamWriter(stream)) {
-					writer.Write(string.Format(RequestStrings.ServerActionRequestFormat, ((ServerActionType)(_serverAction)).ToString(), _actionArgument));
-				}
-			}
-			// Exceptions from writing the body are not caught here, so RequestCompleted is not
-			// raised for them.
+			// A failure to get the request stream or to write the body raises RequestCompleted with
+			// the error, as a failure to send does.
 			try {
+				using (var stream = request.EndGetRequestStream(result)) {
+					using (var writer = new StreamWriter(stream)) {
+						writer.Write(string.Format(RequestStrings.ServerActionRequestFormat, ((ServerActionType)(_serverAction)).ToString(), _actionArgument));
+					}
+				}
 				request.BeginGetResponse(responseReceived, request);
 			}
 			catch (System.Exception e) {
