@@ -75,6 +75,11 @@ namespace Torlatix.WelleLia.WebStations.Verification
 
 			if (!Page.IsPostBack)
 			{
+				if (!_areTasksPostponed)
+				{
+					tryRestoreQueue();
+				}
+
 				// задаем заголовок страницы и текст над таблицей
 				string queueName = UserSettings.CurrentQueueName;
 				int separator = queueName.IndexOf('\\');
@@ -92,11 +97,6 @@ namespace Torlatix.WelleLia.WebStations.Verification
 					Title = string.Format(getLocalString("ExploredTitleFormat"), queueName);
 				}
 
-				if (!_areTasksPostponed)
-				{
-					tryRestoreQueue();
-				}
-				
 				OperatorNameLabel.Text = UserSettings.UserFullName;
 				ProjectLabel.Text = UserSettings.CurrentProjectName;
 				TasksHeader.Text = getLocalString(_areTasksPostponed ? "PostponedTasksHeader" : "TasksHeader");

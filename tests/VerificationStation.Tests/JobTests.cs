@@ -87,6 +87,11 @@ namespace VerificationStation.Tests
             string explore = Regex.Match(b.Html, "__doPostBack\\(&#39;([^&]*)&#39;,&#39;&#39;\\)\">\\d+</a>").Groups[1].Value;
             b.Post(new Dictionary<string, string> { { "__EVENTTARGET", explore } });
             Assert.Contains("Tasks.aspx?postponed=False", b.Url);
+            string explored = b.Url;
+            // the stage ids of another queue (Exceptions) in the address: title and label name that queue
+            b.Get(Regex.Replace(explored, "ids=[^&]*", "ids=11"));
+            Assert.Contains("Exceptions", Regex.Match(b.Html, "<title>(.*?)</title>", RegexOptions.Singleline).Groups[1].Value);
+            b.Get(explored);
             var row = Regex.Matches(b.Html, "<tr.*?</tr>", RegexOptions.Singleline).Cast<Match>().First(r => r.Value.Contains(name)).Value;
             var open = Regex.Match(row, "__doPostBack\\(&#39;([^&]*)&#39;,&#39;&#39;\\)\">Open task (\\d+)</a>");
             b.Post(new Dictionary<string, string> { { "__EVENTTARGET", open.Groups[1].Value } });
