@@ -15,7 +15,7 @@
 
 <p>
     <asp:RadioButton ID="rbtnRegParam" GroupName="ClientIdentifier" runat="server" AutoPostBack="True" OnCheckedChanged="GroupRBtns_CheckedChanged" />
-    <asp:TextBox ID="txtParamName" runat="server" Width="120px" />
+    <asp:TextBox ID="txtParamName" runat="server" Width="120px" AutoPostBack="True" OnTextChanged="txtParamName_TextChanged" />
 </p>
 <p>
     <asp:Literal ID="litValue" runat="server" Text="Value:" meta:resourcekey="litValue"></asp:Literal>

@@ -266,6 +266,12 @@ public class ClientIdentifierSelectorAjax : System.Web.UI.UserControl
     {
         resetControlsEnabledState();
     }
+
+    protected void txtParamName_TextChanged(object sender, EventArgs e)
+    {
+        // the value suggestions follow the typed parameter name (autoParamName's key is the project id)
+        autoParamValue.ContextKey = string.Format("{0} {1}", autoParamName.ContextKey, txtParamName.Text);
+    }
     #endregion
 
     #region Helpers
@@ -299,8 +305,7 @@ public class ClientIdentifierSelectorAjax : System.Web.UI.UserControl
         // AutoCompliteExtenders
         autoParamName.ContextKey = projectId.ToString();
         // The context key is the project id and the parameter name joined by a space, e.g. "7
-        // Invoice". It takes the name as typed at bind time, so it is only as fresh as the last
-        // load.
+        // Invoice". The name box posts back when changed, and txtParamName_TextChanged renews it.
         autoParamValue.ContextKey = string.Format("{0} {1}", projectId, txtParamName.Text);
         if (IsLoadAllItemsItemInList)
         {

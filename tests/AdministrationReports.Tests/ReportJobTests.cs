@@ -90,6 +90,9 @@ namespace AdministrationReports.Tests
                 b.Post(Values("ClientIdentifierSelector$ClientIdentifier", "rbtnRegParam"), target: "ClientIdentifierSelector$rbtnRegParam");
                 // the page hands the extenders the project (here <All projects>) as their context key
                 Assert.Contains("contextKey:'-1'", b.Html);
+                // a typed parameter name reaches the value suggestions' key
+                b.Post(Values("txtParamName", "Supplier"), target: "ClientIdentifierSelector$txtParamName");
+                Assert.Contains("contextKey:'-1 Supplier'", b.Html);
                 Assert.Contains("\"Supplier\"", AutoComplete.Suggest(b, "GetParamNames", "Sup", "-1"));
                 string values = AutoComplete.Suggest(b, "GetParamValuesWithAllItem", "", "-1 Supplier");
                 Assert.StartsWith("{\"d\":[\"All\",", values);
