@@ -48,10 +48,11 @@ public partial class SLABatches : System.Web.UI.Page
                     :
                     string.Format("{0:00}:{1:00}:{2:00}", expire.Hours, expire.Minutes, expire.Seconds);
 
+                // Whole hours, days included, so 1 day 2 hours left shows as 26:00:00.
                 string tsStr = (ts.Value.Ticks < 0)
-                    ? string.Format("-{0:00}:{1:00}:{2:00}", ts.Value.Hours*-1, ts.Value.Minutes * -1, ts.Value.Seconds*-1)
+                    ? string.Format("-{0:00}:{1:00}:{2:00}", (int)ts.Value.TotalHours*-1, ts.Value.Minutes * -1, ts.Value.Seconds*-1)
                     :
-                    string.Format("{0:00}:{1:00}:{2:00}", ts.Value.Hours, ts.Value.Minutes, ts.Value.Seconds);
+                    string.Format("{0:00}:{1:00}:{2:00}", (int)ts.Value.TotalHours, ts.Value.Minutes, ts.Value.Seconds);
 
                 // The stage label is read as a number, so this depends on its text being numeric
                 // at this point.
