@@ -88,7 +88,7 @@ namespace VerificationStation.Tests
             b.Post(new Dictionary<string, string> { { "__EVENTTARGET", explore } });
             Assert.Contains("Tasks.aspx?postponed=False", b.Url);
             string explored = b.Url;
-            // the stage ids of another queue (Exceptions) in the address: title and label name that queue
+            // the stage ids of another queue (Exceptions) in the address: the title names that queue
             b.Get(Regex.Replace(explored, "ids=[^&]*", "ids=11"));
             Assert.Contains("Exceptions", Regex.Match(b.Html, "<title>(.*?)</title>", RegexOptions.Singleline).Groups[1].Value);
             b.Get(explored);
