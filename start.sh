@@ -140,6 +140,9 @@ for _ in $(seq 240); do
   [ "$code" = 200 ] && break; sleep 0.5
 done
 [ "$code" = 200 ] || { echo "the application-server stand-in does not answer (HTTP $code); see .run/fastcgi.out" >&2; exit 1; }
+# each site's application is created now, by a request that compiles no page: fastcgi-mono-server4 at times aborts
+# the creation of an application that the first request of a user's visit starts (nginx then answers 502)
+for line in "${SITES[@]}"; do read -r vpath _ <<<"$line"; http_status "${vpath}web.config" >/dev/null 2>&1; done
 
 exec 9>&-
 # >>> extra services: start (add a marked block per service; record its pid in $RUN/<name>.pid)
