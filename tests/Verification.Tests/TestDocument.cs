@@ -1,6 +1,10 @@
 using System.Linq;
 using System.Xml.Linq;
 using Torlatix.WelleLia.WebStations.Verification;
+using Xunit;
+
+// one class at a time: run side by side, the test host under Mono at times crashes or fails every test ("Method has zero rva")
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace Verification.Tests
 {
