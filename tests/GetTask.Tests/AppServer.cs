@@ -6,6 +6,9 @@ using System.Threading;
 using Torlatix.WelleLia.WebStations.GetTask.ApplicationServer;
 using Xunit;
 
+// one class at a time: run side by side, the test host under Mono at times fails every test ("Method has zero rva")
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace GetTask.Tests
 {
     // Drives the app's own SOAP client against the application-server stand-in that ./start.sh serves, one
