@@ -10,6 +10,9 @@ using System.Threading;
 using Torlatix.WelleLia.WebStations.DataVerification.AppSvrApi;
 using Xunit;
 
+// one class at a time: run side by side, the test host under Mono at times crashes or fails every test ("Method has zero rva")
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace DataVerificationApp.Tests
 {
     // Drives the station's own SOAP client (AppSvrApi) against the application-server stand-in that ./start.sh
